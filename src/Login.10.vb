@@ -1,0 +1,229 @@
+Imports MySql.Data.MySqlClient
+Imports fenviza.mysql
+Imports Microsoft.Reporting.WinForms
+Imports System.Data.SqlClient
+Imports System.Globalization
+Partial Public Class Login
+    Inherits System.Windows.Forms.Form
+
+    Private Sub TransactionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransactionsToolStripMenuItem.Click
+        Lreport.Visible = False
+        sdate.Visible = False
+        Lto.Visible = False
+        edate.Visible = False
+        cteller.Visible = False
+        ctermid.Visible = False
+        Lteller.Visible = False
+        Ltermid.Visible = False
+        Reportdaily.Visible = False
+        tbViewer1.Visible = False
+        ReportViewer2.Visible = False
+        ReportViewer1.Visible = False
+        accountViewer1.Visible = False
+        tbViewer1.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        smdailyrviewer.Visible = False
+        pslistReportViewer.Visible = False
+        ' Hiding before showing and then forcing Normal state brings the transactions form back
+        ' even if it was already open or minimized.
+        trans.Hide()
+        trans.Show()
+        trans.WindowState = FormWindowState.Normal
+    End Sub
+    Private Sub ExpenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Lreport.Visible = False
+        sdate.Visible = False
+        Lto.Visible = False
+        edate.Visible = False
+        cteller.Visible = False
+        ctermid.Visible = False
+        Lteller.Visible = False
+        Ltermid.Visible = False
+        Reportdaily.Visible = False
+        tbViewer1.Visible = False
+        ReportViewer2.Visible = False
+        ReportViewer1.Visible = False
+        accountViewer1.Visible = False
+        tbViewer1.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        smdailyrviewer.Visible = False
+        pslistReportViewer.Visible = False
+
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' Throws FormatException unless the picker's text is exactly day/month/four-digit year;
+        ' the result is reformatted year-first for MySQL.
+        Dim mind As Date = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim strsdate As String = mind.ToString("yyyy-MM-dd")
+        Dim maxd As Date = Date.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim stredate As String = maxd.ToString("yyyy-MM-dd")
+
+        Dim dbConn As New MySqlConnection(ConnStr)
+        Dim cmd As New MySqlCommand
+        Dim flsal, flcom, sales As Decimal
+        ' sales = 3900 × 0.72 = 2808.00; both operands are Decimal, so there is no rounding error.
+        flsal = 3900
+        flcom = 0.72D
+        sales = flsal * flcom
+        Dim connmt As New MySqlConnection(ConnStr)
+        Dim cmdmt As New MySqlCommand
+        Dim dcmt As New MySqlConnection(ConnStr)
+        Dim amd As New MySqlCommand
+
+        cmd.Connection = dbConn
+        dbConn.Open()
+
+    End Sub
+
+    Private Sub StockValueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StockValueToolStripMenuItem.Click
+        Lreport.Visible = True
+        pslname.Visible = False
+        sdate.Visible = True
+        Lto.Visible = False
+        edate.Visible = False
+        cteller.Visible = False
+        ctermid.Visible = False
+        Lteller.Visible = False
+        Ltermid.Visible = False
+        acct.Visible = False
+        Reportdaily.Visible = False
+        ' Same exact-format parse as Button1; a picker showing any other format makes this menu
+        ' item throw.
+        Dim mind As Date = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim strsdate As String = mind.ToString("yyyy-MM-dd")
+        Lteller.Text = "Teller Name"
+        rtype.Text = "stv"
+        ' Teller and terminal are preset to the signed-in user before stockvalue() runs, so it
+        ' sees them already filled.
+        cteller.Text = UsernameTextBox.Text
+        ctermid.Text = Termid.Text
+        Lreport.Text = "Stock value as at"
+        stockvalue()
+        accountViewer1.Visible = False
+        tbViewer1.Visible = False
+        pslistReportViewer.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        ReportViewer3.Visible = False
+        smdailyrviewer.Visible = False
+        ReportViewer1.Visible = False
+        ' After the hides above, stockvaluerv is the only report viewer left visible.
+        stockvaluerv.Visible = True
+        stockvaluerv.RefreshReport()
+
+        ' Only a user type of exactly "Teller" is locked to their own name; any other value may
+        ' pick a teller.
+        If userst.Text = "Teller" Then
+            cteller.Enabled = False
+        Else : cteller.Enabled = True
+
+        End If
+
+    End Sub
+
+
+    Private Sub CommisionToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CommisionToolStripMenuItem.Click
+        cstruct.Hide()
+        cstruct.Show()
+    End Sub
+End Class
+
+
+Public Module mbstart
+
+    Public STADMIN, opcur, stuser, stusernames, STPWD As String
+    Public custlims As Decimal = Nothing
+    Public revtr, rpurch, rsale, rbanking, rexch, lgin, pfund, sofund, stbacksys As Boolean
+    Public srndstyl As String
+    Public hcav As Boolean
+    Public lexp As Boolean = False
+    Public stsysdate As Date
+    Public printpaper As String
+
+    ''' <summary>
+    ''' Reads the user named in UsernameTextBox, so it must run after that box is filled. Then it
+    ''' loads the home currency.
+    ''' </summary>
+    Public Sub mhead()
+        Dim connction As New MySqlConnection(ConnStr)
+        Dim command As MySqlCommand, reader As MySqlDataReader
+
+        command = New MySqlCommand
+        command.Connection = connction
+        command.CommandText = "SELECT * FROM userpwd WHERE user_name =@uname "
+        command.Parameters.AddWithValue("@uname", Login.UsernameTextBox.Text)
+        If connction.State = ConnectionState.Closed Then
+            connction.Open()
+        End If
+
+
+        reader = command.ExecuteReader
+        ' With no matching row, lgin and every other global keep their earlier values. With
+        ' several rows, the last row wins.
+        While reader.Read
+            lgin = True
+            revtr = CBool(reader("revt"))
+            ' A NULL hcav leaves the earlier hcav value in place.
+            If IsDBNull(reader("hcav")) Then
+            Else
+                hcav = CBool(reader("hcav"))
+            End If
+
+
+            ' A NULL limit becomes an empty string, and CDec throws InvalidCastException.
+            custlims = CDec(reader("CUSTOMERLIMIT").ToString)
+            stuser = CStr(reader("USER").ToString)
+            STADMIN = CStr(reader("user_right").ToString)
+            STPWD = CStr(reader("USER_PASSWORD").ToString)
+            ' CBool throws on DBNull, so backsys, purch, sale, banking and exchangerate must be
+            ' non-NULL.
+            stbacksys = CBool(reader("backsys"))
+            ' The date text is parsed with the current culture, so the machine's date format must
+            ' match the text.
+            stsysdate = CDate(reader("sysdate").ToString)
+            srndstyl = CStr(reader("rndstyle").ToString)
+            printpaper = CStr(reader("printerpaper").ToString)
+            rpurch = CBool(reader("purch"))
+            rsale = CBool(reader("sale"))
+            rbanking = CBool(reader("banking"))
+            rexch = CBool(reader("exchangerate"))
+            stusernames = CStr(reader("user_name").ToString)
+            ' Only sofund is tested for NULL; pfund is read in the same branch and must be
+            ' non-NULL whenever sofund is.
+            If IsDBNull(reader("sofund")) Then
+            Else
+                pfund = CBool(reader("pfund"))
+                sofund = CBool(reader("sofund"))
+            End If
+
+
+        End While
+        connction.Close()
+        reader.Dispose()
+        connction.Dispose()
+        Dim cncn As New MySqlConnection(ConnStr)
+        Dim cd As MySqlCommand, rd As MySqlDataReader
+
+        cd = New MySqlCommand
+        cd.Connection = cncn
+        ' If no currency has home = 1, opcur keeps its earlier value. If several do, the last one
+        ' read is used.
+        cd.CommandText = "SELECT * FROM MCURRENCY WHERE home =1"
+        If cncn.State = ConnectionState.Closed Then
+            cncn.Open()
+        End If
+
+
+        rd = cd.ExecuteReader
+        While rd.Read
+            opcur = CStr(rd("CURRENCY_SYMBOL").ToString)
+
+        End While
+        cncn.Close()
+        rd.Dispose()
+        cncn.Dispose()
+    End Sub
+End Module

@@ -1,0 +1,325 @@
+Imports MySql.Data.MySqlClient
+
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Text
+Imports System.IO
+Imports System.Drawing.Imaging
+Imports System.Data.OleDb
+Imports System.Globalization
+
+
+Partial Public Class Login
+    Inherits System.Windows.Forms.Form
+
+    Public Shared Property LargeObjectHeapCompactionMode As System.Runtime.GCLargeObjectHeapCompactionMode
+
+    Private Sub csysdate()
+        'get system date from server data base
+        Dim sysdate1 As DateTime
+
+        sysdate1 = DateTime.ParseExact(BSTART.csysdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim numberOfDays As Integer
+        Dim dispsysdate As String = sysdate1.ToString("yyyy-MM-dd")
+
+        Dim mysysd As New MySqlConnection(ConnStr)
+        Dim cmdread As New MySqlCommand
+        cmdread.Connection = mysysd
+        cmdread.CommandText = "SELECT * FROM userpwd WHERE user_name = @user_name"
+        cmdread.Parameters.AddWithValue("@user_name", If(stusername, ""))
+
+        mysysd.Open()
+        Dim report As MySqlDataReader = cmdread.ExecuteReader()
+        While report.Read
+            stsysdate = CDate(report("sysdate").ToString)
+            Exit While
+        End While
+        cmdread.Dispose()
+        mysysd.Close()
+        report.Dispose()
+        mysysd.Dispose()
+
+        numberOfDays = sysdate1.Subtract(stsysdate).Days
+
+        If sysdate1 > stsysdate Then
+
+            If numberOfDays >= 2 Then
+                MsgBox("Alert!!! You have been away for" & numberOfDays & " days or  make sure your system date is correct")
+            End If
+
+            'update the new current date to data base
+            Dim Upcon As New MySqlConnection(ConnStr)
+            Dim Upcmd As New MySqlCommand
+            Upcmd.Connection = Upcon
+            Upcmd = New MySqlCommand("UPDATE USERPWD SET sysdate = @sysdate", Upcon)
+            Upcmd.Parameters.AddWithValue("@sysdate", dispsysdate)
+
+            Upcon.Open()
+            Upcmd.ExecuteNonQuery()
+            Upcon.Close()
+            Upcon.Dispose()
+        End If
+
+        Dim recon1 As New MySqlConnection(ConnStr)
+        Dim recmd1 As New MySqlCommand
+        recmd1.Connection = recon1
+
+        recmd1 = New MySqlCommand("UPDATE ACCT_TRANSACTIONS SET ACCOUNT_NAME ='VAT Payable' where ACCOUNT_NAME ='Vat payable' ", recon1)
+        recon1.Open()
+        recmd1.ExecuteNonQuery()
+        recon1.Close()
+        recon1.Dispose()
+    End Sub
+
+    Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
+
+        If PasswordTextBox.Text <> savedpassword.Text Then
+            MsgBox("sorry Wrong Password try again")
+
+        Else
+
+
+            MAINMENU.Show()
+            PasswordTextBox.Visible = False
+            UsernameLabel.Visible = False
+            uPictureBox.Visible = False
+            signoutpic.Visible = True
+            signout.Visible = True
+
+
+            OK.Visible = False
+            mhead()
+
+            trans.Hide()
+            trans.Show()
+
+            Me.BackColor = System.Drawing.SystemColors.Control
+
+            csysdate()
+
+
+        End If
+
+    End Sub
+
+
+
+    Private Sub Login_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Deactivate
+
+    End Sub
+
+    Private Sub Login_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        BSTART.Close()
+
+    End Sub
+
+
+    ''This shows the user name to the user
+    Private Sub Login_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Dim Foto As Byte()  ' holds the image for the user photo
+        Dim mycon As New MySqlConnection(ConnStr)
+
+
+        Dim cmd As New MySqlCommand
+        cmd.Connection = mycon
+
+
+        UsernameLabel.Visible = False
+        PasswordTextBox.Visible = False
+        OK.Visible = False
+        Me.BackColor = Color.DarkGreen
+
+        Dim mstartdate As String = ""
+
+
+        PasswordTextBox.Visible = False
+        mycon.Open()
+        Dim userquery As String = "SELECT * FROM USERPWD"
+
+
+        Dim usertbl = New MySqlDataAdapter(userquery, mycon)
+        usertbl.Fill(User.USERPWD)
+        usertbl.Dispose()
+        mycon.Close()
+        mycon.Dispose()
+
+        cmd.Dispose()
+        MAINMENU.Hide()
+
+        UsernameTextBox.Visible = False
+
+        Dim mstrm As New System.IO.MemoryStream()
+        Dim available As Boolean = False
+
+
+        If stusername > " " Then
+            Dim cmdread As New MySqlCommand
+            Dim mysysd As New MySqlConnection(ConnStr)
+
+            cmdread.Connection = mysysd
+            cmdread.CommandText = "SELECT * FROM userpwd WHERE user_name = @user_name"
+            cmdread.Parameters.AddWithValue("@user_name", stusername)
+
+            mysysd.Open()
+            Dim report As MySqlDataReader = cmdread.ExecuteReader()
+            While report.Read
+
+                'get the global variable values here
+                stuser = report("user_name").ToString
+                savedpassword.Text = report("user_password").ToString
+                Lprinter.Text = report("printer").ToString
+                userst.Text = report("USER_RIGHT").ToString
+                available = True
+                UsernameLabel.Visible = True
+                UsernameLabel.Font = New Font("Microsoft Sans Serif", 13.5!, FontStyle.Regular, GraphicsUnit.Point, 0)
+                UsernameLabel.ForeColor = Color.BlanchedAlmond
+
+                UsernameLabel.Text = "Welcome Back " & vbCrLf & stuser & vbCrLf & "Confirm your Password"
+                UsernameTextBox.Text = stuser
+                Foto = CType(report("upicture"), Byte())
+
+                For Each B As Byte In Foto
+                    mstrm.WriteByte(B)
+                Next
+
+
+                uPictureBox.BackgroundImage = Image.FromStream(mstrm)
+
+
+                signoutpic.BackgroundImage = Image.FromStream(mstrm)
+
+                BSTART.MinimizeBox = True
+                BSTART.Visible = False
+
+                Exit While
+
+
+            End While
+            cmdread.Dispose()
+            mysysd.Close()
+            report.Dispose()
+            mysysd.Dispose()
+
+            If available = False Then
+
+                stusername = InputBox("Sorry!.." & vbCrLf & "Unrecognised user," & vbCrLf & "Please try again or ask the administrator to add you in " & vbCrLf & vbCrLf & " User Name", "Valderen Accounting  Edition")
+                Call Login_Load(Nothing, Nothing)
+
+            End If
+
+        Else
+
+            Me.Close()
+
+        End If
+
+        Dim txnid As New MySqlConnection(ConnStr)
+        Dim txncmd As New MySqlCommand
+
+        txncmd.Connection = txnid
+
+        txncmd.CommandText = "SELECT * FROM invoicecount"
+
+
+        If txnid.State = ConnectionState.Closed Then
+            txnid.Open()
+        End If
+
+        Dim dr As MySqlDataReader = txncmd.ExecuteReader
+        While dr.Read
+            Termid.Text = dr("termid").ToString
+
+
+            Exit While
+        End While
+
+        txncmd.Dispose()
+        txnid.Close()
+
+        dr.Dispose()
+        txnid.Dispose()
+
+        BSTART.MinimizeBox = True
+        BSTART.Visible = False
+        Me.BackColor = Color.DarkGreen
+        PasswordTextBox.Visible = True
+        PasswordTextBox.Visible = True
+        OK.Visible = True
+
+    End Sub
+
+
+    Private Sub DailyReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DailyReportToolStripMenuItem.Click
+
+        stockvaluerv.Visible = False
+        Dim mytype As String = userst.Text
+
+        If mytype = "Teller" Then
+
+            Exit Sub
+
+        End If
+        accountViewer1.Visible = False
+
+        Lreport.Visible = True ' caption for transaction date
+        sdate.Visible = True   '' start date for transaction report 
+        Lto.Visible = True
+        edate.Visible = True
+        acct.Visible = False
+        '  account filter
+        cteller.Visible = False
+        'user or teller filter
+        ctermid.Visible = True
+        'branch filter
+        Lteller.Visible = False
+        Ltermid.Visible = True
+
+
+        rtype.Text = "btr"
+
+        ctermid.Text = Termid.Text
+
+        Lreport.Text = "Branch transaction report from"
+
+        Call termiddailcode()
+
+        tbViewer1.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        ReportViewer3.Visible = False
+
+    End Sub
+
+    Private Sub AddNewAccountToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddNewAccountToolStripMenuItem.Click
+
+
+        cstructure.Hide()
+        cstructure.Show()
+
+
+    End Sub
+
+
+    Private Sub DATABASEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+
+
+
+    End Sub
+
+
+    Private Sub ActivationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActivationToolStripMenuItem.Click
+
+        bforexactive.Hide()
+        bforexactive.Show()
+
+    End Sub
+
+    Private Sub UserSettingsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UserSettingsToolStripMenuItem.Click
+        USERPG.Hide()
+        USERPG.Show()
+
+    End Sub
+
+End Class

@@ -1,0 +1,600 @@
+Imports MySql.Data.MySqlClient
+Imports Microsoft.Reporting.WinForms
+Imports System.Globalization
+
+Partial Public Class Login
+    Inherits System.Windows.Forms.Form
+
+#Region " Dailly report"
+    ''' <summary>
+    ''' Builds the general transaction report. It works through currency slots 9 down to 1 and, for
+    ''' each slot found in mcurrency, sets report parameters opN, clN and varN. It also appends that
+    ''' slot's movements to Pcurrtrans.purch, then shows only the Reportdaily viewer.
+    ''' </summary>
+    Private Sub dailcode()
+
+        Dim pcash1 As List(Of ReportParameter)
+        Dim neword As List(Of ReportParameter)
+        Dim pcash As List(Of ReportParameter)
+        Dim pcashrate As List(Of ReportParameter)
+        Dim pcashvar As String
+        Dim purchtotal As String
+
+        Dim wordvar As String
+        Dim pcashamttdy As String
+        Dim opcash As Boolean = False
+        Dim currhome As Boolean = False
+        Dim itemcode As Decimal = 9
+        Dim possymc As String = "non"
+
+        sletterhd()
+        Dim pcashvar2 As Decimal = 0
+        Dim fdate As Date
+        ' ParseExact requires the picker text in dd/MM/yyyy and throws FormatException otherwise.
+        ' The yyyy-MM-dd string below is what the SQL date comparisons receive.
+        fdate = fdate.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+
+        Dim sdate1 As String = fdate.ToString("yyyy-MM-dd")
+        Dim tdate As Date
+        tdate = tdate.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+
+        Dim edate1 As String = tdate.ToString("yyyy-MM-dd")
+        ' Clears rows from any earlier run, because every query below only appends.
+        Pcurrtrans.purch.Clear()
+
+        ' Each query gets its own connection, which is opened and disposed around that one reader
+        ' or scalar call.
+        Dim constr As New MySqlConnection(mysql.ConnStr)
+        Dim s1 As New MySqlCommand()
+        s1.Connection = constr
+
+        ' DVAR ends up as the VAR of the last home-currency row read. Each row added below uses it
+        ' as the column name for the home-currency amount.
+        s1.CommandText = "SELECT * FROM mcurrency WHERE home =1 "
+        If (constr.State = ConnectionState.Closed) Then
+            constr.Open()
+        End If
+        dr = s1.ExecuteReader()
+
+        While dr.Read()
+            DVAR = dr("VAR").ToString()
+
+        End While
+        constr.Close()
+        dr.Dispose()
+        s1.Dispose()
+        constr.Dispose()
+
+        Dim purchvar As String
+        Dim purchvarrate As String
+        Dim ParamList1 = New List(Of ReportParameter)()
+        pcash = New List(Of ReportParameter)()
+        pcashrate = New List(Of ReportParameter)
+        pcash1 = New List(Of ReportParameter)
+        neword = New List(Of ReportParameter)()
+
+        wordvar = "General  transaction report from  " & sdate.Text & " to " & edate.Text
+        neword.Add(New ReportParameter("repname", wordvar))
+        Reportdaily.LocalReport.SetParameters(neword)
+
+        ' Slot N maps to mcurrency.var = "varN" and to report parameters varN, opN and clN. The
+        ' report definition must declare all of them for slots 1 to 9.
+        While (itemcode) >= (1)
+
+            purchvar = "var" & itemcode
+            purchvarrate = "op" & itemcode
+            purchtotal = "cl" & itemcode
+            pcashvar = "purch" & itemcode
+            Dim spcurr As MySqlCommand
+            Dim constrpcurr As New MySqlConnection(mysql.ConnStr)
+            spcurr = New MySqlCommand()
+            spcurr.Connection = constrpcurr
+            spcurr.CommandText = "SELECT * FROM mcurrency WHERE var = @var "
+            spcurr.Parameters.AddWithValue("@var", purchvar)
+            If (constrpcurr.State = ConnectionState.Closed) Then
+                constrpcurr.Open()
+            End If
+            Dim dr4 As MySqlDataReader = spcurr.ExecuteReader()
+            While dr4.Read()
+                possymc = dr4("currency_symbol").ToString()
+                ' This relies on VB's implicit string-to-Boolean conversion. "True", "False" and
+                ' numeric text convert, and any other text throws InvalidCastException.
+                currhome = dr4("home").ToString()
+                opcash = True
+            End While
+            constrpcurr.Close()
+            dr4.Dispose()
+            spcurr.Dispose()
+            constrpcurr.Dispose()
+            ' opcash is set only when a slot's mcurrency row was read above. Only then are
+            ' balances and rows produced for that slot.
+            If (opcash = True) Then
+
+                ' The home currency's balance comes from the local till account's CREDITED and
+                ' DEBITED columns. Other currencies use the Foreign currency account's CREDITEDS
+                ' and DEBITEDS, filtered by symbol.
+                If (currhome = True) Then
+                    Dim ocredit1 As Decimal
+                    Dim ocredit As Decimal
+                    Dim constr2p As New MySqlConnection(mysql.ConnStr)
+                    Dim s2 As New MySqlCommand()
+                    s2.Connection = constr2p
+                    constr2p.Open()
+                    ' The opening balance counts only rows dated strictly before the start date.
+                    ' The closing query uses <= the end date, so rows inside the range fall
+                    ' between the two.
+                    s2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till'  and transaction_date < @sdate"
+                    s2.Parameters.AddWithValue("@sdate", sdate1)
+                    ' ExecuteScalar runs twice, once to test for NULL and once to read the value.
+                    ' SUM over no matching rows gives NULL, which becomes 0 here.
+                    If (Convert.IsDBNull(s2.ExecuteScalar())) Then
+                        ocredit = 0
+                    Else
+                        ocredit = s2.ExecuteScalar()
+
+                    End If
+
+                    ' Changing CommandText keeps the @sdate parameter already added to s2, so the
+                    ' debit sum uses the same cut-off date.
+                    s2.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till' and transaction_date < @sdate"
+                    If (Convert.IsDBNull(s2.ExecuteScalar())) Then
+                        ocredit1 = 0
+                    Else
+                        ocredit1 = s2.ExecuteScalar()
+
+                    End If
+
+                    s2.Dispose()
+
+                    constrpcurr.Dispose()
+                    ' The balance is debits minus credits. For example, debits 1500.005 and
+                    ' credits 400 give 1100.005. Math.Round uses banker's rounding, so this
+                    ' becomes 1100.00, while 1100.015 would become 1100.02.
+                    pcashvar2 = ocredit1 - ocredit
+                    pcashvar2 = Math.Round(pcashvar2, 2)
+                    ' Format follows the current culture's decimal separator. The report receives
+                    ' the balance as text, not as a number.
+                    pcashamttdy = Format(pcashvar2, "0.00")
+
+                    ' pcash keeps growing across slots. Each SetParameters call resends every op
+                    ' value collected so far, and later calls overwrite values with the same name.
+                    pcash.Add(New ReportParameter("" & purchvarrate & "", pcashamttdy))
+
+                    Reportdaily.LocalReport.SetParameters(pcash)
+
+                    Dim constr2pc1 As New MySqlConnection(mysql.ConnStr)
+                    Dim s2c1 As New MySqlCommand()
+                    s2c1.Connection = constr2pc1
+                    If (constr2pc1.State = ConnectionState.Closed) Then
+                        constr2pc1.Open()
+                    End If
+
+                    s2c1.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till'   and  transaction_date <= @edate"
+                    s2c1.Parameters.AddWithValue("@edate", edate1)
+                    If (Convert.IsDBNull(s2c1.ExecuteScalar())) Then
+                        ocredit = 0
+                    Else
+                        ocredit = s2c1.ExecuteScalar()
+
+                    End If
+
+                    s2c1.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till'   and  transaction_date <= @edate"
+                    If (Convert.IsDBNull(s2c1.ExecuteScalar())) Then
+                        ocredit1 = 0
+                    Else
+                        ocredit1 = s2c1.ExecuteScalar()
+
+                    End If
+
+                    s2c1.Dispose()
+
+                    constr2pc1.Dispose()
+                    pcashvar2 = ocredit1 - ocredit
+                    pcashvar2 = Math.Round(pcashvar2, 2)
+
+                    pcashamttdy = Format(pcashvar2, "0.00")
+
+                    pcashrate.Add(New ReportParameter("" & purchtotal & "", pcashamttdy))
+
+                    Reportdaily.LocalReport.SetParameters(pcashrate)
+
+
+                    Dim contracomp As New MySqlConnection(mysql.ConnStr)
+                    Dim scomp As New MySqlCommand()
+                    scomp.Connection = contracomp
+                    ' Non-cash deposit rows are filtered only by type and date, not by account or
+                    ' symbol. They are added only in the home-currency branch, so they appear once
+                    ' per run.
+                    scomp.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='chqdp'    and  transaction_date >= @sdate and  transaction_date <= @edate "
+                    scomp.Parameters.AddWithValue("@sdate", sdate1)
+                    scomp.Parameters.AddWithValue("@edate", edate1)
+                    contracomp.Open()
+                    Dim dr111 As MySqlDataReader = scomp.ExecuteReader()
+                    While dr111.Read()
+
+                        ' The home-currency column is set to 0 and the amount goes in this slot's
+                        ' column, so the row adds nothing to the home total.
+                        dsNewRow = Pcurrtrans.purch.NewRow()
+                        dsNewRow("TDATE") = dr111("transaction_date").ToString()
+                        dsNewRow("Trans") = "Add Non cash issued"
+                        dsNewRow("INVOICENO") = dr111("INVOICE_NO").ToString()
+                        dsNewRow("custname") = dr111("pr").ToString()
+                        dsNewRow("" & DVAR & "") = 0
+                        ' Val returns 0 for a NULL amount, since the reader's ToString gives no
+                        ' digits. The row is still listed.
+                        dsNewRow("" & purchvar & "") = Val(dr111("credited").ToString())
+                        Pcurrtrans.purch.Rows.Add(dsNewRow)
+                    End While
+
+                    contracomp.Close()
+
+                    dr111.Dispose()
+                    scomp.Dispose()
+                    contracomp.Dispose()
+                    Dim contracomp1 As New MySqlConnection(mysql.ConnStr)
+                    Dim scomp1 As New MySqlCommand()
+                    scomp1.Connection = contracomp1
+                    scomp1.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='chqw'    and  transaction_date >= @sdate and  transaction_date <= @edate "
+                    scomp1.Parameters.AddWithValue("@sdate", sdate1)
+                    scomp1.Parameters.AddWithValue("@edate", edate1)
+                    contracomp1.Open()
+                    Dim dr1111 As MySqlDataReader = scomp1.ExecuteReader()
+                    While dr1111.Read()
+
+                        dsNewRow = Pcurrtrans.purch.NewRow()
+                        dsNewRow("TDATE") = dr1111("transaction_date").ToString()
+                        dsNewRow("Trans") = "Less Non cash received"
+                        dsNewRow("INVOICENO") = dr1111("INVOICE_NO").ToString()
+                        dsNewRow("custname") = dr1111("pr").ToString()
+                        dsNewRow("" & DVAR & "") = 0
+                        dsNewRow("" & purchvar & "") = Val(dr1111("debited").ToString())
+                        Pcurrtrans.purch.Rows.Add(dsNewRow)
+                    End While
+
+                    contracomp1.Close()
+
+                    dr1111.Dispose()
+                    scomp1.Dispose()
+                    contracomp1.Dispose()
+                Else
+
+                    Dim ccredit1 As Decimal
+                    Dim ccredit As Decimal
+                    Dim constr2pc As New MySqlConnection(mysql.ConnStr)
+                    Dim s2c As New MySqlCommand()
+                    s2c.Connection = constr2pc
+                    If (constr2pc.State = ConnectionState.Closed) Then
+                        constr2pc.Open()
+                    End If
+                    ' descr holds the currency symbol for foreign currency rows, which is why
+                    ' possymc is passed as @sym.
+                    s2c.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date < @sdate"
+                    s2c.Parameters.AddWithValue("@sym", possymc)
+                    s2c.Parameters.AddWithValue("@sdate", sdate1)
+                    If (Convert.IsDBNull(s2c.ExecuteScalar())) Then
+                        ccredit = 0
+                    Else
+                        ccredit = s2c.ExecuteScalar()
+
+                    End If
+
+                    s2c.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date < @sdate"
+                    If (Convert.IsDBNull(s2c.ExecuteScalar())) Then
+                        ccredit1 = 0
+                    Else
+                        ccredit1 = s2c.ExecuteScalar()
+
+                    End If
+
+                    s2c.Dispose()
+
+                    constr2pc.Dispose()
+
+                    ' Same debit-minus-credit rule as the home branch, but in the foreign
+                    ' currency's own units.
+                    pcashvar2 = ccredit1 - ccredit
+                    pcashvar2 = Math.Round(pcashvar2, 2)
+                    pcashamttdy = Format(pcashvar2, "0.00")
+
+                    pcash.Add(New ReportParameter("" & purchvarrate & "", pcashamttdy))
+
+                    Reportdaily.LocalReport.SetParameters(pcash)
+
+                    Dim constr2pc2 As New MySqlConnection(mysql.ConnStr)
+                    Dim s2c2 As New MySqlCommand()
+                    s2c2.Connection = constr2pc2
+                    If (constr2pc2.State = ConnectionState.Closed) Then
+                        constr2pc2.Open()
+                    End If
+                    s2c2.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date <= @edate"
+                    s2c2.Parameters.AddWithValue("@sym", possymc)
+                    s2c2.Parameters.AddWithValue("@edate", edate1)
+                    If (Convert.IsDBNull(s2c2.ExecuteScalar())) Then
+                        ccredit = 0
+                    Else
+                        ccredit = s2c2.ExecuteScalar()
+
+                    End If
+
+                    s2c2.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date <= @edate"
+                    If (Convert.IsDBNull(s2c2.ExecuteScalar())) Then
+                        ccredit1 = 0
+                    Else
+                        ccredit1 = s2c2.ExecuteScalar()
+
+                    End If
+
+                    s2c2.Dispose()
+
+                    constr2pc2.Dispose()
+                    pcashvar2 = ccredit1 - ccredit
+                    pcashvar2 = Math.Round(pcashvar2, 2)
+
+                    pcashamttdy = Format(pcashvar2, "0.00")
+
+                    pcashrate.Add(New ReportParameter("" & purchtotal & "", pcashamttdy))
+
+                    Reportdaily.LocalReport.SetParameters(pcashrate)
+
+                End If
+                ' varN carries the currency symbol for this slot.
+                ParamList1.Add(New ReportParameter("" & purchvar & "", possymc))
+                Reportdaily.LocalReport.SetParameters(ParamList1)
+
+                Dim contr3 As New MySqlConnection(mysql.ConnStr)
+                Dim sopt3 As New MySqlCommand()
+                sopt3.Connection = contr3
+                ' AND binds tighter than OR in MySQL, so each OR branch repeats every filter. A
+                ' new condition must be added to both branches, or the other branch ignores it.
+                sopt3.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Withdraw' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer in' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
+                sopt3.Parameters.AddWithValue("@sym", possymc)
+                sopt3.Parameters.AddWithValue("@sdate", sdate1)
+                sopt3.Parameters.AddWithValue("@edate", edate1)
+                If (contr3.State = ConnectionState.Closed) Then
+                    contr3.Open()
+                End If
+                Dim dr22 As MySqlDataReader = sopt3.ExecuteReader()
+                While dr22.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = dr22("transaction_date").ToString()
+                    ' Withdrawals and transfers in are shown with an "Add" prefix and their
+                    ' Debiteds amount. Deposits, transfers out and pay outs below are shown with a
+                    ' "Less" prefix and their crediteds amount.
+                    dsNewRow("Trans") = "Add " & dr22("type").ToString()
+                    dsNewRow("INVOICENO") = dr22("INVOICE_NO").ToString()
+                    dsNewRow("" & DVAR & "") = 0
+                    dsNewRow("" & purchvar & "") = Val(dr22("Debiteds").ToString())
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contr3.Close()
+                sopt3.Dispose()
+                dr22.Dispose()
+                contr3.Dispose()
+
+                Dim contr33 As New MySqlConnection(mysql.ConnStr)
+                Dim sopt33 As New MySqlCommand()
+                sopt33.Connection = contr33
+                ' Same OR layout as the foreign query, with each branch fully filtered. This picks
+                ' up withdrawals and transfers in that were booked against the local till under
+                ' this currency's symbol.
+                sopt33.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Withdraw' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer in' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
+                sopt33.Parameters.AddWithValue("@sym", possymc)
+                sopt33.Parameters.AddWithValue("@sdate", sdate1)
+                sopt33.Parameters.AddWithValue("@edate", edate1)
+                If (contr33.State = ConnectionState.Closed) Then
+                    contr33.Open()
+                End If
+                Dim dr223 As MySqlDataReader = sopt33.ExecuteReader()
+                While dr223.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = dr223("transaction_date").ToString()
+                    dsNewRow("Trans") = "Add " & dr223("type").ToString()
+                    dsNewRow("INVOICENO") = dr223("INVOICE_NO").ToString()
+                    dsNewRow("" & DVAR & "") = 0
+                    dsNewRow("" & purchvar & "") = Val(dr223("Debiteds").ToString())
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contr33.Close()
+                dr223.Dispose()
+                sopt33.Dispose()
+                contr33.Dispose()
+
+                Dim contr33d As New MySqlConnection(mysql.ConnStr)
+                Dim sopt33d As New MySqlCommand()
+                sopt33d.Connection = contr33d
+                sopt33d.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Deposit' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer out' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
+                sopt33d.Parameters.AddWithValue("@sym", possymc)
+                sopt33d.Parameters.AddWithValue("@sdate", sdate1)
+                sopt33d.Parameters.AddWithValue("@edate", edate1)
+                If (contr33d.State = ConnectionState.Closed) Then
+                    contr33d.Open()
+                End If
+                Dim dr223d As MySqlDataReader = sopt33d.ExecuteReader()
+                While dr223d.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = dr223d("transaction_date").ToString()
+                    dsNewRow("Trans") = "Less " & dr223d("type").ToString()
+                    dsNewRow("INVOICENO") = dr223d("INVOICE_NO").ToString()
+                    dsNewRow("" & DVAR & "") = 0
+                    dsNewRow("" & purchvar & "") = Val(dr223d("crediteds").ToString())
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contr33d.Close()
+                sopt33d.Dispose()
+                dr223d.Dispose()
+                contr33d.Dispose()
+                Dim contr33dh As New MySqlConnection(mysql.ConnStr)
+                Dim sopt33dh As New MySqlCommand()
+                sopt33dh.Connection = contr33dh
+                ' Three fully filtered OR branches. Pay out is taken only from the local till,
+                ' never from the foreign currency account.
+                sopt33dh.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Deposit' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer out' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Pay out' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
+                sopt33dh.Parameters.AddWithValue("@sym", possymc)
+                sopt33dh.Parameters.AddWithValue("@sdate", sdate1)
+                sopt33dh.Parameters.AddWithValue("@edate", edate1)
+                If (contr33dh.State = ConnectionState.Closed) Then
+                    contr33dh.Open()
+                End If
+                Dim dr223dh As MySqlDataReader = sopt33dh.ExecuteReader()
+                While dr223dh.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = dr223dh("transaction_date").ToString()
+                    dsNewRow("Trans") = "Less " & dr223dh("type").ToString()
+                    dsNewRow("INVOICENO") = dr223dh("INVOICE_NO").ToString()
+                    dsNewRow("" & DVAR & "") = 0
+                    dsNewRow("" & purchvar & "") = Val(dr223dh("crediteds").ToString())
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contr33dh.Close()
+                sopt33dh.Dispose()
+                dr223dh.Dispose()
+                contr33dh.Dispose()
+                Dim contra1 As New MySqlConnection(mysql.ConnStr)
+                Dim spurch As New MySqlCommand()
+                spurch.Connection = contra1
+                ' date(Tdate) drops the time part, so purchases at any time on the end date fall
+                ' inside the range. Rows with TRANSACTION_TYPE 'transfer' are left out.
+                spurch.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE  STATUS ='ACTIVE' and TRANSACTION_TYPE <>'transfer' AND Tcurrency = @sym and date(Tdate) >= @sdate and date(Tdate) <= @edate"
+                spurch.Parameters.AddWithValue("@sym", possymc)
+                spurch.Parameters.AddWithValue("@sdate", sdate1)
+                spurch.Parameters.AddWithValue("@edate", edate1)
+                If (contra1.State = ConnectionState.Closed) Then
+                    contra1.Open()
+                End If
+                Dim dr112 As MySqlDataReader = spurch.ExecuteReader()
+                While dr112.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = dr112("TDATE").ToString()
+                    dsNewRow("Trans") = "Add Purchases"
+                    dsNewRow("INVOICENO") = dr112("INVOICE_NO").ToString()
+                    dsNewRow("custname") = dr112("custname").ToString()
+                    ' TOTAL goes in the home-currency column and amount goes in this slot's
+                    ' currency column.
+                    dsNewRow("" & DVAR & "") = dr112("TOTAL").ToString()
+                    dsNewRow("" & purchvar & "") = dr112("amount").ToString()
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contra1.Close()
+                spurch.Dispose()
+                dr112.Dispose()
+                contra1.Dispose()
+
+                Dim contra12 As New MySqlConnection(mysql.ConnStr)
+                Dim spurch2 As New MySqlCommand()
+                spurch2.Connection = contra12
+                ' Reversed purchases are matched only by STATUS, symbol and date, with no
+                ' TRANSACTION_TYPE filter.
+                spurch2.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE  STATUS ='Reversed' AND Tcurrency = @sym and Tdate >= @sdate and Tdate <= @edate"
+                spurch2.Parameters.AddWithValue("@sym", possymc)
+                spurch2.Parameters.AddWithValue("@sdate", sdate1)
+                spurch2.Parameters.AddWithValue("@edate", edate1)
+                If (contra12.State = ConnectionState.Closed) Then
+                    contra12.Open()
+                End If
+                Dim dr1122 As MySqlDataReader = spurch2.ExecuteReader()
+                While dr1122.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = dr1122("TDATE").ToString()
+                    dsNewRow("Trans") = "Reversed Purchases"
+                    dsNewRow("INVOICENO") = dr1122("INVOICE_NO").ToString()
+                    dsNewRow("custname") = dr1122("custname").ToString()
+                    dsNewRow("" & DVAR & "") = dr1122("TOTAL").ToString()
+                    dsNewRow("" & purchvar & "") = dr1122("amount").ToString()
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contra12.Close()
+                spurch2.Dispose()
+                dr1122.Dispose()
+                contra12.Dispose()
+                Dim contra0 As New MySqlConnection(mysql.ConnStr)
+                Dim ssusal As New MySqlCommand()
+                ssusal.Connection = contra0
+                ' Active sales fill the same two columns as purchases, with TOTAL in the
+                ' home-currency column and amount in this slot's column.
+                ssusal.CommandText = "SELECT * FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'ACTIVE' AND Tcurrency = @sym and Tdate >= @sdate AND Tdate <= @edate"
+                ssusal.Parameters.AddWithValue("@sym", possymc)
+                ssusal.Parameters.AddWithValue("@sdate", sdate1)
+                ssusal.Parameters.AddWithValue("@edate", edate1)
+                If (contra0.State = ConnectionState.Closed) Then
+                    contra0.Open()
+                End If
+                Dim drd As MySqlDataReader = ssusal.ExecuteReader()
+                While drd.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = drd("TDATE").ToString()
+                    dsNewRow("Trans") = "Less sales"
+                    dsNewRow("INVOICENO") = drd("INVOICE_NO").ToString()
+                    dsNewRow("custname") = drd("custname").ToString()
+                    dsNewRow("" & DVAR & "") = drd("TOTAL").ToString()
+                    dsNewRow("" & purchvar & "") = drd("amount").ToString()
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contra0.Close()
+                ssusal.Dispose()
+                drd.Dispose()
+                contra0.Dispose()
+                Dim contra02 As New MySqlConnection(mysql.ConnStr)
+                Dim ssusal2 As New MySqlCommand()
+                ssusal2.Connection = contra02
+                ssusal2.CommandText = "SELECT * FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'Reversed' AND Tcurrency = @sym and Tdate >= @sdate AND Tdate <= @edate"
+                ssusal2.Parameters.AddWithValue("@sym", possymc)
+                ssusal2.Parameters.AddWithValue("@sdate", sdate1)
+                ssusal2.Parameters.AddWithValue("@edate", edate1)
+                If (contra02.State = ConnectionState.Closed) Then
+                    contra02.Open()
+                End If
+                Dim drd2 As MySqlDataReader = ssusal2.ExecuteReader()
+                While drd2.Read()
+
+                    dsNewRow = Pcurrtrans.purch.NewRow()
+                    dsNewRow("TDATE") = drd2("TDATE").ToString()
+                    dsNewRow("Trans") = "Reversed sales"
+                    dsNewRow("INVOICENO") = drd2("INVOICE_NO").ToString()
+                    dsNewRow("custname") = drd2("custname").ToString()
+                    dsNewRow("" & DVAR & "") = drd2("TOTAL").ToString()
+                    dsNewRow("" & purchvar & "") = drd2("amount").ToString()
+                    Pcurrtrans.purch.Rows.Add(dsNewRow)
+                End While
+
+                contra02.Close()
+                ssusal2.Dispose()
+                drd2.Dispose()
+                contra02.Dispose()
+
+
+            End If
+
+            ' Counting down means slot 9 is handled first, so its rows are appended before those
+            ' of lower slots.
+            itemcode -= 1
+        End While
+        ' Only Reportdaily stays visible, and RefreshReport renders it with the parameters and
+        ' rows set above.
+        accountViewer1.Visible = False
+        tbViewer1.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        smdailyrviewer.Visible = False
+        pslistReportViewer.Visible = False
+        Reportdaily.Visible = True
+        Reportdaily.RefreshReport()
+
+    End Sub
+#End Region
+
+
+End Class

@@ -1,0 +1,628 @@
+Imports MySql.Data.MySqlClient
+Imports Microsoft.Reporting.WinForms
+Partial Public Class Login
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Builds the balance sheet from balance sheet accounts up to the end date. It then adds a net
+    ''' income or loss row for the period and a retained earnings row for earlier periods.
+    ''' </summary>
+    Private Sub BSHEET()
+        sletterhd()
+        ' The shared transaction table is cleared first, so rows from an earlier report never mix
+        ' into this one.
+        Me.tbdst.ACCT_TRANSACTIONS.Clear()
+
+        Dim da As MySqlDataAdapter
+        Dim myconnection As MySqlConnection
+        Dim cmd As MySqlCommand
+
+        Dim dat As String
+        ' The picker text must be in dd/MM/yyyy form, or ParseExact throws. It is rewritten as
+        ' yyyy-MM-dd for the date comparisons in MySQL.
+        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+
+        Dim datt As DateTime
+
+        dat = dtt.ToString("yyyy-MM-dd")
+
+        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+
+        Dim date9 As String
+        date9 = datt.ToString("yyyy-MM-dd")
+
+        myconnection = New MySqlConnection(ConnStr)
+        cmd = New MySqlCommand
+        cmd.Connection = myconnection
+
+        sql = "SELECT name,cat,subcat FROM accts WHERE  cat = 'Asset' or cat = 'Liability' or cat = 'Owners equity'"
+
+        Me.ACCTDST.accts.Clear()
+        da = New MySqlDataAdapter(sql, myconnection)
+        da.Fill(Me.ACCTDST.accts)
+        da.Dispose()
+        myconnection.Close()
+        myconnection.Dispose()
+        Dim dr As DataRow
+        Dim exitcode, credital As String
+        Dim exitcodes, credital21 As String
+        Dim dr2 As DataRow
+
+        Dim debit21, credita21, totcredit21, debita21 As Decimal
+
+
+        For Each dr In Me.ACCTDST.accts
+            exitcode = dr("name").ToString
+            credital = dr("cat").ToString
+            credital21 = dr("subcat").ToString
+            ' "Liability" is cut to "Liabilitie" so that adding "s" below gives "Liabilities". The
+            ' other categories become "Assets" and "Owners equitys".
+            If credital = "Liability" Then credital = "Liabilitie"
+            Dim myconnection14 = New MySqlConnection(ConnStr)
+            Dim cmd14 As New MySqlCommand
+            cmd14.Connection = myconnection14
+            myconnection14.Open()
+
+
+
+            ' The balance sheet is cumulative, so this query has no start date. It takes every
+            ' transaction up to the end date.
+            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name  and  transaction_date <= @edate ", myconnection14)
+            da.SelectCommand.Parameters.AddWithValue("@name", exitcode)
+            da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+            da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
+
+            ' The table already holds rows of earlier accounts, so only rows of the current
+            ' account name are tagged.
+            For Each dr2 In tbdst.ACCT_TRANSACTIONS
+                If dr2("ACCOUNT_NAME") = exitcode Then
+
+                    ' Termid gets the plural category and user gets the subcategory plus "s". A
+                    ' subcategory of "Current Liabilities" therefore becomes "Current
+                    ' Liabilitiess", the same value the net income rows use below.
+                    dr2("Termid") = credital & "s"
+                    dr2("user") = credital21 & "s"
+
+                End If
+            Next
+
+            da.Dispose()
+            myconnection14.Close()
+            cmd14.Dispose()
+            myconnection14.Dispose()
+
+
+        Next
+
+        'add income and expencess
+        myconnection = New MySqlConnection(ConnStr)
+        cmd = New MySqlCommand
+        cmd.Connection = myconnection
+        sql = "SELECT name FROM accts WHERE  cat = 'Income' or cat = 'Expenses' "
+        Me.ACCTDST.accts.Clear()
+        da = New MySqlDataAdapter(sql, myconnection)
+        da.Fill(Me.ACCTDST.accts)
+        da.Dispose()
+        myconnection.Close()
+        myconnection.Dispose()
+
+        Dim dds As DataRow
+        Dim credit2, debit2, totcredit, totdebita As Decimal
+
+
+        For Each dds In Me.ACCTDST.accts
+            credital21 = dds("name").ToString
+            credital = dds("cat").ToString
+
+            exitcodes = dds("subcat").ToString
+
+            Dim myconnection22 = New MySqlConnection(ConnStr)
+            Dim cmd22 As New MySqlCommand
+            cmd22.Connection = myconnection22
+            myconnection22.Open()
+
+            cmd22.Parameters.AddWithValue("@name", credital21)
+            cmd22.Parameters.AddWithValue("@sdate", dat)
+            cmd22.Parameters.AddWithValue("@edate", date9)
+            cmd22.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate  and  transaction_date <= @edate "
+            ' SUM returns NULL when no rows match, so NULL is read as 0. ExecuteScalar runs the
+            ' query a second time to fetch a non-null value.
+            If Convert.IsDBNull(cmd22.ExecuteScalar()) Then
+                totcredit = 0
+            Else
+                totcredit = cmd22.ExecuteScalar()
+            End If
+            myconnection22.Close()
+            cmd22.Dispose()
+            myconnection22.Dispose()
+
+            Dim myconnectionAA2 = New MySqlConnection(ConnStr)
+            Dim cmdAA2 As New MySqlCommand
+            cmdAA2.Connection = myconnectionAA2
+            myconnectionAA2.Open()
+            cmdAA2.Parameters.AddWithValue("@name", credital21)
+            cmdAA2.Parameters.AddWithValue("@sdate", dat)
+            cmdAA2.Parameters.AddWithValue("@edate", date9)
+            ' Credits before the start date. Together with the earlier debits they feed retained
+            ' earnings, while the period sums feed net income.
+            cmdAA2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate "
+
+            If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
+                credit2 = 0
+            Else
+                credit2 = cmdAA2.ExecuteScalar()
+            End If
+
+            cmdAA2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate"
+
+            If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
+                debit2 = 0
+            Else
+                debit2 = cmdAA2.ExecuteScalar()
+            End If
+
+            cmdAA2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate "
+
+            If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
+                totdebita = 0
+            Else
+                totdebita = cmdAA2.ExecuteScalar()
+            End If
+
+
+            myconnectionAA2.Close()
+            cmdAA2.Dispose()
+            myconnectionAA2.Dispose()
+
+            credita21 = credita21 + credit2
+            debit21 = debit21 + debit2
+            totcredit21 = totcredit21 + totcredit
+            debita21 = debita21 + totdebita
+
+            For Each dr2 In tbdst.ACCT_TRANSACTIONS
+                If dr2("ACCOUNT_NAME") = credital21 Then
+                    dr2("Termid") = credital & "s"
+                    dr2("user") = exitcodes & "s"
+
+
+                End If
+                ' Rows of the till account get opcur as their description. This runs once per
+                ' income or expense account and sets the same value each time.
+                If dr2("ACCOUNT_NAME") = "Local currency @ till" Then
+                    dr2("DESCR") = opcur
+
+
+                End If
+            Next
+        Next
+
+
+        Dim tots, tot2 As Decimal
+
+        ' Period credits minus period debits, summed over all income and expense accounts. Credits
+        ' 5000 and debits 3200 give a net income of 1800, credited. Debits of 6000 instead give
+        ' -1000, shown as a net loss of 1000, debited.
+        tots = totcredit21 - debita21
+        ' The same difference taken over everything before the start date goes to retained
+        ' earnings. Credits 8000 and debits 8500 give -500, shown as 500 debited.
+        tot2 = credita21 - debit21
+
+        dsNewRow = tbdst.ACCT_TRANSACTIONS.NewRow()
+        Dim nam As String
+        Dim nam2 As String
+        If tots < 0 Then
+            nam = "Net Loss"
+
+            ' The sign is flipped so the amount sits as a positive value in the debited column.
+            tots = tots * -1
+
+            dsNewRow.Item("debited") = tots
+            dsNewRow.Item("credited") = 0
+
+        Else
+            nam = "Net income"
+
+            dsNewRow.Item("credited") = tots
+            dsNewRow.Item("debited") = 0
+        End If
+
+
+        dsNewRow.Item("ACCOUNT_NAME") = nam
+        dsNewRow.Item("invoice_no") = "Net "
+        dsNewRow.Item("descr") = " "
+        dsNewRow.Item("bby") = "Net "
+        dsNewRow.Item("banking") = "Net "
+        dsNewRow.Item("pr") = "Net "
+        dsNewRow.Item("type") = "Net "
+        ' The net income row is placed under Liabilities whether it shows income or a loss.
+        dsNewRow.Item("termid") = "Liabilities"
+        ' These termid and user values match the tagging above, so the net income row and the
+        ' retained earnings row fall in the group of accounts whose subcategory is "Current
+        ' Liabilities".
+        dsNewRow.Item("user") = "Current Liabilitiess"
+
+        tbdst.ACCT_TRANSACTIONS.Rows.Add(dsNewRow)
+
+
+        dsNewRow = tbdst.ACCT_TRANSACTIONS.NewRow()
+        dsNewRow.Item("invoice_no") = "-"
+        dsNewRow.Item("descr") = ""
+        dsNewRow.Item("bby") = "-"
+        dsNewRow.Item("banking") = "-"
+        dsNewRow.Item("pr") = "-"
+        dsNewRow.Item("type") = "-"
+        dsNewRow.Item("termid") = "Liabilities"
+        dsNewRow.Item("user") = "Current Liabilitiess"
+        If tot2 < 0 Then
+            nam2 = "Retained Earnings "
+            tot2 = tot2 * -1
+            dsNewRow.Item("debited") = tot2
+            dsNewRow.Item("credited") = 0
+
+        Else
+            nam2 = "Retained Earnings "
+
+
+            dsNewRow.Item("credited") = tot2
+            dsNewRow.Item("debited") = 0
+        End If
+        dsNewRow.Item("ACCOUNT_NAME") = nam2
+
+
+        tbdst.ACCT_TRANSACTIONS.Rows.Add(dsNewRow)
+        Dim reportparms As New List(Of ReportParameter)()
+        Dim reportparm As New List(Of ReportParameter)()
+        Dim reportparms2 As New List(Of ReportParameter)()
+        Dim reportparmd As New List(Of ReportParameter)()
+
+        Dim reportparmd2 As New List(Of ReportParameter)()
+
+        Dim repname As String = "Balance sheet ending " + Me.edate.Text
+        reportparmd2.Add(New ReportParameter("repname", repname))
+        ' The report expects a parameter named repname for its title.
+        ReportViewer3.LocalReport.SetParameters(reportparmd2)
+
+        ReportViewer3.RefreshReport()
+        ' Only this viewer stays visible. The others are hidden so one report shows at a time.
+        ReportViewer3.Visible = True
+        tbViewer1.Visible = False
+        Reportdaily.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        pslistReportViewer.Visible = False
+        smdailyrviewer.Visible = False
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Builds the statement of the account named in acct for the chosen period. For balance sheet
+    ''' accounts it first adds a brought-forward balance.
+    ''' </summary>
+    Private Sub acctstate()
+        sletterhd()
+        Dim da As MySqlDataAdapter
+        Dim myconnection As MySqlConnection
+        Dim cmd As MySqlCommand
+        Dim first As String = ""
+
+
+        Me.tbdst.ACCT_TRANSACTIONS.Clear()
+
+        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim datt As DateTime
+        Dim dat As String
+        dat = dtt.ToString("yyyy-MM-dd")
+        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim date9 As String
+        date9 = datt.ToString("yyyy-MM-dd")
+        Dim namex As String
+        namex = acct.Text
+
+        myconnection = New MySqlConnection(ConnStr)
+        cmd = New MySqlCommand
+        cmd.Connection = myconnection
+        cmd.CommandText = "SELECT * FROM accts WHERE  name= @name"
+        cmd.Parameters.AddWithValue("@name", namex)
+
+
+        If myconnection.State = ConnectionState.Closed Then
+            myconnection.Open()
+        End If
+        dr = cmd.ExecuteReader()
+
+        ' If several rows match, the last row's category wins. If none matches, first stays empty
+        ' and no brought-forward row is added.
+        While dr.Read()
+            first = dr("cat").ToString
+        End While
+
+        myconnection.Close()
+        cmd.Dispose()
+        dr.Dispose()
+        myconnection.Dispose()
+
+        Dim total1, total3 As Decimal
+        Dim credit, debit, total2 As Decimal
+        Dim myconnection2 As MySqlConnection
+        Dim cmd2 As MySqlCommand
+
+        ' Only balance sheet categories carry a brought-forward row. Income and expense statements
+        ' show the chosen period alone.
+        If first = "Asset" Or first = "Liability" Or first = "Owners equity" Then
+
+            myconnection2 = New MySqlConnection(ConnStr)
+            cmd2 = New MySqlCommand
+            cmd2.Connection = myconnection2
+            If myconnection2.State = ConnectionState.Closed Then
+                myconnection2.Open()
+            End If
+
+            cmd2.Parameters.AddWithValue("@name", namex)
+            cmd2.Parameters.AddWithValue("@sdate", dat)
+            cmd2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE  intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate  "
+
+            If Convert.IsDBNull(cmd2.ExecuteScalar()) Then
+                credit = 0
+            Else
+                credit = cmd2.ExecuteScalar()
+            End If
+
+            cmd2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE  intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate"
+
+            If Convert.IsDBNull(cmd2.ExecuteScalar()) Then
+                debit = 0
+            Else
+                debit = cmd2.ExecuteScalar()
+            End If
+            myconnection2.Close()
+            cmd2.Dispose()
+            myconnection2.Dispose()
+
+            ' Credits minus debits before the start date. Credits 1000 and debits 700 give 300,
+            ' written to debited. Credits 700 and debits 1000 give -300, written to credited with
+            ' its sign kept.
+            total1 = total1 + credit
+            total2 = total2 + debit
+            total3 = total1 - total2
+
+            ' The brought-forward row is added before the period's rows are filled into the table.
+            dsNewRow = tbdst.ACCT_TRANSACTIONS.NewRow()
+            dsNewRow("ACCOUNT_NAME") = namex
+            dsNewRow("invoice_no") = "-"
+            dsNewRow("descr") = "-"
+            dsNewRow("bby") = "Brought forward"
+            dsNewRow("banking") = "-"
+            dsNewRow("pr") = "-"
+            dsNewRow("type") = "-"
+            dsNewRow("termid") = "-"
+            dsNewRow("user") = "user"
+            If total3 > 0 Then
+                dsNewRow("debited") = total3
+                dsNewRow("credited") = 0
+            Else
+                dsNewRow("credited") = total3
+                dsNewRow("debited") = 0
+            End If
+            tbdst.ACCT_TRANSACTIONS.Rows.Add(dsNewRow)
+
+
+        End If
+
+        myconnection = New MySqlConnection(ConnStr)
+        cmd = New MySqlCommand
+        cmd.Connection = myconnection
+        Dim sqlstr As String
+        ' The period's own rows, with both end dates included.
+        sqlstr = "SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate "
+        da = New MySqlDataAdapter(sqlstr, myconnection)
+        da.SelectCommand.Parameters.AddWithValue("@name", namex)
+        da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
+        da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+        da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
+        myconnection.Close()
+        cmd.Dispose()
+        da.Dispose()
+        myconnection.Dispose()
+
+        Dim reportparms As New List(Of ReportParameter)()
+        Dim rep As String = namex & " account statement for the period " & Me.sdate.Text & " to " & Me.edate.Text
+        reportparms.Add(New ReportParameter("repname", rep))
+        accountViewer1.LocalReport.SetParameters(reportparms)
+
+        accountViewer1.RefreshReport()
+        accountViewer1.Visible = True
+        tbViewer1.Visible = False
+        Reportdaily.Visible = False
+    End Sub
+    ''' <summary>
+    ''' Builds the income statement from income and expense transactions within the period. The user
+    ''' field marks each row's group.
+    ''' </summary>
+    Private Sub incomest()
+        Dim da As MySqlDataAdapter
+        Dim myconnection As MySqlConnection
+        Dim command As MySqlCommand
+
+        Dim dat, date9 As String
+
+        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+
+        Dim datt As DateTime
+        dat = dtt.ToString("yyyy-MM-dd")
+        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        date9 = datt.ToString("yyyy-MM-dd")
+
+        sletterhd()
+        Me.tbdst.ACCT_TRANSACTIONS.Clear()
+
+        myconnection = New MySqlConnection(ConnStr)
+        command = New MySqlCommand
+        command.Connection = myconnection
+        da = New MySqlDataAdapter
+
+        sql = "SELECT name FROM accts WHERE  cat = 'Income'  "
+
+        Me.ACCTDST.accts.Clear()
+        da = New MySqlDataAdapter(sql, myconnection)
+        da.Fill(Me.ACCTDST.accts)
+        da.Dispose()
+        myconnection.Close()
+
+
+        Dim dr As DataRow
+        Dim exitcode As String
+        Dim dr2 As DataRow
+
+
+        For Each dr In Me.ACCTDST.accts
+            exitcode = dr("name").ToString
+            Dim myconnection14 = New MySqlConnection(ConnStr)
+            Dim cmd14 As New MySqlCommand
+            cmd14.Connection = myconnection14
+            myconnection14.Open()
+
+            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnection14)
+            da.SelectCommand.Parameters.AddWithValue("@name", exitcode)
+            da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
+            da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+            da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
+
+            ' visialize in the template
+            For Each dr2 In tbdst.ACCT_TRANSACTIONS
+                dr2("Termid") = " "
+                dr2("user") = "0"
+            Next
+
+        Next
+        command.Dispose()
+        myconnection.Dispose()
+
+
+
+        sql = "SELECT name FROM accts WHERE   cat = 'Expenses' "
+        Me.ACCTDST.accts.Clear()
+
+        da = New MySqlDataAdapter(sql, myconnection)
+
+        da.Fill(Me.ACCTDST.accts)
+        da.Dispose()
+        myconnection.Close()
+        myconnection.Dispose()
+
+        Dim credital21 As String
+        Dim dr22 As DataRow
+        Dim cmdex As MySqlCommand
+        Dim myconnectionex As MySqlConnection
+
+
+        For Each dr22 In Me.ACCTDST.accts
+            credital21 = dr22("name").ToString
+
+            myconnectionex = New MySqlConnection(ConnStr)
+            cmdex = New MySqlCommand
+            cmdex.Connection = myconnectionex
+            myconnectionex.Open()
+
+            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnectionex)
+            da.SelectCommand.Parameters.AddWithValue("@name", credital21)
+            da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
+            da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+            da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
+            da.Dispose()
+
+            For Each dr2 In tbdst.ACCT_TRANSACTIONS
+                If dr2("ACCOUNT_NAME") = credital21 Then
+
+                    dr2("Termid") = " "
+                    dr2("user") = "1"
+                End If
+            Next
+        Next
+        command.Dispose()
+        myconnection.Dispose()
+
+
+        For Each dr2 In tbdst.ACCT_TRANSACTIONS
+            ' Cost of Sales is moved back to group "0" after the expense tagging. This loop has to
+            ' stay after that loop, or its value would be overwritten.
+            If dr2("ACCOUNT_NAME") = "Cost of Sales" Then
+
+                dr2("Termid") = " "
+                dr2("user") = "0"
+
+            End If
+
+        Next
+        Dim reportparms As New List(Of ReportParameter)()
+        Dim repname As String = " Income statement for the period " + Me.sdate.Text + " to " + Me.edate.Text
+        reportparms.Add(New ReportParameter("repname", repname))
+        ReportViewer3.LocalReport.SetParameters(reportparms)
+
+        ReportViewer3.RefreshReport()
+        ReportViewer3.Visible = True
+        tbViewer1.Visible = False
+        Reportdaily.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        pslistReportViewer.Visible = False
+        smdailyrviewer.Visible = False
+    End Sub
+    ''' <summary>
+    ''' Builds the trial balance from all transactions in the period with intert=0.
+    ''' </summary>
+    Private Sub tb()
+        Dim da As MySqlDataAdapter
+        Dim myconnection As MySqlConnection
+        Dim command As MySqlCommand
+
+        Dim dat, date9 As String
+        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+
+        Dim datt As DateTime
+        dat = dtt.ToString("yyyy-MM-dd")
+        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        date9 = datt.ToString("yyyy-MM-dd")
+
+        sletterhd()
+        Me.tbdst.ACCT_TRANSACTIONS.Clear()
+        myconnection = New MySqlConnection(ConnStr)
+        command = New MySqlCommand
+        command.Connection = myconnection
+        myconnection.Open()
+
+
+        ' The date strings come from parsed dates, so they contain only digits and dashes in
+        ' yyyy-MM-dd form.
+        da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and transaction_date>='" & dat & "'  and  transaction_date <= '" & date9 & "'", myconnection)
+        da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
+        myconnection.Close()
+        command.Dispose()
+        da.Dispose()
+        myconnection.Dispose()
+        Dim row As DataRow
+
+        ' The trial balance does not group rows, so the grouping fields are blanked on every row.
+        For Each row In tbdst.ACCT_TRANSACTIONS
+            row("Termid") = " "
+            row("user") = " "
+        Next
+        Dim reportparms As New List(Of ReportParameter)()
+        Dim repname As String = " Trial balance for the period " + Me.sdate.Text + " to " + Me.edate.Text
+        reportparms.Add(New ReportParameter("repname", repname))
+        tbViewer1.LocalReport.SetParameters(reportparms)
+
+        tbViewer1.RefreshReport()
+        accountViewer1.Visible = False
+        tbViewer1.Visible = False
+        ReportViewer1.Visible = False
+        ReportViewer2.Visible = False
+        smdailyrviewer.Visible = False
+        pslistReportViewer.Visible = False
+        Reportdaily.Visible = False
+        ' The viewer is hidden along with the others, then shown last.
+        tbViewer1.Visible = True
+
+    End Sub
+
+End Class

@@ -1,0 +1,85 @@
+Imports MySql.Data.MySqlClient
+Imports System.Data
+Imports System.Drawing.Printing
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class Login
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' The Finally makes sure the base form is disposed even if disposing the component list
+        ' throws.
+        Try
+            ' components stays Nothing when the designer adds no components, and it must be
+            ' skipped when disposing comes from the finalizer.
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents UsernameLabel As System.Windows.Forms.Label
+    Friend WithEvents UsernameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents PasswordTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents OK As System.Windows.Forms.Button
+    Friend WithEvents CommisionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportViewer3 As Microsoft.Reporting.WinForms.ReportViewer
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+
+    Dim ds As New DataSet
+    Dim sql As String
+
+    Dim DVAR As String = "" 'DECLARE AFT RVW
+    ''' <summary>
+    ''' While this reader is open, its connection stays busy until the reader is closed.
+    ''' </summary>
+    Dim dr As MySqlDataReader
+    Dim pformat As Boolean
+    Dim hcav As Boolean 'INCOME STATEMEMT HEADERS
+    Dim dsNewRow As DataRow
+
+    Dim cmd As New MySqlCommand
+    ''' <summary>
+    ''' Kept apart from cmd so a second statement can run without replacing the text or connection
+    ''' of the first.
+    ''' </summary>
+    Dim cmdn2 As New MySqlCommand
+
+    ''' <summary>
+    ''' Both connections take mysql.ConnStr as it stands when this form is constructed. Creating a
+    ''' MySqlConnection does not open it, so nothing reaches the server until Open is called.
+    ''' </summary>
+    Dim conn As New MySqlConnection(mysql.ConnStr)
+    ''' <summary>
+    ''' A MySqlConnection can carry only one open data reader at a time, so a query run while dr is
+    ''' still reading needs this second connection.
+    ''' </summary>
+    Dim connn2 As New MySqlConnection(mysql.ConnStr)
+
+    Dim msg As String = ""
+    Dim stusername As String
+    Private m_streams As IList(Of System.IO.Stream)
+    Public Sub New()
+
+        ' Field initializers have already run by this point, so both connection objects exist
+        ' before the prompt shows. The prompt comes before InitializeComponent, so no control of
+        ' this form exists yet and none can be read or set here. InputBox returns an empty string
+        ' when the user cancels or closes the prompt, so stusername can be "" and nothing here
+        ' rejects that.
+        stusername = InputBox("
+Good day
+Please
+Enter your User Name", "Valderen Accounting Edition")
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+    End Sub
+
+End Class
