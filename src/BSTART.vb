@@ -269,6 +269,34 @@ Public Class BSTART
         cn3.Close()
         cn3.Dispose()
 
+        tbjperiod()
+
+        'my connection dos
+        'this connection is sqlite
+        Dim mydb2 As New SQLiteConnection(lConnStr)
+        Dim cmd2 As New SQLiteCommand
+        cmd2.Connection = mydb2
+        mydb2.Open()
+        cmd2.CommandText = "SELECT * FROM mySLOCATE"
+        Dim ex3 As String = ""
+        Dim dr4 As SQLiteDataReader = cmd2.ExecuteReader
+        While dr4.Read
+            servername.Text = ((dr4.Item("sname")).ToString)
+            Tipaddress.Text = ((dr4.Item("sip")).ToString)
+            Tuserid.Text = ((dr4.Item("suserid")).ToString)
+            Tpwd.Text = ((dr4.Item("spwd")).ToString)
+        End While
+        dr4.Close()
+        dr4.Dispose()
+        mydb2.Close()
+        mydb2.Dispose()
+
+        Timer1_Tick(Nothing, Nothing)
+    End Sub
+    ''' <summary>
+    ''' Starts the trial period in tbj from today when tbj holds no row.
+    ''' </summary>
+    Public Sub tbjperiod()
         Dim nowmyear, nowmonth, nowday, nowhour, nowmin, nowsec As Decimal
         nowsec = Val(DateAndTime.Second(Now))
         nowmin = DateAndTime.Minute(Now)
@@ -325,28 +353,6 @@ Public Class BSTART
             mydb67.Close()
             mydb67.Dispose()
         End If
-
-        'my connection dos
-        'this connection is sqlite
-        Dim mydb2 As New SQLiteConnection(lConnStr)
-        Dim cmd2 As New SQLiteCommand
-        cmd2.Connection = mydb2
-        mydb2.Open()
-        cmd2.CommandText = "SELECT * FROM mySLOCATE"
-        Dim ex3 As String = ""
-        Dim dr4 As SQLiteDataReader = cmd2.ExecuteReader
-        While dr4.Read
-            servername.Text = ((dr4.Item("sname")).ToString)
-            Tipaddress.Text = ((dr4.Item("sip")).ToString)
-            Tuserid.Text = ((dr4.Item("suserid")).ToString)
-            Tpwd.Text = ((dr4.Item("spwd")).ToString)
-        End While
-        dr4.Close()
-        dr4.Dispose()
-        mydb2.Close()
-        mydb2.Dispose()
-
-        Timer1_Tick(Nothing, Nothing)
     End Sub
     Private Sub Browse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Browse.Click
         Dim mydb2 As New SQLiteConnection(lConnStr)

@@ -1,5 +1,5 @@
 Imports MySql.Data.MySqlClient
-Imports fenviza.mysql
+Imports fenviza.mysqldb
 Imports Microsoft.Reporting.WinForms
 Imports System.Data.SqlClient
 Imports System.Globalization
@@ -225,5 +225,26 @@ Public Module mbstart
         cncn.Close()
         rd.Dispose()
         cncn.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Fills a report's letterhead table with the invoicecount row and the letter head saved for
+    ''' the current server (mySLOCATE.cletterhd).
+    ''' </summary>
+    Public Sub fletterhd(ByVal INVOICECOUNT As DataTable)
+        INVOICECOUNT.Clear()
+        Dim da As New MySqlDataAdapter("SELECT * FROM invoicecount", ConnStr)
+        da.Fill(INVOICECOUNT)
+        da.Dispose()
+        Dim mydb As New SQLite.SQLiteConnection(lConnStr)
+        Dim cmd As New SQLite.SQLiteCommand("SELECT cletterhd FROM mySLOCATE WHERE sname=@sname", mydb)
+        cmd.Parameters.AddWithValue("@sname", xjfsp11036)
+        mydb.Open()
+        Dim img As Object = cmd.ExecuteScalar()
+        mydb.Close()
+        mydb.Dispose()
+        For Each row As DataRow In INVOICECOUNT.Rows
+            row("cletterhd") = If(img, DBNull.Value)
+        Next
     End Sub
 End Module

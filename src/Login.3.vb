@@ -44,7 +44,7 @@ Partial Public Class Login
 
         ' Each query gets its own connection, which is opened and disposed around that one reader
         ' or scalar call.
-        Dim constr As New MySqlConnection(mysql.ConnStr)
+        Dim constr As New MySqlConnection(mysqldb.ConnStr)
         Dim s1 As New MySqlCommand()
         s1.Connection = constr
 
@@ -86,7 +86,7 @@ Partial Public Class Login
             purchtotal = "cl" & itemcode
             pcashvar = "purch" & itemcode
             Dim spcurr As MySqlCommand
-            Dim constrpcurr As New MySqlConnection(mysql.ConnStr)
+            Dim constrpcurr As New MySqlConnection(mysqldb.ConnStr)
             spcurr = New MySqlCommand()
             spcurr.Connection = constrpcurr
             spcurr.CommandText = "SELECT * FROM mcurrency WHERE var = @var "
@@ -116,7 +116,7 @@ Partial Public Class Login
                 If (currhome = True) Then
                     Dim ocredit1 As Decimal
                     Dim ocredit As Decimal
-                    Dim constr2p As New MySqlConnection(mysql.ConnStr)
+                    Dim constr2p As New MySqlConnection(mysqldb.ConnStr)
                     Dim s2 As New MySqlCommand()
                     s2.Connection = constr2p
                     constr2p.Open()
@@ -162,7 +162,7 @@ Partial Public Class Login
 
                     Reportdaily.LocalReport.SetParameters(pcash)
 
-                    Dim constr2pc1 As New MySqlConnection(mysql.ConnStr)
+                    Dim constr2pc1 As New MySqlConnection(mysqldb.ConnStr)
                     Dim s2c1 As New MySqlCommand()
                     s2c1.Connection = constr2pc1
                     If (constr2pc1.State = ConnectionState.Closed) Then
@@ -199,7 +199,7 @@ Partial Public Class Login
                     Reportdaily.LocalReport.SetParameters(pcashrate)
 
 
-                    Dim contracomp As New MySqlConnection(mysql.ConnStr)
+                    Dim contracomp As New MySqlConnection(mysqldb.ConnStr)
                     Dim scomp As New MySqlCommand()
                     scomp.Connection = contracomp
                     ' Non-cash deposit rows are filtered only by type and date, not by account or
@@ -231,7 +231,7 @@ Partial Public Class Login
                     dr111.Dispose()
                     scomp.Dispose()
                     contracomp.Dispose()
-                    Dim contracomp1 As New MySqlConnection(mysql.ConnStr)
+                    Dim contracomp1 As New MySqlConnection(mysqldb.ConnStr)
                     Dim scomp1 As New MySqlCommand()
                     scomp1.Connection = contracomp1
                     scomp1.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='chqw'    and  transaction_date >= @sdate and  transaction_date <= @edate "
@@ -260,7 +260,7 @@ Partial Public Class Login
 
                     Dim ccredit1 As Decimal
                     Dim ccredit As Decimal
-                    Dim constr2pc As New MySqlConnection(mysql.ConnStr)
+                    Dim constr2pc As New MySqlConnection(mysqldb.ConnStr)
                     Dim s2c As New MySqlCommand()
                     s2c.Connection = constr2pc
                     If (constr2pc.State = ConnectionState.Closed) Then
@@ -300,7 +300,7 @@ Partial Public Class Login
 
                     Reportdaily.LocalReport.SetParameters(pcash)
 
-                    Dim constr2pc2 As New MySqlConnection(mysql.ConnStr)
+                    Dim constr2pc2 As New MySqlConnection(mysqldb.ConnStr)
                     Dim s2c2 As New MySqlCommand()
                     s2c2.Connection = constr2pc2
                     If (constr2pc2.State = ConnectionState.Closed) Then
@@ -341,7 +341,7 @@ Partial Public Class Login
                 ParamList1.Add(New ReportParameter("" & purchvar & "", possymc))
                 Reportdaily.LocalReport.SetParameters(ParamList1)
 
-                Dim contr3 As New MySqlConnection(mysql.ConnStr)
+                Dim contr3 As New MySqlConnection(mysqldb.ConnStr)
                 Dim sopt3 As New MySqlCommand()
                 sopt3.Connection = contr3
                 ' AND binds tighter than OR in MySQL, so each OR branch repeats every filter. A
@@ -373,7 +373,7 @@ Partial Public Class Login
                 dr22.Dispose()
                 contr3.Dispose()
 
-                Dim contr33 As New MySqlConnection(mysql.ConnStr)
+                Dim contr33 As New MySqlConnection(mysqldb.ConnStr)
                 Dim sopt33 As New MySqlCommand()
                 sopt33.Connection = contr33
                 ' Same OR layout as the foreign query, with each branch fully filtered. This picks
@@ -403,7 +403,7 @@ Partial Public Class Login
                 sopt33.Dispose()
                 contr33.Dispose()
 
-                Dim contr33d As New MySqlConnection(mysql.ConnStr)
+                Dim contr33d As New MySqlConnection(mysqldb.ConnStr)
                 Dim sopt33d As New MySqlCommand()
                 sopt33d.Connection = contr33d
                 sopt33d.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Deposit' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer out' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
@@ -429,7 +429,7 @@ Partial Public Class Login
                 sopt33d.Dispose()
                 dr223d.Dispose()
                 contr33d.Dispose()
-                Dim contr33dh As New MySqlConnection(mysql.ConnStr)
+                Dim contr33dh As New MySqlConnection(mysqldb.ConnStr)
                 Dim sopt33dh As New MySqlCommand()
                 sopt33dh.Connection = contr33dh
                 ' Three fully filtered OR branches. Pay out is taken only from the local till,
@@ -457,7 +457,7 @@ Partial Public Class Login
                 sopt33dh.Dispose()
                 dr223dh.Dispose()
                 contr33dh.Dispose()
-                Dim contra1 As New MySqlConnection(mysql.ConnStr)
+                Dim contra1 As New MySqlConnection(mysqldb.ConnStr)
                 Dim spurch As New MySqlCommand()
                 spurch.Connection = contra1
                 ' date(Tdate) drops the time part, so purchases at any time on the end date fall
@@ -489,7 +489,7 @@ Partial Public Class Login
                 dr112.Dispose()
                 contra1.Dispose()
 
-                Dim contra12 As New MySqlConnection(mysql.ConnStr)
+                Dim contra12 As New MySqlConnection(mysqldb.ConnStr)
                 Dim spurch2 As New MySqlCommand()
                 spurch2.Connection = contra12
                 ' Reversed purchases are matched only by STATUS, symbol and date, with no
@@ -518,7 +518,7 @@ Partial Public Class Login
                 spurch2.Dispose()
                 dr1122.Dispose()
                 contra12.Dispose()
-                Dim contra0 As New MySqlConnection(mysql.ConnStr)
+                Dim contra0 As New MySqlConnection(mysqldb.ConnStr)
                 Dim ssusal As New MySqlCommand()
                 ssusal.Connection = contra0
                 ' Active sales fill the same two columns as purchases, with TOTAL in the
@@ -547,7 +547,7 @@ Partial Public Class Login
                 ssusal.Dispose()
                 drd.Dispose()
                 contra0.Dispose()
-                Dim contra02 As New MySqlConnection(mysql.ConnStr)
+                Dim contra02 As New MySqlConnection(mysqldb.ConnStr)
                 Dim ssusal2 As New MySqlCommand()
                 ssusal2.Connection = contra02
                 ssusal2.CommandText = "SELECT * FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'Reversed' AND Tcurrency = @sym and Tdate >= @sdate AND Tdate <= @edate"

@@ -23,7 +23,7 @@ Inherits System.Windows.Forms.Form
 
         Dim mconn79 As MySqlConnection
 
-        mconn79 = New MySqlConnection(mysql.ConnStr)
+        mconn79 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim mcmd79 As MySqlCommand
 
@@ -58,7 +58,7 @@ Inherits System.Windows.Forms.Form
 
             Dim mconn80 As MySqlConnection
 
-            mconn80 = New MySqlConnection(mysql.ConnStr)
+            mconn80 = New MySqlConnection(mysqldb.ConnStr)
 
             Dim mcmd80 As MySqlCommand
 
@@ -127,7 +127,7 @@ Inherits System.Windows.Forms.Form
 
             Dim mconn82 As MySqlConnection
 
-            mconn82 = New MySqlConnection(mysql.ConnStr)
+            mconn82 = New MySqlConnection(mysqldb.ConnStr)
 
             Dim mcmd82 As MySqlCommand
 
@@ -187,7 +187,7 @@ Inherits System.Windows.Forms.Form
 
             Dim mconn83 As MySqlConnection
 
-            mconn83 = New MySqlConnection(mysql.ConnStr)
+            mconn83 = New MySqlConnection(mysqldb.ConnStr)
 
             Dim mcmd83 As MySqlCommand
 
@@ -231,7 +231,7 @@ Inherits System.Windows.Forms.Form
 
             Dim mconn81 As MySqlConnection
 
-            mconn81 = New MySqlConnection(mysql.ConnStr)
+            mconn81 = New MySqlConnection(mysqldb.ConnStr)
 
             Dim mcmd81 As MySqlCommand
 
@@ -293,7 +293,7 @@ Inherits System.Windows.Forms.Form
         Pcurrtrans._pcurrtrans.Clear()
         Dim pconn1 As MySqlConnection
 
-        pconn1 = New MySqlConnection(mysql.ConnStr)
+        pconn1 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim pcmd1 As MySqlCommand
 
@@ -333,7 +333,7 @@ Inherits System.Windows.Forms.Form
 
         Dim pconn22 As MySqlConnection
 
-        pconn22 = New MySqlConnection(mysql.ConnStr)
+        pconn22 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim pcmd22 As MySqlCommand
 
@@ -369,7 +369,7 @@ Inherits System.Windows.Forms.Form
 
         Dim mconn8 As MySqlConnection
 
-        mconn8 = New MySqlConnection(mysql.ConnStr)
+        mconn8 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim mcmd8 As MySqlCommand
 
@@ -396,7 +396,7 @@ Inherits System.Windows.Forms.Form
         'balance brought forward
         Dim sconn1 As MySqlConnection
 
-        sconn1 = New MySqlConnection(mysql.ConnStr)
+        sconn1 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim scmd1 As MySqlCommand
 
@@ -465,7 +465,7 @@ Inherits System.Windows.Forms.Form
 
         Dim mconn1 As MySqlConnection
 
-        mconn1 = New MySqlConnection(mysql.ConnStr)
+        mconn1 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim mcmd1 As MySqlCommand
 
@@ -541,7 +541,7 @@ Inherits System.Windows.Forms.Form
 
         Dim mconn7 As MySqlConnection
 
-        mconn7 = New MySqlConnection(mysql.ConnStr)
+        mconn7 = New MySqlConnection(mysqldb.ConnStr)
 
         Dim mcmd7 As MySqlCommand
 

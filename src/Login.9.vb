@@ -38,7 +38,7 @@ Partial Public Class Login
 
         Dim date3 As String = dta2.ToString("yyyy-MM-dd")
         '=========retrieving the daily balbf/balcf  per currency in the system =============
-        Dim connrr As New MySqlConnection(mysql.ConnStr)
+        Dim connrr As New MySqlConnection(mysqldb.ConnStr)
         Dim cmdrr As New MySqlCommand
         Dim balbfrr As Decimal
         Dim balcfrr As Decimal
@@ -69,7 +69,7 @@ Partial Public Class Login
             rt = Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("currency_symbol")
             'retrieve remaining columns
 
-            Dim connc As New MySqlConnection(mysql.ConnStr)
+            Dim connc As New MySqlConnection(mysqldb.ConnStr)
             Dim cmdc As New MySqlCommand
             cmdc.Connection = connc
             cmdc.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -133,7 +133,7 @@ Partial Public Class Login
             balcfrr = Math.Round(balcfrr, 2)
             Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("balcf") = balcfrr
 
-            Dim conncr As New MySqlConnection(mysql.ConnStr)
+            Dim conncr As New MySqlConnection(mysqldb.ConnStr)
             Dim cmdcr As New MySqlCommand
             cmdcr.Connection = conncr
             cmdcr.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -180,7 +180,7 @@ Partial Public Class Login
             Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("transferin") = balcfrr + balcfrr2
             cmdcr.Dispose()
             conncr.Dispose()
-            Dim connd As New MySqlConnection(mysql.ConnStr)
+            Dim connd As New MySqlConnection(mysqldb.ConnStr)
             Dim cmdd As New MySqlCommand
             cmdd.Connection = connd
             cmdd.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -209,7 +209,7 @@ Partial Public Class Login
             connd.Dispose()
             balcfrr = Math.Round(balcfrr, 2)
             Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("deposit") = balcfrr
-            Dim connt As New MySqlConnection(mysql.ConnStr)
+            Dim connt As New MySqlConnection(mysqldb.ConnStr)
             Dim cmdt As New MySqlCommand
             cmdt.Connection = connt
             cmdt.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -255,7 +255,7 @@ Partial Public Class Login
         'credit report data table
 
         Pcurrtrans._pcurrtrans.Clear()
-        Dim conn1 As New MySqlConnection(mysql.ConnStr)
+        Dim conn1 As New MySqlConnection(mysqldb.ConnStr)
         Dim cmd1 As New MySqlCommand
         cmd1.Connection = conn1
         cmd1.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -292,7 +292,7 @@ Partial Public Class Login
         dr1.Dispose()
         conn1.Dispose()
 
-        Dim conn2 As New MySqlConnection(mysql.ConnStr)
+        Dim conn2 As New MySqlConnection(mysqldb.ConnStr)
         Dim cmd2 As New MySqlCommand
         cmd2.Connection = conn2
         cmd2.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -329,7 +329,7 @@ Partial Public Class Login
 
 
         '==================calculate balbf
-        Dim conns As New MySqlConnection(mysql.ConnStr)
+        Dim conns As New MySqlConnection(mysqldb.ConnStr)
         Dim cmds As New MySqlCommand
         cmds.Connection = conns
         cmds.Parameters.AddWithValue("@termid", ctermid.Text)
@@ -381,7 +381,7 @@ Partial Public Class Login
         Me.smdailyrviewer.LocalReport.SetParameters(parameters)
         '==============================calculate balcf=====================================================================================================
 
-        Dim conns1 As New MySqlConnection(mysql.ConnStr)
+        Dim conns1 As New MySqlConnection(mysqldb.ConnStr)
         Dim cmds2 As New MySqlCommand
 
         Dim balbf2 As Decimal
@@ -445,7 +445,7 @@ Partial Public Class Login
         Me.smdailyrviewer.LocalReport.SetParameters(parameters)
         '====================rereteiving cheque desposit==========
 
-        Dim connq3 As New MySqlConnection(mysql.ConnStr)
+        Dim connq3 As New MySqlConnection(mysqldb.ConnStr)
 
         Dim cmdq3 As New MySqlCommand
         cmdq3.Connection = connq3
@@ -469,7 +469,7 @@ Partial Public Class Login
 
         Me.smdailyrviewer.LocalReport.SetParameters(parameters)
 
-        Dim connq As New MySqlConnection(mysql.ConnStr)
+        Dim connq As New MySqlConnection(mysqldb.ConnStr)
         Dim cmdq As New MySqlCommand
         cmdq.Connection = connq
         cmdq.Parameters.AddWithValue("@termid", ctermid.Text)

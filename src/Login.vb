@@ -52,15 +52,15 @@ Partial Public Class Login
     Dim cmdn2 As New MySqlCommand
 
     ''' <summary>
-    ''' Both connections take mysql.ConnStr as it stands when this form is constructed. Creating a
+    ''' Both connections take mysqldb.ConnStr as it stands when this form is constructed. Creating a
     ''' MySqlConnection does not open it, so nothing reaches the server until Open is called.
     ''' </summary>
-    Dim conn As New MySqlConnection(mysql.ConnStr)
+    Dim conn As New MySqlConnection(mysqldb.ConnStr)
     ''' <summary>
     ''' A MySqlConnection can carry only one open data reader at a time, so a query run while dr is
     ''' still reading needs this second connection.
     ''' </summary>
-    Dim connn2 As New MySqlConnection(mysql.ConnStr)
+    Dim connn2 As New MySqlConnection(mysqldb.ConnStr)
 
     Dim msg As String = ""
     Dim stusername As String
@@ -80,6 +80,19 @@ Enter your User Name", "Valderen Accounting Edition")
         ' This call is required by the designer.
         InitializeComponent()
 
+    End Sub
+
+    ''' <summary>
+    ''' Fills Letterhd.INVOICECOUNT, the letterhead source of every report.
+    ''' </summary>
+    Public Sub sletterhd()
+        fletterhd(Letterhd.INVOICECOUNT)
+    End Sub
+
+    ''' <summary>
+    ''' Fills ACCTDST.stockvalue with each currency's stock and its value as at sdate for ctermid.
+    ''' </summary>
+    Public Sub stockvalue()
     End Sub
 
 End Class

@@ -1,4 +1,4 @@
-Imports fenviza.mysql
+Imports fenviza.mysqldb
 Imports MySql.Data.MySqlClient
 Public Class USERPG
     Dim dr As MySqlDataReader

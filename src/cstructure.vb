@@ -3,12 +3,12 @@ Imports MySql.Data.MySqlClient
 Public Class cstructure
     Dim sql As String
     Dim da As MySqlDataAdapter
-    Dim conn As New MySqlConnection(mysql.ConnStr)
+    Dim conn As New MySqlConnection(mysqldb.ConnStr)
     Dim CMD As New MySqlCommand
     Dim dr As MySqlDataReader
 
     Private Sub accat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles accat.SelectedIndexChanged
-        Dim conn As New MySqlConnection(mysql.ConnStr)
+        Dim conn As New MySqlConnection(mysqldb.ConnStr)
         Dim CMD As New MySqlCommand
         Dim cb As New MySqlCommandBuilder
         CMD.Connection = conn
@@ -28,7 +28,7 @@ Public Class cstructure
     End Sub
 
     Private Sub ACSAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ACSAVE.Click
-        Dim conn As New MySqlConnection(mysql.ConnStr)
+        Dim conn As New MySqlConnection(mysqldb.ConnStr)
         Dim CMD As New MySqlCommand
         CMD.Connection = conn
         Dim c1 As Date
@@ -77,7 +77,7 @@ Public Class cstructure
     End Sub
 
     Private Sub ACCTS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim conn As New MySqlConnection(mysql.ConnStr)
+        Dim conn As New MySqlConnection(mysqldb.ConnStr)
         Dim CMD As New MySqlCommand
         ' Cleared before filling so the currency list bound to acurrency holds each currency once.
         Pcurrtrans.MCURRENCY.Clear()

@@ -1,5 +1,5 @@
 Imports MySql.Data.MySqlClient
-Module mysql
+Module mysqldb
     Public dbcon, sdbcon As Boolean, drm, drm1, drm2 As MySqlDataReader
     Public iSeconds As Integer = 60
     ''' <summary>

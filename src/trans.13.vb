@@ -751,7 +751,7 @@ Partial Public Class trans
 
 
     End Sub
-    Private Sub kkk()
+    Private Sub fcontact()
         Dim conn1 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
         Dim command As New MySql.Data.MySqlClient.MySqlCommand
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader

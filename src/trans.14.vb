@@ -3,7 +3,7 @@ Partial Public Class trans
     Inherits System.Windows.Forms.Form
 
     Private Sub Button6_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim dbconn As New MySqlConnection(mysql.ConnStr), dbcomm As New MySqlCommand
+        Dim dbconn As New MySqlConnection(mysqldb.ConnStr), dbcomm As New MySqlCommand
         Dim sql As String
         dbcomm.Connection = dbconn
         ' Moving @fig from bal to soldfig keeps soldfig + bal unchanged for the invoice.
@@ -41,7 +41,7 @@ Partial Public Class trans
     ''' </summary>
     Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        Dim dbconn As New MySqlConnection(mysql.ConnStr), dbconn3 As MySqlConnection
+        Dim dbconn As New MySqlConnection(mysqldb.ConnStr), dbconn3 As MySqlConnection
         Dim dbcomm As New MySqlCommand, dbcomm3 As MySqlCommand
         ' invoicedate.Text must be exactly dd/MM/yyyy or ParseExact throws before anything is
         ' written. disd is the same date as yyyy-MM-dd.
@@ -56,7 +56,7 @@ Partial Public Class trans
             MsgBox("Reversed already")
             Exit Sub
         End If
-        Dim dbconn2 As New MySqlConnection(mysql.ConnStr), dbcomm2 As New MySqlCommand
+        Dim dbconn2 As New MySqlConnection(mysqldb.ConnStr), dbcomm2 As New MySqlCommand
         dbcomm2.Connection = dbconn2
 
         ' When stbacksys is 0, the invoice date must equal stsysdate or nothing is reversed.
@@ -91,7 +91,7 @@ Partial Public Class trans
                     soldfig = 0
                     stbal = 0
                     invny = txtinvoiceno.Text
-                    dbconny = New MySqlConnection(mysql.ConnStr)
+                    dbconny = New MySqlConnection(mysqldb.ConnStr)
                     dbcommy = New MySqlCommand
                     dbcommy.Connection = dbconny
 
@@ -115,7 +115,7 @@ Partial Public Class trans
 
                     invnx = 212
 
-                    dbconnx = New MySqlConnection(mysql.ConnStr)
+                    dbconnx = New MySqlConnection(mysqldb.ConnStr)
                     dbcommx = New MySqlCommand
                     soldfig = 0
                     dbcommx.Connection = dbconnx
@@ -157,7 +157,7 @@ Partial Public Class trans
                             Exit Sub
                         End If
                     End If
-                    dbconn = New MySqlConnection(mysql.ConnStr)
+                    dbconn = New MySqlConnection(mysqldb.ConnStr)
                     dbcomm = New MySqlCommand
                     dbcomm.Connection = dbconn
 
@@ -178,7 +178,7 @@ Partial Public Class trans
             ' raises it for the same source accounts, so both can run and cancel out.
             If bto.Text = "Local currency @ till" Or bto.Text = "Foreign currency" Then
 
-                Dim dbconn46 As New MySqlConnection(mysql.ConnStr), dbcomm46 As New MySqlCommand
+                Dim dbconn46 As New MySqlConnection(mysqldb.ConnStr), dbcomm46 As New MySqlCommand
 
                 dbcomm46.Connection = dbconn46
 
@@ -199,7 +199,7 @@ Partial Public Class trans
 
             If bfrom.Text = "Foreign currency" Or bfrom.Text = "Local currency @ till" Then
 
-                Dim dbconn4f As New MySqlConnection(mysql.ConnStr), dbcomm4f As New MySqlCommand
+                Dim dbconn4f As New MySqlConnection(mysqldb.ConnStr), dbcomm4f As New MySqlCommand
 
                 dbcomm4f.Connection = dbconn4f
 
@@ -217,7 +217,7 @@ Partial Public Class trans
 
 
             End If
-            dbconn3 = New MySqlConnection(mysql.ConnStr)
+            dbconn3 = New MySqlConnection(mysqldb.ConnStr)
 
             dbcomm3 = New MySqlCommand
             dbcomm3.Connection = dbconn3
@@ -259,10 +259,10 @@ Partial Public Class trans
         Dim date32 As DateTime = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         disdd = date32.ToString("yyyy-MM-dd")
 
-        dbconn = New MySqlConnection(mysql.ConnStr)
+        dbconn = New MySqlConnection(mysqldb.ConnStr)
         Dim sql, dram, unit As Decimal
         dbcomm = New MySqlCommand
-        dbconn2 = New MySqlConnection(mysql.ConnStr)
+        dbconn2 = New MySqlConnection(mysqldb.ConnStr)
         dbcomm2 = New MySqlCommand
         dbcomm2.Connection = dbconn2
 
@@ -293,7 +293,7 @@ Partial Public Class trans
         dbconn2.Close()
         dbread.Dispose()
         dbconn2.Dispose()
-        dbconn20 = New MySqlConnection(mysql.ConnStr)
+        dbconn20 = New MySqlConnection(mysqldb.ConnStr)
         dbcomm20 = New MySqlCommand
         dbcomm20.Connection = dbconn20
         ' QTY, PULA and TOTAL take DEBITED; AMOUNT and bal take DEBITEDs; fee and hideratE take

@@ -12,7 +12,7 @@ Partial Public Class trans
     Private Sub pfcode()
         Dim pbrate, srate2, rate, discount, marup, ppamount, pfamount, dcamount, flat As Decimal
         Dim Lbrate As Decimal
-        Dim mysqlconn As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
         Dim Dscom As MySqlCommand
         Dim commerlation As MySqlConnection
@@ -20,7 +20,7 @@ Partial Public Class trans
         Dim comm, comm1, Bcomm As Decimal
         command.Connection = mysqlconn
         Dim Dsreader As MySqlDataReader
-        Dim mysqlconnection As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlconnection As New MySqlConnection(mysqldb.ConnStr)
         Dim sqlcommand As New MySqlCommand
         Dim Brate1, Brate2, Brate3, Brate4, Dlockrnge As Decimal
         Dim Srate1, Srate4, Srate3 As Decimal
@@ -29,7 +29,7 @@ Partial Public Class trans
         sqlcommand.Connection = mysqlconnection
         handcash()
         curcur = pcurrency.Text
-        Dim consql As New MySqlConnection(mysql.ConnStr)
+        Dim consql As New MySqlConnection(mysqldb.ConnStr)
         Dim dssql As New MySqlCommand
         dssql.Connection = consql
         dssql.CommandText = "SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL = @cur "
@@ -152,7 +152,7 @@ Partial Public Class trans
             ptotalpaid.Text = Math.Round(Val(pamount.Text) - Val(pvat.Text) - Val(pcommission.Text), 2)
 
         End If
-        commerlation = New MySqlConnection(mysql.ConnStr)
+        commerlation = New MySqlConnection(mysqldb.ConnStr)
         Dscom = New MySqlCommand
         Dscom.Connection = commerlation
         ' The band lookup runs only when a percentage commission is set. A matching band replaces
@@ -226,12 +226,12 @@ Partial Public Class trans
     Private Sub salescode()
         Dim marup, srate2, srate4, srate3, flat, commision As Decimal
         Dim Lbrate, rate As Decimal
-        Dim mysqlconn As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim Dscommand As New MySqlCommand
 
         curcur = scurrency.Text
         Dscommand.Connection = mysqlconn
-        Dim mysqlconnection As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlconnection As New MySqlConnection(mysqldb.ConnStr)
         Dim sqlcommand As New MySqlCommand
         fhandcash()
         sqlcommand.Connection = mysqlconnection
@@ -350,7 +350,7 @@ Partial Public Class trans
         End If
         If farup > 0 Then
             Dim Dscomreader As MySqlDataReader
-            Dim commerlation As New MySqlConnection(mysql.ConnStr)
+            Dim commerlation As New MySqlConnection(mysqldb.ConnStr)
             Dim Dscom As New MySqlCommand
             Dscom.Connection = commerlation
             Dscom = New MySqlCommand("SELECT * FROM COMSTRUCT WHERE cFROM <= @amt and cTO >= @amt ", commerlation)
@@ -408,7 +408,7 @@ Partial Public Class trans
     ''' Loads the local currency code and sets up the account fields for the chosen deal type.
     ''' </summary>
     Private Sub transtype()
-        Dim mysqlconn As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
         Dim Dsreader As MySqlDataReader
         command.Connection = mysqlconn
@@ -447,7 +447,7 @@ Partial Public Class trans
             accts1.Visible = True
             Dim cb As MySqlCommandBuilder
             Dim cb2 As MySqlCommandBuilder
-            Dim conSql As New MySqlConnection(mysql.ConnStr)
+            Dim conSql As New MySqlConnection(mysqldb.ConnStr)
             Dim cmSql As New MySqlCommand
             cmSql.Connection = conSql
             If conSql.State = ConnectionState.Closed Then

@@ -32,7 +32,7 @@ Partial Public Class trans
             ACCTDST.accts1.Clear()
             Dim cmb As MySqlCommandBuilder
             'GET THE COMBO DATASOURCE
-            Dim connec As New MySqlConnection(mysql.ConnStr)
+            Dim connec As New MySqlConnection(mysqldb.ConnStr)
             Dim command As New MySqlCommand
             command.Connection = connec
             If connec.State = ConnectionState.Closed Then
@@ -62,7 +62,7 @@ Partial Public Class trans
     ''' Shows the next purchase invoice number in three boxes. Nothing here writes the counter back.
     ''' </summary>
     Private Sub pincount()
-        Dim cnn As New MySqlConnection(mysql.ConnStr)
+        Dim cnn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
         Dim reader As MySqlDataReader
         command.Connection = cnn
@@ -94,7 +94,7 @@ Partial Public Class trans
     ''' Same as pincount but for sales: saleinvoice 41 gives S42.
     ''' </summary>
     Private Sub sincount()
-        Dim cnn As New MySqlConnection(mysql.ConnStr)
+        Dim cnn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
         Dim reader As MySqlDataReader
         command.Connection = cnn
@@ -118,7 +118,7 @@ Partial Public Class trans
     ''' Bank transfer numbering: BTRANSFERINVOICE 41 gives BT42.
     ''' </summary>
     Private Sub bincount()
-        Dim cnn As New MySqlConnection(mysql.ConnStr)
+        Dim cnn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
         Dim reader As MySqlDataReader
         command.Connection = cnn
@@ -142,7 +142,7 @@ Partial Public Class trans
     ''' Inter-teller numbering: INTERINVOICE 41 gives INT42.
     ''' </summary>
     Private Sub iincount()
-        Dim cnn As New MySqlConnection(mysql.ConnStr)
+        Dim cnn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
         Dim reader As MySqlDataReader
         command.Connection = cnn
@@ -166,7 +166,7 @@ Partial Public Class trans
 
     Private Sub purchsales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles purchsales.Click
 
-        Dim CNN As New MySqlConnection(mysql.ConnStr)
+        Dim CNN As New MySqlConnection(mysqldb.ConnStr)
         Dim sdt As Date
         Dim tdate As String
         Dim command As New MySqlCommand
@@ -198,7 +198,7 @@ Partial Public Class trans
             psc.Visible = False
             fcur()
 
-            Dim pconnec As New MySqlConnection(mysql.ConnStr)
+            Dim pconnec As New MySqlConnection(mysqldb.ConnStr)
 
             Dim pcommand As New MySqlCommand
             Dim preader As MySqlDataReader
@@ -260,7 +260,7 @@ Partial Public Class trans
             psc.Text = "s"
             psc.Visible = False
             fcur()
-            Dim sconnec As New MySqlConnection(mysql.ConnStr)
+            Dim sconnec As New MySqlConnection(mysqldb.ConnStr)
 
             Dim scommand As New MySqlCommand
             Dim reader1 As MySqlDataReader
@@ -346,7 +346,7 @@ Partial Public Class trans
             Dim formats As Boolean
             fcur()
 
-            Dim connec2 As New MySqlConnection(mysql.ConnStr)
+            Dim connec2 As New MySqlConnection(mysqldb.ConnStr)
 
             Dim command2 As New MySqlCommand
             Dim reader2 As MySqlDataReader
@@ -400,7 +400,7 @@ Partial Public Class trans
             Label3.Visible = False
             pcurrtrans.MCURRENCY.Clear()
             User.USERPWD.Clear()
-            Dim connec2 As New MySqlConnection(mysql.ConnStr)
+            Dim connec2 As New MySqlConnection(mysqldb.ConnStr)
             Dim command2 As New MySqlCommand
             command2.Connection = connec2
             sql = "SELECT * FROM userpwd WHERE user_name <>@username "
@@ -426,7 +426,7 @@ Partial Public Class trans
     ''' earlier loads do not pile up.
     ''' </summary>
     Private Sub lcur()
-        Dim cnn As New MySqlConnection(mysql.ConnStr)
+        Dim cnn As New MySqlConnection(mysqldb.ConnStr)
         Dim cmb As MySqlCommandBuilder
         Dim command As New MySqlCommand
         command.Connection = cnn

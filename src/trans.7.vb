@@ -16,7 +16,7 @@ Partial Public Class trans
         ' method has run.
         curcur = scurrency.Text
         Dim mycon1, mycon2, mycon34, mycon3, mycon4, mycon5, mycon6 As MySqlConnection
-        mycon1 = New MySqlConnection(mysql.ConnStr)
+        mycon1 = New MySqlConnection(mysqldb.ConnStr)
         Dim mysqlcmd As New MySqlCommand
         Dim mysqlcmd1, mysqlcmd2, mysqlcmd3, mysqlcmd31, mysqlcmd4, mysqlcmd5, mysqlcmd6 As MySqlCommand
         Dim inv, trancredtype As String
@@ -45,7 +45,7 @@ Partial Public Class trans
         ' saved. That also keeps the hideratE division below away from zero.
         sr = Val(samount.Text) / Val(sforeign.Text)
         'adding REceipt details
-        mycon4 = New MySqlConnection(mysql.ConnStr)
+        mycon4 = New MySqlConnection(mysqldb.ConnStr)
         mysqlcmd4 = New MySqlCommand
         mysqlcmd4.Connection = mycon4
         ' Column contents differ from their names: QTY gets the local amount, AMOUNT the foreign
@@ -89,7 +89,7 @@ Partial Public Class trans
         mycon4.Close()
         mysqlcmd4.Dispose()
         mycon4.Dispose()
-        mycon34 = New MySqlConnection(mysql.ConnStr)
+        mycon34 = New MySqlConnection(mysqldb.ConnStr)
         mysqlcmd31 = New MySqlCommand
         mysqlcmd31.Connection = mycon34
         ' Ledger line on the stock account accts, with cost stcos in the local column and the
@@ -118,7 +118,7 @@ Partial Public Class trans
         mycon34.Close()
         mysqlcmd31.Dispose()
         mycon34.Dispose()
-        mycon3 = New MySqlConnection(mysql.ConnStr)
+        mycon3 = New MySqlConnection(mysqldb.ConnStr)
         mysqlcmd3 = New MySqlCommand
         mysqlcmd3.Connection = mycon3
         ' The column list decides where values land. Here the @DEBITED parameters fill the
@@ -150,7 +150,7 @@ Partial Public Class trans
         ' throws InvalidCastException after the rows above are already saved. VAT is posted only
         ' inside this branch, so with zero commission no VAT line is written, whatever svat holds.
         If scommission.Text <> 0 Then
-            mycon5 = New MySqlConnection(mysql.ConnStr)
+            mycon5 = New MySqlConnection(mysqldb.ConnStr)
             mysqlcmd5 = New MySqlCommand
             mysqlcmd5.Connection = mycon5
             mysqlcmd5 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon5)
@@ -177,7 +177,7 @@ Partial Public Class trans
             mycon5.Close()
             mysqlcmd5.Dispose()
             mycon5.Dispose()
-            mycon6 = New MySqlConnection(mysql.ConnStr)
+            mycon6 = New MySqlConnection(mysqldb.ConnStr)
             mysqlcmd6 = New MySqlCommand
             mysqlcmd6.Connection = mycon6
             mysqlcmd6 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon6)
@@ -207,7 +207,7 @@ Partial Public Class trans
         ' Same text-to-number test as for commission, so the block is skipped when the rounding
         ' figure is 0. The figure goes into both the local and the s credit columns.
         If sfigure.Text <> 0 Then
-            mycon34 = New MySqlConnection(mysql.ConnStr)
+            mycon34 = New MySqlConnection(mysqldb.ConnStr)
             mysqlcmd31 = New MySqlCommand
             mysqlcmd31.Connection = mycon34
             mysqlcmd31 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,credited,crediteds,ACCOUNT_NAME,bBY,BANKING,PR,Type,termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@DEBITED,@DEBITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon34)
@@ -232,7 +232,7 @@ Partial Public Class trans
             mysqlcmd31.ExecuteNonQuery()
             mycon34.Close()
         End If
-        mycon2 = New MySqlConnection(mysql.ConnStr)
+        mycon2 = New MySqlConnection(mysqldb.ConnStr)
         mysqlcmd2 = New MySqlCommand
         mysqlcmd2.Connection = mycon2
         ' Here the names run the other way: @CREDITED and @CREDITEDs fill DEBITED and DEBITEDs.
@@ -261,7 +261,7 @@ Partial Public Class trans
         mycon2.Close()
         mysqlcmd2.Dispose()
         mycon2.Dispose()
-        mycon3 = New MySqlConnection(mysql.ConnStr)
+        mycon3 = New MySqlConnection(mysqldb.ConnStr)
         mysqlcmd3 = New MySqlCommand
         mysqlcmd3.Connection = mycon3
         ' Cost of Sales is debited with stcos, the same figure credited to accts above.
@@ -294,7 +294,7 @@ Partial Public Class trans
             'subtract from foreign available balance
             Dim mycon As MySqlConnection
             Dim mysqlcmd10 As MySqlCommand
-            mycon = New MySqlConnection(mysql.ConnStr)
+            mycon = New MySqlConnection(mysqldb.ConnStr)
             mysqlcmd10 = New MySqlCommand
             mysqlcmd10.Connection = mycon
             mysqlcmd10 = New MySqlCommand("UPDATE MCURRENCY SET QTY_IN_STOCK =(QTY_IN_STOCK-@qty)WHERE CURRENCY_SYMBOL=@cur", mycon)
@@ -309,7 +309,7 @@ Partial Public Class trans
         If accts1.Text = "Local currency @ till" Then
             Dim mycon As MySqlConnection
             Dim mysqlcmd10 As MySqlCommand
-            mycon = New MySqlConnection(mysql.ConnStr)
+            mycon = New MySqlConnection(mysqldb.ConnStr)
             mysqlcmd10 = New MySqlCommand
             mysqlcmd10.Connection = mycon
             ' Adds the rounded total to the home-currency row (HOME=1). This is the same amount
@@ -322,7 +322,7 @@ Partial Public Class trans
             mysqlcmd10.Dispose()
             mycon.Dispose()
         End If
-        mycon1 = New MySqlConnection(mysql.ConnStr)
+        mycon1 = New MySqlConnection(mysqldb.ConnStr)
         mysqlcmd1 = New MySqlCommand
         mysqlcmd1.Connection = mycon1
         ' There is no WHERE clause, so every row of invoicecount gets the value and the table is
@@ -348,7 +348,7 @@ Partial Public Class trans
     ''' </summary>
     Private Sub fhandcash()
         Dim mycom As MySqlCommand
-        Dim mysqlcon As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlcon As New MySqlConnection(mysqldb.ConnStr)
         mycom = New MySqlCommand
         mycom.Connection = mysqlcon
         Dim credibal, debitbal As Decimal
@@ -377,7 +377,7 @@ Partial Public Class trans
     ''' </summary>
     Private Sub handcash()
         Dim mycom As MySqlCommand
-        Dim mysqlcon As New MySqlConnection(mysql.ConnStr)
+        Dim mysqlcon As New MySqlConnection(mysqldb.ConnStr)
         mycom = New MySqlCommand
         mycom.Connection = mysqlcon
         Dim credibal, debitbal

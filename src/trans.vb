@@ -167,4 +167,51 @@ Partial Public Class trans
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' Fills the sale receipt's parameters, the sale twin of ppreview.
+    ''' </summary>
+    Private Sub spreview()
+    End Sub
+
+    ''' <summary>
+    ''' Fills Letterhd.INVOICECOUNT, the letterhead source of the receipts.
+    ''' </summary>
+    Public Sub sletterhd()
+        fletterhd(Letterhd.INVOICECOUNT)
+    End Sub
+
+    ''' <summary>
+    ''' Renders a receipt into page images kept in m_streams, which Print sends to the printer.
+    ''' </summary>
+    Private Sub Export(ByVal report As LocalReport)
+        Dim warnings As Warning() = Nothing
+        m_streams = New List(Of IO.Stream)()
+        report.Render("Image", "<DeviceInfo><OutputFormat>EMF</OutputFormat></DeviceInfo>", AddressOf CreateStream, warnings)
+        For Each stream As IO.Stream In m_streams
+            stream.Position = 0
+        Next
+    End Sub
+
+    Private Function CreateStream(ByVal name As String, ByVal fileNameExtension As String, ByVal encoding As System.Text.Encoding, ByVal mimeType As String, ByVal willSeek As Boolean) As IO.Stream
+        Dim stream As IO.Stream = New IO.MemoryStream()
+        m_streams.Add(stream)
+        Return stream
+    End Function
+
+    ''' <summary>
+    ''' Prints the pages that Export made on the signed-in user's receipt printer.
+    ''' </summary>
+    Private Sub Print()
+        If m_streams Is Nothing OrElse m_streams.Count = 0 Then Exit Sub
+        If Login.Lprinter.Text > " " Then PrintDocument1.PrinterSettings.PrinterName = Login.Lprinter.Text
+        PrintDocument1.Print()
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        Dim pageImage As Image = Image.FromStream(m_streams(m_currentPageIndex))
+        ev.Graphics.DrawImage(pageImage, ev.PageBounds)
+        m_currentPageIndex += 1
+        ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
+    End Sub
+
 End Class

@@ -2,7 +2,7 @@ Partial Public Class trans
     Inherits System.Windows.Forms.Form
 
     Private Sub save_Click(sender As Object, e As EventArgs) Handles save.Click
-        Dim con As New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr),
+        Dim con As New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr),
         conx, conc As MySql.Data.MySqlClient.MySqlConnection,
         home, home2, home3, home4, cbtns_home, irate1, irate2, irate3 As Object, dbtns_home, ratelock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, hformat As String, formatt, curformat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, homef As Boolean
         cmd1.Connection = con
@@ -17,7 +17,7 @@ Partial Public Class trans
         ' This message blocks until it is dismissed, and nothing has been saved yet at this point.
         MsgBox(hformat, MsgBoxStyle.Information, "Bforex Accounting edition")
 
-        conx = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+        conx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
         cmdx = New MySql.Data.MySqlClient.MySqlCommand
         cmdx.Connection = conx
         cmdx = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL=@cur", conx)
@@ -85,7 +85,7 @@ Partial Public Class trans
         End If
 
         '''''''''' end of reverse to  camparision pricinciple
-        conc = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+        conc = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
         Dim delc As New MySql.Data.MySqlClient.MySqlCommand
         delc.Connection = conc
         ' Rows with an empty symbol are deleted on every save. This runs before the count at 112,
@@ -101,7 +101,7 @@ Partial Public Class trans
         ' This is the insert path for a symbol with no MCURRENCY row.
         If homef = False Then
             conv = 0
-            Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+            Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
             Dim cmdv As New MySql.Data.MySqlClient.MySqlCommand, datareaderx As MySql.Data.MySqlClient.MySqlDataReader
             cmdv.Connection = connx
             If connx.State = ConnectionState.Closed Then
@@ -129,7 +129,7 @@ Partial Public Class trans
             ' rate in all four BRATE slots. It starts with code '0000', zero stock, and the symbol
             ' as its description.
             sql = "INSERT INTO  MCURRENCY (currency_code,Qty_in_stock,VAR,CURRENCY_SYMBOL,DESCRIPTION,commission,Bcommission,VAT_PERCENT,SRATE1,SRATE2,SRATE3,SRATE4,BRATE1,BRATE2,BRATE3,BRATE4,format,home,ratelock)VALUES('0000','0',@var,@cur,@description,@commission,@bcommission,@vat,@srate,@srate,@srate,@srate,@brate,@brate,@brate,@brate,@format,@home,@ratelock)"
-            Dim conz = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+            Dim conz = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
             Dim cmdz As New MySql.Data.MySqlClient.MySqlCommand
             cmdz.Connection = conz
             cmdz.CommandText = sql
@@ -157,7 +157,7 @@ Partial Public Class trans
         ' home currency; anything else saves its rates.
         If homef = True Then
             If tctype.Text = "Local currency" Then
-                Dim connz = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                Dim connz = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                 Dim cmdz As New MySql.Data.MySqlClient.MySqlCommand
                 cmdz.Connection = connz
                 ' HOME is cleared on every currency first, so that after 193 only this symbol has
@@ -171,7 +171,7 @@ Partial Public Class trans
                 connz.Dispose()
 
 
-                Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                 Dim cmdh As New MySql.Data.MySqlClient.MySqlCommand
                 cmdh.Connection = connx
                 ' Accounts are moved to the new home symbol in two passes: those tagged 'Home',
@@ -186,7 +186,7 @@ Partial Public Class trans
                 connx.Dispose()
 
 
-                Dim connz1 = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                Dim connz1 = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                 Dim cmdz1 As New MySql.Data.MySqlClient.MySqlCommand
                 cmdz1.Connection = connz1
                 cmdz1 = New MySql.Data.MySqlClient.MySqlCommand("UPDATE accts SET acur =@cur where acur=@opcur", connz1)
@@ -198,7 +198,7 @@ Partial Public Class trans
                 cmdz1.ExecuteNonQuery()
                 connz1.Close()
                 connz1.Dispose()
-                Dim connz2 = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                Dim connz2 = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                 Dim cmdz2 As New MySql.Data.MySqlClient.MySqlCommand
                 cmdz2.Connection = connz2
                 ' The home currency is priced against itself, so every rate slot becomes 1.
@@ -217,7 +217,7 @@ Partial Public Class trans
                 ' including the account move below.
                 If dbtns_home = 1 Or cbtns_rate = 1 Then
                 Else
-                    Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                    Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                     Dim cmdo As New MySql.Data.MySqlClient.MySqlCommand
                     cmdo.Connection = connx
                     ' A currency that is not being made local hands accounts still tagged 'Home'
@@ -237,7 +237,7 @@ Partial Public Class trans
                     ' format. Type text that matches none of these changes no rates, even though
                     ' the accounts were already moved at 208.
                     If tetype.Text = "Cash" Then
-                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE1 =@srate1," & " BRATE1 =@brate1," & " BRATE2 =@brate2," & " SRATE2 =@srate2," & " BRATE3 =@brate3," & " SRATE3 =@srate3," & " BRATE4 =@brate4," & " SRATE4 =@srate4," & " COMMISSION =@commission," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
@@ -267,7 +267,7 @@ Partial Public Class trans
                     End If
 
                     If tetype.Text = "Cheque" Then
-                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE2 =@srate2," & " COMMISSION =@commission," & " BRATE2 =@brate2," & " BRATE1 =@brate1," & " SRATE1 =@srate1," & " BRATE3 =@brate3," & " SRATE3 =@srate3," & " BRATE4 =@brate4," & " SRATE4 =@srate4," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
@@ -294,7 +294,7 @@ Partial Public Class trans
                     End If
 
                     If tetype.Text = "Branch Transfer" Then
-                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE3 =@srate3," & " COMMISSION =@commission," & " BRATE3 =@brate3," & " BRATE2 =@brate2," & " SRATE2 =@srate2," & " BRATE1 =@brate1," & " SRATE1 =@srate1," & " BRATE4 =@brate4," & " SRATE4 =@srate4," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
@@ -321,7 +321,7 @@ Partial Public Class trans
                     End If
 
                     If tetype.Text = "Direct Bank Transfer" Then
-                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnStr)
+                        Dim connr = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE4 =@srate4," & " COMMISSION =@commission," & " BRATE4 =@brate4," & " BRATE2 =@brate2," & " SRATE2 =@srate2," & " BRATE3 =@brate3," & " SRATE3 =@srate3," & " BRATE1 =@brate1," & " SRATE1 =@srate1," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)

@@ -1,0 +1,22 @@
+''' <summary>
+''' The ledger lines (acct_transactions) behind the account statement, trial balance and balance
+''' sheet.
+''' </summary>
+Public Class tbdst
+    Inherits DataSet
+
+    Public ReadOnly ACCT_TRANSACTIONS As New ACCT_TRANSACTIONSDataTable()
+
+    Public Sub New()
+        DataSetName = "tbdst"
+        Tables.Add(ACCT_TRANSACTIONS)
+    End Sub
+
+    Public Class ACCT_TRANSACTIONSDataTable
+        Inherits typedtable
+
+        Public Sub New()
+            MyBase.New("ACCT_TRANSACTIONS")
+        End Sub
+    End Class
+End Class
