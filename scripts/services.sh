@@ -25,7 +25,7 @@ if [ -z "${DISPLAY:-}" ]; then
     pgrep -f "Xvfb :99" >/dev/null || { Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & sleep 1; }
 fi
 
-# the database: MariaDB on 127.0.0.1:3306, database fenviza, account fenviza / fenviza
+# the database server: MariaDB on 127.0.0.1:3306
 sock="$run/mysql.sock"
 if ! mariadb-admin --socket="$sock" -uroot ping >/dev/null 2>&1; then
     if [ ! -d "$run/db/mysql" ]; then
@@ -35,14 +35,16 @@ if ! mariadb-admin --socket="$sock" -uroot ping >/dev/null 2>&1; then
         --lower-case-table-names=1 --pid-file="$run/mysql.pid" --log-error="$run/mysql.err" >/dev/null 2>&1 &
     for i in $(seq 1 60); do mariadb-admin --socket="$sock" -uroot ping >/dev/null 2>&1 && break; sleep 1; done
 fi
-if ! mariadb --socket="$sock" -uroot -e "USE fenviza" >/dev/null 2>&1; then
-    mariadb --socket="$sock" -uroot <<'SQL'
-CREATE DATABASE fenviza;
-CREATE USER IF NOT EXISTS 'fenviza'@'localhost' IDENTIFIED BY 'fenviza';
-CREATE USER IF NOT EXISTS 'fenviza'@'127.0.0.1' IDENTIFIED BY 'fenviza';
-GRANT ALL ON fenviza.* TO 'fenviza'@'localhost';
-GRANT ALL ON fenviza.* TO 'fenviza'@'127.0.0.1';
+# the program's database and its account, which sees only it (FENVIZA_DB names both; fenviza)
+db=${FENVIZA_DB:-fenviza}
+if ! mariadb --socket="$sock" -uroot -e "USE $db" >/dev/null 2>&1; then
+    mariadb --socket="$sock" -uroot <<SQL
+CREATE DATABASE $db;
+CREATE USER IF NOT EXISTS '$db'@'localhost' IDENTIFIED BY '$db';
+CREATE USER IF NOT EXISTS '$db'@'127.0.0.1' IDENTIFIED BY '$db';
+GRANT ALL ON $db.* TO '$db'@'localhost';
+GRANT ALL ON $db.* TO '$db'@'127.0.0.1';
 SQL
-    mariadb --socket="$sock" -uroot fenviza < "$root/src/schema.sql"
+    mariadb --socket="$sock" -uroot "$db" < "$root/src/schema.sql"
 fi
 export MONO_IOMAP=all

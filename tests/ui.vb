@@ -1,0 +1,85 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's code as a user drives it: each test starts the program afresh on its own
+''' thread (new default forms, module fields set up again as at a start) and answers the message
+''' boxes and input boxes that it shows.
+''' </summary>
+Public Module ui
+    ''' <summary>The text of every message box shown, in order.</summary>
+    Public said As New List(Of String)
+    ''' <summary>What the next input boxes are answered with; when empty, they are cancelled.</summary>
+    Public answers As New Queue(Of String)
+    ''' <summary>Which button the next message boxes press (e.g. "No"); when empty, the first.</summary>
+    Public presses As New Queue(Of String)
+    ''' <summary>Called with each other dialog the program shows modally, e.g. to close it.</summary>
+    Public ondialog As Action(Of Form)
+
+    Private ReadOnly modules() As String = {"fenviza.fm", "fenviza.mysqlm", "fenviza.mysqldb", "fenviza.mbstart"}
+
+    ''' <summary>
+    ''' Runs body as a freshly started program would run it, on its own thread.
+    ''' </summary>
+    Public Sub run(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    said.Clear()
+                                    For Each m As String In modules
+                                        GetType(fenviza.BSTART).Assembly.GetType(m).TypeInitializer.Invoke(Nothing, Nothing)
+                                    Next
+                                    Dim answerer As New Windows.Forms.Timer With {.Interval = 50}
+                                    AddHandler answerer.Tick, AddressOf answer
+                                    answerer.Start()
+                                    body()
+                                    answerer.Stop()
+                                Catch ex As Exception
+                                    failure = ex
+                                Finally
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        f.Dispose()
+                                    Next
+                                    answers.Clear() : presses.Clear() : ondialog = Nothing
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Lets the program handle what is waiting, as its message loop would.</summary>
+    Public Sub pump()
+        For i = 1 To 5
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Next
+    End Sub
+
+    Private Sub answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim text = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                Dim buttons As Button() = f.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                said.Add(text)
+                Dim want = If(presses.Count > 0, presses.Dequeue(), Nothing)
+                Dim b = buttons.FirstOrDefault(Function(x) x IsNot Nothing AndAlso (want Is Nothing OrElse x.Text.Replace("&", "") = want))
+                b.PerformClick()
+            ElseIf f.GetType() Is GetType(Form) AndAlso f.Modal AndAlso f.Controls.OfType(Of TextBox).Any() Then
+                Dim ok = f.Controls.OfType(Of Button).First(Function(x) x.Text = "OK")
+                Dim cancel = f.Controls.OfType(Of Button).First(Function(x) x.Text = "Cancel")
+                If answers.Count > 0 Then
+                    f.Controls.OfType(Of TextBox).First().Text = answers.Dequeue()
+                    ok.PerformClick()
+                Else
+                    cancel.PerformClick()
+                End If
+            ElseIf f.Modal AndAlso ondialog IsNot Nothing Then
+                ondialog(f)
+            End If
+        Next
+    End Sub
+End Module
