@@ -79,10 +79,9 @@ Partial Public Class trans
     ''' </summary>
     Dim m_streams As IList(Of IO.Stream)
     ''' <summary>
-    ''' Created with no connection string. Each form instance owns its own connection, which needs a
-    ''' connection string and must be opened before a command can use it.
+    ''' Not used: the routines open connections of their own. Left unmade, as Mono has no OleDb.
     ''' </summary>
-    Dim con As New OleDbConnection
+    Dim con As OleDbConnection
     ''' <summary>
     ''' One DataSet serves the whole form. Tables filled into it stay between operations until they
     ''' are cleared or removed.

@@ -14,12 +14,12 @@ Public Class start
     Public Sub a_fresh_start_makes_the_local_file_and_lists_saved_servers()
         ui.run(Sub()
                    If IO.File.Exists(lpath) Then IO.File.Delete(lpath)
-                   Global.fenviza.My.MyProject.Forms.BSTART.Show()
+                   ui.forms.BSTART.Show()
                    Dim tables = query("SELECT name FROM sqlite_master WHERE type='table'").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToList()
                    Assert.Contains("SLOCATE", tables) : Assert.Contains("mySLOCATE", tables) : Assert.Contains("tbj", tables)
                    Assert.Equal(1, query("SELECT * FROM tbj").Rows.Count)
                    Assert.Equal("3", query("SELECT tbjprd FROM tbj").Rows(0)(0))
-                   With Global.fenviza.My.MyProject.Forms.BSTART
+                   With ui.forms.BSTART
                        .Browse.PerformClick()
                        .servername.Text = "fenviza" : .Tipaddress.Text = "127.0.0.1" : .Tuserid.Text = "fenviza" : .Tpwd.Text = "fenviza"
                        .Button3.PerformClick()
@@ -28,11 +28,11 @@ Public Class start
                    Assert.Contains("saved", ui.said)
                End Sub)
         ui.run(Sub()
-                   Global.fenviza.My.MyProject.Forms.BSTART.Show()
+                   ui.forms.BSTART.Show()
                    Assert.Equal(1, query("SELECT * FROM tbj").Rows.Count)
-                   Assert.Equal({"fenviza"}, Global.fenviza.My.MyProject.Forms.BSTART.LOCDATASET.SLOCATE.Rows.Cast(Of DataRow).Select(Function(r) r("sname").ToString()))
-                   Assert.Equal("fenviza", Global.fenviza.My.MyProject.Forms.BSTART.servername.Text)
-                   Assert.Equal("127.0.0.1", Global.fenviza.My.MyProject.Forms.BSTART.Tipaddress.Text)
+                   Assert.Equal({"fenviza"}, ui.forms.BSTART.LOCDATASET.SLOCATE.Rows.Cast(Of DataRow).Select(Function(r) r("sname").ToString()))
+                   Assert.Equal("fenviza", ui.forms.BSTART.servername.Text)
+                   Assert.Equal("127.0.0.1", ui.forms.BSTART.Tipaddress.Text)
                End Sub)
     End Sub
 End Class

@@ -18,7 +18,18 @@ Public Module ui
     ''' <summary>Called with each other dialog the program shows modally, e.g. to close it.</summary>
     Public ondialog As Action(Of Form)
 
-    Private ReadOnly modules() As String = {"fenviza.fm", "fenviza.mysqlm", "fenviza.mysqldb", "fenviza.mbstart"}
+    Friend ReadOnly Property forms As Global.fenviza.My.MyProject.MyForms
+        Get
+            Return Global.fenviza.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Sets modules' fields up again, as the program does when it first touches them.</summary>
+    Private Sub touch(ByVal ParamArray modules() As String)
+        For Each m As String In modules
+            GetType(fenviza.BSTART).Assembly.GetType("fenviza." & m).TypeInitializer.Invoke(Nothing, Nothing)
+        Next
+    End Sub
 
     ''' <summary>
     ''' Runs body as a freshly started program would run it, on its own thread.
@@ -28,9 +39,7 @@ Public Module ui
         Dim t As New Thread(Sub()
                                 Try
                                     said.Clear()
-                                    For Each m As String In modules
-                                        GetType(fenviza.BSTART).Assembly.GetType(m).TypeInitializer.Invoke(Nothing, Nothing)
-                                    Next
+                                    touch("fm", "mbstart")
                                     Dim answerer As New Windows.Forms.Timer With {.Interval = 50}
                                     AddHandler answerer.Tick, AddressOf answer
                                     answerer.Start()
@@ -49,6 +58,22 @@ Public Module ui
         t.Start()
         t.Join()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the program (BSTART), saves the server with "update" as a user types it, and
+    ''' connects with "Next"; the connection is made from BSTART's boxes, as at the first touch.
+    ''' </summary>
+    Public Sub connect(Optional ByVal password As String = Nothing)
+        With forms.BSTART
+            .Show()
+            .Browse.PerformClick()
+            .servername.Text = db.name : .Tipaddress.Text = "127.0.0.1" : .Tuserid.Text = db.name : .Tpwd.Text = If(password, db.name)
+            .Button3.PerformClick()
+            touch("mysqlm", "mysqldb")
+            .Button1.PerformClick()
+        End With
+        pump()
     End Sub
 
     ''' <summary>Lets the program handle what is waiting, as its message loop would.</summary>
