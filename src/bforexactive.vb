@@ -56,7 +56,14 @@ Public Class bforexactive
     End Sub
 
     Private Sub bforexactive_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        'an expired period keeps the program shut
-        If lexp = True Then Application.Exit()
+        'an expired period keeps the program shut: the main form closes once this dialog is gone
+        If lexp = True Then
+            Dim shut As New Timer With {.Interval = 100}
+            AddHandler shut.Tick, Sub()
+                                      shut.Dispose()
+                                      BSTART.Close()
+                                  End Sub
+            shut.Start()
+        End If
     End Sub
 End Class

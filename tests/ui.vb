@@ -17,6 +17,7 @@ Public Module ui
     Public presses As New Queue(Of String)
     ''' <summary>Called with each other dialog the program shows modally, e.g. to close it.</summary>
     Public ondialog As Action(Of Form)
+    Private handled As New HashSet(Of Form)
 
     Friend ReadOnly Property forms As Global.fenviza.My.MyProject.MyForms
         Get
@@ -51,7 +52,7 @@ Public Module ui
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                         f.Dispose()
                                     Next
-                                    answers.Clear() : presses.Clear() : ondialog = Nothing
+                                    answers.Clear() : presses.Clear() : ondialog = Nothing : handled.Clear()
                                 End Try
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
@@ -102,8 +103,9 @@ Public Module ui
                 Else
                     cancel.PerformClick()
                 End If
-            ElseIf f.Modal AndAlso ondialog IsNot Nothing Then
-                ondialog(f)
+            ElseIf f.Modal AndAlso ondialog IsNot Nothing AndAlso Not handled.Contains(f) Then
+                handled.Add(f)
+                f.BeginInvoke(ondialog, f)
             End If
         Next
     End Sub
