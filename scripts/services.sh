@@ -47,4 +47,9 @@ GRANT ALL ON $db.* TO '$db'@'127.0.0.1';
 SQL
     mariadb --socket="$sock" -uroot "$db" < "$root/src/schema.sql"
 fi
+
+# the printer: cupsd with a CUPS-PDF queue "PDF" (jobs of root land in /root/PDF); added
+# only when missing, as other queues on a shared cupsd are left alone
+pgrep -x cupsd >/dev/null || { cupsd; sleep 1; }
+lpstat -v PDF >/dev/null 2>&1 || lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd 2>/dev/null
 export MONO_IOMAP=all
