@@ -2,20 +2,31 @@ Imports MySql.Data.MySqlClient
 Partial Public Class trans
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Fills the purchase receipt's parameters and shows it.
+    ''' </summary>
     Private Sub ppreview()
+        preview(pcurrency, pforeign, pamount, ptotalpaid, pfigure, prnded, pcommission, pvat, "Purchase Transaction ", STATUS)
+    End Sub
+
+    ''' <summary>
+    ''' Fills a receipt's parameters from the boxes of the Purchases or Sales tab given, and shows
+    ''' it on the viewer for the user's paper.
+    ''' </summary>
+    Private Sub preview(ByVal cur As Control, ByVal foreign As Control, ByVal amount As Control, ByVal total As Control, ByVal figure As Control, ByVal rounded As Control, ByVal commission As Control, ByVal vat As Control, ByVal title As String, ByVal state As Control)
         GC.Collect()
 
         Try
 
             sletterhd()
             fcontact()
-            Dim ss As String = pcurrency.Text
-            Dim tc As String = pforeign.Text
+            Dim ss As String = cur.Text
+            Dim tc As String = foreign.Text
             ' Val reads only the leading number and yields 0 for empty text. An empty or zero
             ' foreign amount makes this division infinite or undefined, and the conversion to
             ' Decimal then throws, so no parameter below is set. Example: 1500 / 100 gives a rate
             ' of 15.
-            sr = Val(pamount.Text) / Val(pforeign.Text)
+            sr = Val(amount.Text) / Val(foreign.Text)
             ' This builds the rate line in the form "currency   :foreign amount  @ Rate opcur
             ' rate", for example "USD   :100  @ Rate opcur  15".
             Dim finrpram As String = ss & "   :" & tc & "  @ Rate " & opcur & "  " & sr
@@ -29,15 +40,15 @@ Partial Public Class trans
             pdname = "ID/Ppt #       : " & txtcustid.Text & vbCrLf & vbCrLf & "Names          : " & txtcustame.Text & vbCrLf & vbCrLf & "Nationality    : " & cnatinality.Text & vbCrLf & vbCrLf & "....................." & vbCrLf & vbCrLf & "Customer sign                           "
             pdname2 = "Contact        : " & contacts.Text & vbCrLf & vbCrLf & "Address        : " & caddress.Text & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "...............  " & vbCrLf & vbCrLf & Login.UsernameTextBox.Text & "'s sign"
             ' Non-numeric text prints as 0.00, and every amount is shown with two decimals.
-            pfigs = Format(Val(pamount.Text), "0.00") 'pfigures
-            recnd = Format(Val(ptotalpaid.Text), "0.00")
-            pifigs = Format(Val(pfigure.Text), "0.00")
-            rnded = Format(Val(prnded.Text), "0.00")
+            pfigs = Format(Val(amount.Text), "0.00") 'pfigures
+            recnd = Format(Val(total.Text), "0.00")
+            pifigs = Format(Val(figure.Text), "0.00")
+            rnded = Format(Val(rounded.Text), "0.00")
 
             ' In the hcav layout the rate is worked from the total paid instead of the amount.
             ' Example: 1530 / 100 gives 15.3, and this replaces the rate line built above.
             If hcav = True Then
-                sr = Val(ptotalpaid.Text) / Val(pforeign.Text)
+                sr = Val(total.Text) / Val(foreign.Text)
                 finrpram = ss & "   :" & tc & "  @ Rate " & opcur & "  " & sr
             End If
 
@@ -52,12 +63,12 @@ Partial Public Class trans
             dubhcv.LocalReport.SetParameters(parapams3)
             ' Commission and VAT go only to ReportViewer3 and dubinvoicerpv. A4hcv and dubhcv
             ' never receive them.
-            parapams4.Add(New Microsoft.Reporting.WinForms.ReportParameter("pcom", pcommission.Text))
+            parapams4.Add(New Microsoft.Reporting.WinForms.ReportParameter("pcom", commission.Text))
             ReportViewer3.LocalReport.SetParameters(parapams4)
 
             dubinvoicerpv.LocalReport.SetParameters(parapams4)
 
-            parapams20.Add(New Microsoft.Reporting.WinForms.ReportParameter("pvat", pvat.Text))
+            parapams20.Add(New Microsoft.Reporting.WinForms.ReportParameter("pvat", vat.Text))
             ReportViewer3.LocalReport.SetParameters(parapams20)
             dubinvoicerpv.LocalReport.SetParameters(parapams20)
 
@@ -146,7 +157,7 @@ Partial Public Class trans
             A4hcv.LocalReport.SetParameters(parapams11)
             dubhcv.LocalReport.SetParameters(parapams11)
 
-            parapams16.Add(New Microsoft.Reporting.WinForms.ReportParameter("rnames", "Purchase Transaction "))
+            parapams16.Add(New Microsoft.Reporting.WinForms.ReportParameter("rnames", title))
             ReportViewer3.LocalReport.SetParameters(parapams16)
             dubinvoicerpv.LocalReport.SetParameters(parapams16)
             A4hcv.LocalReport.SetParameters(parapams16)
@@ -164,7 +175,7 @@ Partial Public Class trans
             dubhcv.LocalReport.SetParameters(paramss)
 
             Dim paramst As New List(Of Microsoft.Reporting.WinForms.ReportParameter)
-            paramst.Add(New Microsoft.Reporting.WinForms.ReportParameter("rstates", STATUS.Text))
+            paramst.Add(New Microsoft.Reporting.WinForms.ReportParameter("rstates", state.Text))
             ReportViewer3.LocalReport.SetParameters(paramst)
             dubinvoicerpv.LocalReport.SetParameters(paramst)
             A4hcv.LocalReport.SetParameters(paramst)

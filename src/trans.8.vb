@@ -126,21 +126,7 @@ Partial Public Class trans
             SPRINTS()
             STATUS1.Text = "-"
             spreview()
-
-            If printpaper = "A4" Then Export(ReportViewer3.LocalReport)
-            If printpaper = "Duplicate paper" Then Export(dubinvoicerpv.LocalReport)
-            ' Printing must start from page one of the streams that Export just filled. A
-            ' printpaper value other than the two above exports nothing.
-            m_currentPageIndex = 0
-            Print()
-            ' The page streams are closed and dropped once printed, so the next print starts
-            ' empty.
-            If Not m_streams Is Nothing Then
-                For Each strm As Stream In m_streams
-                    strm.Close()
-                Next
-                m_streams = Nothing
-            End If
+            preceipt()
             Me.Visible = True
             ' Clearing the customer makes a second click stop at the customer checks instead of
             ' printing the same sale again.

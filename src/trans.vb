@@ -170,6 +170,7 @@ Partial Public Class trans
     ''' Fills the sale receipt's parameters, the sale twin of ppreview.
     ''' </summary>
     Private Sub spreview()
+        preview(scurrency, sforeign, samount, stotalreceived, sfigure, srnded, scommission, svat, "Sales Transaction ", STATUS1)
     End Sub
 
     ''' <summary>
@@ -204,6 +205,26 @@ Partial Public Class trans
         If m_streams Is Nothing OrElse m_streams.Count = 0 Then Exit Sub
         If Login.Lprinter.Text > " " Then PrintDocument1.PrinterSettings.PrinterName = Login.Lprinter.Text
         PrintDocument1.Print()
+    End Sub
+
+    ''' <summary>
+    ''' Prints the sale or purchase receipt on the user's paper, A4 or Duplicate paper.
+    ''' </summary>
+    Private Sub preceipt()
+        If printpaper = "A4" Then Export(ReportViewer3.LocalReport)
+        If printpaper = "Duplicate paper" Then Export(dubinvoicerpv.LocalReport)
+        ' Printing must start from page one of the streams that Export just filled. A
+        ' printpaper value other than the two above exports nothing.
+        m_currentPageIndex = 0
+        Print()
+        ' The page streams are closed and dropped once printed, so the next print starts
+        ' empty.
+        If Not m_streams Is Nothing Then
+            For Each strm As IO.Stream In m_streams
+                strm.Close()
+            Next
+            m_streams = Nothing
+        End If
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs) Handles PrintDocument1.PrintPage
