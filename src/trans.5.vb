@@ -3,6 +3,65 @@ Imports MySql.Data.MySqlClient
 Partial Public Class trans
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' "Process" on the Purchases tab: checks the purchase, records it with CPROCESS and prints its
+    ''' receipt, the purchase twin of sprint_Click.
+    ''' </summary>
+    Private Sub Pprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pprint.Click
+        Dim Ckdate As Date = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim [CDATE] As String = Ckdate.ToString("yyyy-MM-dd")
+
+        If txtcustid.Text > " " Then
+        Else MsgBox("Please Enter the file No.")
+            txtcustid.Text = "00000000" : Exit Sub
+        End If
+
+        ' No saved customer: the details tab opens with the file number filled in.
+        If CUSTOMER_TYPE.Text > " " Then
+        Else
+            purchsales.SelectTab(cdetails)
+            cid.Select()
+            psc.Text = "p" : psc.Visible = False
+            cid.Text = txtcustid.Text
+            MsgBox("Add customer details.") : Exit Sub
+        End If
+
+        If (stbacksys = 0) And (stsysdate <> [CDATE]) Then
+            MsgBox("System date is changed . You  are not allowed transact now . Ask Admin for help or you may try loging out and in again") : Exit Sub
+        End If
+
+        If Val(ptotalpaid.Text) > 0 Then Else MsgBox("Please Enter the Amount") : Exit Sub
+
+        ' Only on the newest invoice; otherwise the click ends with no message.
+        If Me.TXTCOUNTER.Text <> invoicecount.Text Then Exit Sub
+        If Val(ptotalpaid.Text) > Val(CUSTLIM.Text) And CUSTOMER_TYPE.Text = "Public" And transaction_type.Text = "cash" Then MsgBox("Transactions above " & Val(CUSTLIM.Text) & " can not be allowed for public customers") : Exit Sub
+        If transaction_type.Text <> "cash" Then
+            If accts.Text > " " Then Else MsgBox("Please Indicate receiving forex Account .") : Exit Sub
+            If accts1.Text > " " Then Else MsgBox("Please indicate the paying account.") : accts1.Select() : Exit Sub
+        End If
+        If transaction_type.Text = "cash" And Val(ptotalpaid.Text) > Val(cash.Text) Then MsgBox("cash at hand less") : Exit Sub
+
+        If sofund = True Then
+            sofunds = InputBox("Indicate source of funds", "Valderen Accounting  Edition", "")
+            sofundtxt.Text = "Source of funds : " & sofunds
+            If sofunds > "" Then Else Exit Sub
+        End If
+        If pfund = True Then
+            pfunds = InputBox("Indicate Purpose of funds", "Valderen Accounting  Edition", "")
+            pfundtxt.Text = "Purpose of Funds : " & pfunds
+            If pfunds > "" Then Else Exit Sub
+        End If
+
+        Me.CTTIME.Value = Now()
+        pincount()
+        CPROCESS()
+        STATUS.Text = "-"
+        ppreview()
+        preceipt()
+        ' A second click stops at the customer checks instead of recording the purchase again.
+        CUSTOMER_TYPE.Text = "" : txtcustid.Text = "" : txtcustame.Text = ""
+    End Sub
+
 
     ''' <summary>
     ''' Saves one foreign-currency purchase, posts its ledger rows and moves stock. Each step opens
@@ -32,6 +91,10 @@ Partial Public Class trans
 
         octime = Now
         sold = False
+        ' FEE: the local amount per foreign unit, at which the lot is later valued; a credit not
+        ' paid from the till is a cheque deposit ("chqdp").
+        sr = Val(pamount.Text) / Val(pforeign.Text)
+        If accts1.Text = "Local currency @ till" Then stype = "RECEIPT" Else stype = "chqdp"
         ' Implicit conversion from text, so pforeign must hold a number or this throws before any
         ' insert.
         FC = pforeign.Text
