@@ -397,7 +397,7 @@ Partial Public Class trans
         tamount.Text = ""
         ltrans.Text = "Transfer to"
         txtinvoiceno.Text = ""
-        invoicedate.Text = Now
+        invoicedate.Value = Now
 
         Dim conn As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
         Dim com2 As New MySql.Data.MySqlClient.MySqlCommand
@@ -448,7 +448,7 @@ Partial Public Class trans
             ' In receive mode ttransferto holds the sender's user name, which ireceive_Click
             ' writes to bby.
             ttransferto.Text = reader1.Item("user").ToString
-            invoicedate.Text = reader1.Item("TRANSACTION_DATE").ToString
+            invoicedate.Value = reader1.Item("TRANSACTION_DATE")
             tamount.Text = reader1.Item("CREDITED").ToString
             tcurrency.Text = reader1.Item("descr").ToString
             ltrans.Text = "Transfer from"
@@ -566,7 +566,7 @@ Partial Public Class trans
             tamount.Text = ""
             ltrans.Text = "Transfer to"
             txtinvoiceno.Text = ""
-            invoicedate.Text = Now
+            invoicedate.Value = Now
             isend.Enabled = True
             isend.Text = "send"
             tcurrency.Enabled = True

@@ -202,7 +202,7 @@ Partial Public Class trans
 
         srate = Math.Round(srate, 4)
         lrates.Text = "1 " & TXpcurrency & "@" & srate & opcur
-        invoicedate.Text = INVDATE
+        invoicedate.Value = INVDATE
         CUSTOMER_TYPE.Text = CUSTOMERTYPE
         transaction_type.Text = transactiontype
         txtcustid.Text = txcustid
@@ -249,7 +249,7 @@ Partial Public Class trans
         compurfile.Parameters.AddWithValue("@inv", STINV)
         If ppconn.State = ConnectionState.Closed Then ppconn.Open()
         ' This placeholder time is replaced by the stored Ttime when a row is found.
-        CTTIME.Text = Now()
+        CTTIME.Value = Now()
 
         readpfile = compurfile.ExecuteReader()
 
@@ -295,7 +295,7 @@ Partial Public Class trans
 
         PPPPPRATE = Math.Round(PPPPPRATE, 4)
         Lrate.Text = "1 " & TXpcurrency & "@" & PPPPPRATE & opcur
-        invoicedate.Text = INVDATE
+        invoicedate.Value = INVDATE
         CUSTOMER_TYPE.Text = CUSTOMERTYPE
         transaction_type.Text = transactiontype
         txtcustid.Text = txcustid

@@ -455,7 +455,7 @@ Partial Public Class trans
     ''' falls back to the purchase and sales view.
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        CTTIME.Text = Now
+        CTTIME.Value = Now
         STFOUND = False
         ReportViewer3.Visible = False
         ReportViewer2.Visible = False
