@@ -30,6 +30,17 @@ Public Module db
         Return t
     End Function
 
+    ''' <summary>Runs a statement; args are its parameters @0, @1, ...</summary>
+    Public Sub exec(ByVal sql As String, ByVal ParamArray args() As Object)
+        Using c As New MySqlConnection(connstr), cmd As New MySqlCommand(sql, c)
+            For i = 0 To args.Length - 1
+                cmd.Parameters.AddWithValue("@" & i, args(i))
+            Next
+            c.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     Public Function value(ByVal sql As String, ByVal ParamArray args() As Object) As Object
         Dim t = rows(sql, args)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))

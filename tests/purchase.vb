@@ -5,17 +5,6 @@ Imports MySql.Data.MySqlClient
 ''' purchase's FEE, and the receipt printed on the user's receipt printer.
 ''' </summary>
 Public Class purchase
-    ''' <summary>Runs SQL against the program's database; args are its parameters @0, @1, ...</summary>
-    Private Shared Sub exec(ByVal sql As String, ByVal ParamArray args() As Object)
-        Using c As New MySqlConnection(db.connstr), cmd As New MySqlCommand(sql, c)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@" & i, args(i))
-            Next
-            c.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>
     ''' A fresh database with the Administrator "admin", the home currency BWP and USD (buy 10,
     ''' sell 12, commission 1%, VAT 10%) as the rates screen saves them, the Public customer C1 as
@@ -25,15 +14,15 @@ Public Class purchase
         db.reset()
         ui.run(Sub() signin.administrator("admin", "pw1"))
         Dim ins = "INSERT INTO MCURRENCY (currency_code,Qty_in_stock,VAR,CURRENCY_SYMBOL,DESCRIPTION,commission,Bcommission,VAT_PERCENT,SRATE1,SRATE2,SRATE3,SRATE4,BRATE1,BRATE2,BRATE3,BRATE4,format,home,ratelock)VALUES('0000','0',@0,@1,@2,@3,@4,@5,@6,@6,@6,@6,@7,@7,@7,@7,0,@8,0)"
-        exec(ins, "", "BWP", "Pula", 0, 0, 0, 1, 1, 1)
-        exec("UPDATE accts SET acur =@0 where acur='Home'", "BWP")
-        exec(ins, "", "USD", "Dollar", 1, 1, 10, 12, 10, 0)
-        exec("INSERT INTO CUSTOMER_DETAIL (FILE_NO,SURNAME, FIRSTNAMES,CUSTOMER_TYPE,REGISTRATION_DATE,CUSTOMER_NAME,POSTAL_ADDRESS,cell,TELEPHONE_WORK,NATIONALITY,cemail,alstatus,occupation) VALUES ('C1','Moyo','Ann','Public','2099-01-01','Moyo Ann','Box 1','71','31','Botswana','','Normal','Non')")
-        exec("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,DEBITED,DEBITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks)VALUES ('BT1',CURDATE(),'BWP',5000,5000,'Local currency @ till','admin','DEBIT','Capital','Deposit','T1',0,0,'admin','')")
+        db.exec(ins, "", "BWP", "Pula", 0, 0, 0, 1, 1, 1)
+        db.exec("UPDATE accts SET acur =@0 where acur='Home'", "BWP")
+        db.exec(ins, "", "USD", "Dollar", 1, 1, 10, 12, 10, 0)
+        db.exec("INSERT INTO CUSTOMER_DETAIL (FILE_NO,SURNAME, FIRSTNAMES,CUSTOMER_TYPE,REGISTRATION_DATE,CUSTOMER_NAME,POSTAL_ADDRESS,cell,TELEPHONE_WORK,NATIONALITY,cemail,alstatus,occupation) VALUES ('C1','Moyo','Ann','Public','2099-01-01','Moyo Ann','Box 1','71','31','Botswana','','Normal','Non')")
+        db.exec("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,DEBITED,DEBITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks)VALUES ('BT1',CURDATE(),'BWP',5000,5000,'Local currency @ till','admin','DEBIT','Capital','Deposit','T1',0,0,'admin','')")
     End Sub
 
     ''' <summary>Sets the user's receipt printer and paper in User settings, as a user does.</summary>
-    Private Shared Sub settings(ByVal printer As String, ByVal paper As String)
+    Public Shared Sub settings(ByVal printer As String, ByVal paper As String)
         ui.run(Sub()
                    signin.user("admin", "pw1")
                    ui.forms.Login.UserSettingsToolStripMenuItem.PerformClick()
@@ -147,8 +136,8 @@ Public Class purchase
     <Fact>
     Public Sub a_purchase_paid_from_a_bank_account_credits_it_as_a_cheque_deposit()
         setup()
-        exec("INSERT INTO ACCTS (cat,subcat,name,acur)VALUES ('Asset','Current Assets','Bank','BWP')")
-        exec("INSERT INTO CUSTOMER_DETAIL (FILE_NO,SURNAME, FIRSTNAMES,CUSTOMER_TYPE,REGISTRATION_DATE,CUSTOMER_NAME,POSTAL_ADDRESS,cell,TELEPHONE_WORK,NATIONALITY,cemail,alstatus,occupation) VALUES ('C2','Bank','Fnb','Bank','2099-01-01','Bank Fnb','','','','','','Normal','Non')")
+        db.exec("INSERT INTO ACCTS (cat,subcat,name,acur)VALUES ('Asset','Current Assets','Bank','BWP')")
+        db.exec("INSERT INTO CUSTOMER_DETAIL (FILE_NO,SURNAME, FIRSTNAMES,CUSTOMER_TYPE,REGISTRATION_DATE,CUSTOMER_NAME,POSTAL_ADDRESS,cell,TELEPHONE_WORK,NATIONALITY,cemail,alstatus,occupation) VALUES ('C2','Bank','Fnb','Bank','2099-01-01','Bank Fnb','','','','','','Normal','Non')")
         ui.run(Sub()
                    signin.user("admin", "pw1")
                    With ui.forms.trans

@@ -28,15 +28,9 @@ Public Class transjobs
         [next].Focus() : ui.pump()
     End Sub
 
-    ''' <summary>
-    ''' Clicks a button whose job ends with a receipt. The receipt definitions are another job
-    ''' (issue 8): while one is missing its viewer throws, after the job's rows are written.
-    ''' </summary>
+    ''' <summary>Clicks a button and lets its job run to the end.</summary>
     Public Shared Sub click(ByVal b As Button)
-        Try
-            b.PerformClick()
-        Catch ex As InvalidOperationException When ex.Message.Contains("report definition")
-        End Try
+        b.PerformClick()
         ui.pump()
     End Sub
 
@@ -63,32 +57,21 @@ Public Class transjobs
         ui.pump()
     End Sub
 
-    ''' <summary>Runs a statement on the database; args are its parameters @0, @1, ...</summary>
-    Public Shared Sub run(ByVal sql As String, ByVal ParamArray args() As Object)
-        Using c As New MySql.Data.MySqlClient.MySqlConnection(db.connstr), cmd As New MySql.Data.MySqlClient.MySqlCommand(sql, c)
-            For i = 0 To args.Length - 1
-                cmd.Parameters.AddWithValue("@" & i, args(i))
-            Next
-            c.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>
     ''' A cash purchase from the till into "Foreign currency", its rows written as CPROCESS
     ''' (trans.5.vb) writes them, with no commission and no rounding; FEE holds the rate paid.
     ''' </summary>
     Public Shared Sub purchase(ByVal inv As String, ByVal cur As String, ByVal foreign As Decimal, ByVal rate As Decimal)
         Dim local = foreign * rate, day = Today.ToString("yyyy-MM-dd")
-        run("INSERT INTO PURCHASE_TRANSACTION_currency (STATUS,INVOICE_NO,sold,TDATE,CUSTOMER_TYPE,TRANSACTION_TYPE,ID_NO,SALES_OPTION,tcurrency,QTY,FEE,AMOUNT,VAT_AMOUNT,commission,hideratE,PULA,RNDOFF,TOTAL,TTIME,USER,DISC,REMARKS,CONTACT,custname,soldfig,bal,ACCTCODE,ACCTCODE1,termid,upload,pfund,sofund) VALUES ('ACTIVE',@0,0,@1,'Public','cash','ID1',1,@2,@3,@5,@4,0,0,@5,@3,0,@3,@6,'admin','','','/','John Doe',0,@4,'Foreign currency','Local currency @ till','T1',0,'Not requested','Not requested')", inv, day, cur, local, foreign, rate, Now.ToLongTimeString())
+        db.exec("INSERT INTO PURCHASE_TRANSACTION_currency (STATUS,INVOICE_NO,sold,TDATE,CUSTOMER_TYPE,TRANSACTION_TYPE,ID_NO,SALES_OPTION,tcurrency,QTY,FEE,AMOUNT,VAT_AMOUNT,commission,hideratE,PULA,RNDOFF,TOTAL,TTIME,USER,DISC,REMARKS,CONTACT,custname,soldfig,bal,ACCTCODE,ACCTCODE1,termid,upload,pfund,sofund) VALUES ('ACTIVE',@0,0,@1,'Public','cash','ID1',1,@2,@3,@5,@4,0,0,@5,@3,0,@3,@6,'admin','','','/','John Doe',0,@4,'Foreign currency','Local currency @ till','T1',0,'Not requested','Not requested')", inv, day, cur, local, foreign, rate, Now.ToLongTimeString())
         For Each line In {"DEBITED,DEBITEDs|'Foreign currency','DEBIT','Local currency @ till','RECEIPT'", "DEBITED,DEBITEDs|'Purchases','DEBIT','Local currency @ till','RECEIPT'",
                           "CREDITED,CREDITEDs|'Local currency @ till','CREDIT','Foreign currency',NULL", "CREDITED,CREDITEDs|'Supplier','CREDIT','Purchases','RECEIPT'"}
             Dim part = line.Split("|"c)
-            run("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR," & part(0) & ",ACCOUNT_NAME,BANKING,PR,Type,bBY,termid,upload,intert,user,tremaks,pfund,sofund) VALUES (@0,@1,@2,@3,@4," & part(1) & ",'John Doe','T1',0,0,'admin','','Not requested','Not requested')", inv, day, cur, local, foreign)
+            db.exec("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR," & part(0) & ",ACCOUNT_NAME,BANKING,PR,Type,bBY,termid,upload,intert,user,tremaks,pfund,sofund) VALUES (@0,@1,@2,@3,@4," & part(1) & ",'John Doe','T1',0,0,'admin','','Not requested','Not requested')", inv, day, cur, local, foreign)
         Next
-        run("UPDATE MCURRENCY SET QTY_IN_STOCK =(QTY_IN_STOCK+@0) WHERE CURRENCY_SYMBOL=@1", foreign, cur)
-        run("UPDATE MCURRENCY SET QTY_IN_STOCK =(QTY_IN_STOCK-@0) WHERE HOME=1", local)
-        run("UPDATE invoicecount SET purchinvoice =@0", inv.Substring(1))
+        db.exec("UPDATE MCURRENCY SET QTY_IN_STOCK =(QTY_IN_STOCK+@0) WHERE CURRENCY_SYMBOL=@1", foreign, cur)
+        db.exec("UPDATE MCURRENCY SET QTY_IN_STOCK =(QTY_IN_STOCK-@0) WHERE HOME=1", local)
+        db.exec("UPDATE invoicecount SET purchinvoice =@0", inv.Substring(1))
     End Sub
 
     ''' <summary>
@@ -99,13 +82,14 @@ Public Class transjobs
     Public Shared Sub setup()
         db.reset()
         ui.run(Sub() signin.administrator("admin", "pw1"))
+        Global.fenviza.Tests.purchase.settings("PDF", "A4")
         ui.run(Sub()
                    open()
                    rate("BWP", "Local currency") : rate("BWP", "Local currency")
                    rate("USD", "Forex stock", "12", "10", "2", "12")
                    customer("ID1", "Doe", "John")
                End Sub)
-        run("INSERT INTO accts (cat,subcat,name,acur) VALUES ('Asset','Current Assets','Bank','BWP')")
+        db.exec("INSERT INTO accts (cat,subcat,name,acur) VALUES ('Asset','Current Assets','Bank','BWP')")
         purchase("P1", "USD", 200, 10)
     End Sub
 
@@ -195,7 +179,7 @@ Public Class transjobs
     <Fact>
     Public Sub a_sale_is_held_to_the_customer_limit_the_till_and_warned_of_short_stock()
         setup()
-        run("UPDATE userpwd SET customerlimit=1000")
+        db.exec("UPDATE userpwd SET customerlimit=1000")
         ui.run(Sub()
                    open()
                    quote("USD", "100")
@@ -205,8 +189,8 @@ Public Class transjobs
                    click(ui.forms.trans.sprint)
                End Sub)
         Assert.Equal(0L, db.value("SELECT count(*) FROM sales_transaction_currency"))
-        run("UPDATE userpwd SET customerlimit=10000")
-        run("UPDATE purchase_transaction_currency SET bal=50")
+        db.exec("UPDATE userpwd SET customerlimit=10000")
+        db.exec("UPDATE purchase_transaction_currency SET bal=50")
         ui.run(Sub()
                    open()
                    quote("USD", "100")
@@ -257,7 +241,7 @@ Public Class transjobs
                        Assert.Contains("You are not permited to reverse ", ui.said)
                    End With
                End Sub)
-        run("UPDATE userpwd SET revt=1")
+        db.exec("UPDATE userpwd SET revt=1")
         ui.run(Sub()
                    open()
                    With ui.forms.trans
@@ -279,8 +263,8 @@ Public Class transjobs
     <Fact>
     Public Sub a_purchase_that_valued_a_sale_is_not_reversed_until_other_stock_covers_it()
         setup()
-        run("UPDATE userpwd SET revt=1")
-        run("UPDATE purchase_transaction_currency SET soldfig=150, bal=50, sold=1")
+        db.exec("UPDATE userpwd SET revt=1")
+        db.exec("UPDATE purchase_transaction_currency SET soldfig=150, bal=50, sold=1")
         ui.run(Sub()
                    open()
                    With ui.forms.trans
@@ -347,12 +331,14 @@ Public Class transjobs
     <Fact>
     Public Sub a_bank_entry_is_browsed_and_reversed()
         setup()
-        run("UPDATE userpwd SET revt=1")
+        db.exec("UPDATE userpwd SET revt=1")
         ui.run(Sub()
                    open()
                    entry("Deposit", "BWP", Nothing, "Bank", "500")
                    entry("Inter assets", "BWP", "Bank", "Local currency @ till", "100")
                    With ui.forms.trans
+                       click(.Button7)
+                       Assert.Equal("BT2", .txtinvoiceno.Text)
                        click(.Button7)
                        Assert.Equal("BT1", .txtinvoiceno.Text)
                        Assert.Equal("Bank", .bto.Text)
@@ -370,7 +356,7 @@ Public Class transjobs
     <Fact>
     Public Sub interteller_transfers_are_sent_received_and_rejected()
         setup()
-        run("INSERT INTO userpwd (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle) SELECT '@clerk','pw2','clerk','Teller',1000,'user2',upicture,1,0,1,1,1,1,1,0,sysdate,printer,printerpaper,rndstyle FROM userpwd")
+        db.exec("INSERT INTO userpwd (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle) SELECT '@clerk','pw2','clerk','Teller',1000,'user2',upicture,1,0,1,1,1,1,1,0,sysdate,printer,printerpaper,rndstyle FROM userpwd")
         ui.run(Sub()
                    open()
                    With ui.forms.trans
@@ -416,7 +402,7 @@ Public Class transjobs
                        Assert.Equal({"1000", "20", "2.4", "977.6", "977.60"}, {.pamount.Text, .pcommission.Text, .pvat.Text, .ptotalpaid.Text, .prnded.Text})
                    End With
                End Sub)
-        run("INSERT INTO comstruct (cfrom, cto, com) VALUES (0, 5000, 30)")
+        db.exec("INSERT INTO comstruct (cfrom, cto, com) VALUES (0, 5000, 30)")
         ui.run(Sub()
                    open()
                    mbstart.srndstyl = "More to customer"
