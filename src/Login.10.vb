@@ -31,7 +31,7 @@ Partial Public Class Login
         trans.Show()
         trans.WindowState = FormWindowState.Normal
     End Sub
-    Private Sub ExpenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExpenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
         Lreport.Visible = False
         sdate.Visible = False
         Lto.Visible = False
@@ -124,6 +124,115 @@ Partial Public Class Login
 
     End Sub
 
+
+    ''' <summary>
+    ''' Set while a report runs, so that its own refill of a filter's list (BSHEET and incomest
+    ''' refill acct's) does not run it again.
+    ''' </summary>
+    Dim reporting As Boolean
+
+    ''' <summary>
+    ''' Shows a report's filters (the dates, teller, terminal, and extra: acct or pslname), names it
+    ''' in Lreport and rtype, presets the terminal and teller to the signed-in user's (a Teller
+    ''' cannot pick another), hides every viewer, then runs the report, which shows its own.
+    ''' </summary>
+    Private Sub showreport(ByVal caption As String, ByVal type As String, ByVal dates As Boolean, ByVal teller As Boolean, ByVal terminal As Boolean, Optional ByVal extra As Control = Nothing)
+        reporting = True
+        Lreport.Visible = True
+        Lreport.Text = caption
+        sdate.Visible = dates
+        Lto.Visible = dates
+        edate.Visible = dates
+        Lteller.Visible = teller
+        cteller.Visible = teller
+        Ltermid.Visible = terminal
+        ctermid.Visible = terminal
+        acct.Visible = extra Is acct
+        pslname.Visible = extra Is pslname
+        For Each viewer As ReportViewer In {Reportdaily, tbViewer1, accountViewer1, ReportViewer1, ReportViewer2, ReportViewer3, smdailyrviewer, pslistReportViewer, stockvaluerv}
+            viewer.Visible = False
+        Next
+        rtype.Text = type
+        cteller.Text = UsernameTextBox.Text
+        ctermid.Text = Termid.Text
+        cteller.Enabled = userst.Text <> "Teller"
+        reporting = False
+        rerun()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the report that rtype names again when a filter changes.
+    ''' </summary>
+    Private Sub rerun() Handles sdate.ValueChanged, edate.ValueChanged, cteller.SelectedIndexChanged, ctermid.SelectedIndexChanged, acct.SelectedIndexChanged, pslname.SelectedIndexChanged
+        If reporting Then Exit Sub
+        reporting = True
+        Try
+            Select Case rtype.Text
+                Case "btr" : termiddailcode()
+                Case "stv" : stockvalue()
+                Case "smd" : smdaily()
+                Case "psl" : pslist()
+                Case "ttr" : tellerdailcode()
+                Case "itr" : dailcode()
+                Case "uns" : unsoldstock()
+                Case "ret" : mreturns()
+                Case "inc" : incomest()
+                Case "acs" : acctstate()
+                Case "tb" : tb()
+                Case "bs" : BSHEET()
+            End Select
+        Finally
+            reporting = False
+        End Try
+    End Sub
+
+    Private Sub SummerizedDailyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SummerizedDailyToolStripMenuItem.Click
+        showreport("Daily summary from", "smd", True, True, True)
+    End Sub
+
+    Private Sub PurchaseAndSalesTransactionListToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PurchaseAndSalesTransactionListToolStripMenuItem.Click
+        showreport("Transaction list from", "psl", True, False, True, pslname)
+    End Sub
+
+    Private Sub TellerReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TellerReportToolStripMenuItem.Click
+        showreport("Teller transaction report from", "ttr", True, True, True)
+    End Sub
+
+    Private Sub InterbranchTransactionReportToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InterbranchTransactionReportToolStripMenuItem.Click
+        showreport("Interbranch transaction report from", "itr", True, False, False)
+    End Sub
+
+    Private Sub UnsoldStockToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UnsoldStockToolStripMenuItem.Click
+        showreport("Unsold stock", "uns", False, False, True)
+    End Sub
+
+    Private Sub ReturnsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReturnsToolStripMenuItem.Click
+        showreport("Returns from", "ret", True, False, True, pslname)
+    End Sub
+
+    Private Sub IncomeStatementToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles IncomeStatementToolStripMenuItem.Click
+        showreport("Income statement from", "inc", True, False, False)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the accounts in acct (ACCTDST.accts), then shows the statement of the first.
+    ''' </summary>
+    Private Sub AccountStatementToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AccountStatementToolStripMenuItem.Click
+        reporting = True
+        ACCTDST.accts.Clear()
+        Dim da As New MySqlDataAdapter("SELECT name FROM accts", ConnStr)
+        da.Fill(ACCTDST.accts)
+        da.Dispose()
+        showreport("Account statement from", "acs", True, False, False, acct)
+    End Sub
+
+    Private Sub TrialBalanceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TrialBalanceToolStripMenuItem.Click
+        showreport("Trial balance from", "tb", True, False, False)
+    End Sub
+
+    Private Sub BalanceSheetToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BalanceSheetToolStripMenuItem.Click
+        showreport("Balance sheet, income from", "bs", True, False, False)
+    End Sub
 
     Private Sub CommisionToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CommisionToolStripMenuItem.Click
         cstruct.Hide()

@@ -239,6 +239,13 @@ Partial Public Class Login
 
         dr.Dispose()
         txnid.Dispose()
+        ' ctermid lists this terminal and every terminal in the ledger.
+        Dim termids As New DataTable
+        Dim tda As New MySqlDataAdapter("SELECT termid FROM invoicecount UNION SELECT termid FROM acct_transactions", ConnStr)
+        tda.Fill(termids)
+        tda.Dispose()
+        ctermid.Items.Clear()
+        ctermid.Items.AddRange(termids.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray)
 
         BSTART.MinimizeBox = True
         BSTART.Visible = False

@@ -255,4 +255,46 @@ Partial Public Class Login
         Me.ReportViewer2.RefreshReport()
     End Sub
 
+    ''' <summary>
+    ''' Lists the purchases or the sales (pslname) of the terminal between sdate and edate into
+    ''' Pcurrtrans.unsold, with their local value, then shows pslistReportViewer.
+    ''' </summary>
+    Private Sub pslist()
+        sletterhd()
+        Pcurrtrans.unsold.Clear()
+        Dim dfrom As String = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")
+        Dim dto As String = Date.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")
+        Dim Databasee As MySqlConnection = New MySqlConnection(ConnStr)
+        Dim Commande As MySqlCommand = New MySqlCommand
+        Commande.Connection = Databasee
+        Commande.CommandText = "SELECT * FROM " & If(pslname.Text = "Sales", "SALES", "PURCHASE") & "_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE'" _
+            & " and termid=@termid and Tdate >=@dfrom and Tdate <=@dto"
+        Commande.Parameters.AddWithValue("@termid", ctermid.Text)
+        Commande.Parameters.AddWithValue("@dfrom", dfrom)
+        Commande.Parameters.AddWithValue("@dto", dto)
+        Databasee.Open()
+        dr = Commande.ExecuteReader
+        While dr.Read
+            dsNewRow = Pcurrtrans.unsold.NewRow
+            dsNewRow("TDATE") = dr("TDATE").ToString
+            dsNewRow("Pcurrency") = dr("tcurrency").ToString
+            dsNewRow("Trans") = pslname.Text
+            dsNewRow("customer_type") = dr("customer_type").ToString
+            dsNewRow("INVOICENO") = dr("INVOICE_NO").ToString
+            dsNewRow("custname") = dr("custname").ToString
+            ' The foreign amount, its rate and the local amount (QTY holds the local amount).
+            dsNewRow("bal") = dr("amount")
+            dsNewRow("prate") = dr("fee")
+            dsNewRow("pequiv") = dr("qty")
+            Pcurrtrans.unsold.Rows.Add(dsNewRow)
+        End While
+        Databasee.Close()
+        Commande.Dispose()
+        dr.Dispose()
+        Databasee.Dispose()
+
+        pslistReportViewer.Visible = True
+        pslistReportViewer.RefreshReport()
+    End Sub
+
 End Class

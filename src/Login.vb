@@ -93,6 +93,24 @@ Enter your User Name", "Valderen Accounting Edition")
     ''' Fills ACCTDST.stockvalue with each currency's stock and its value as at sdate for ctermid.
     ''' </summary>
     Public Sub stockvalue()
+        sletterhd()
+        ACCTDST.stockvalue.Clear()
+        Dim asat As String = Date.ParseExact(sdate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")
+        ' Stock and its cost come from the Foreign currency account's lines up to sdate: the
+        ' foreign amounts (DEBITEDS, CREDITEDS) and their local cost (DEBITED, CREDITED).
+        Dim da As New MySqlDataAdapter("SELECT m.CURRENCY_SYMBOL, IFNULL(SUM(a.DEBITEDS - a.CREDITEDS), 0) AS QTY_IN_STOCK, IFNULL(SUM(a.DEBITED - a.CREDITED), 0) AS value" _
+            & " FROM mcurrency m LEFT JOIN ACCT_TRANSACTIONS a ON a.DESCR = m.CURRENCY_SYMBOL AND a.ACCOUNT_NAME = 'Foreign currency' AND a.bBY <> 'interwait'" _
+            & " AND a.termid = @termid AND a.transaction_date <= @asat WHERE m.home = 0 GROUP BY m.CURRENCY_SYMBOL", ConnStr)
+        da.SelectCommand.Parameters.AddWithValue("@termid", ctermid.Text)
+        da.SelectCommand.Parameters.AddWithValue("@asat", asat)
+        da.Fill(ACCTDST.stockvalue)
+        da.Dispose()
+        ' The rate is the average cost of a unit in stock.
+        For Each row As DataRow In ACCTDST.stockvalue.Rows
+            row("rate") = If(row("QTY_IN_STOCK") = 0, 0, Math.Round(row("value") / row("QTY_IN_STOCK"), 4))
+        Next
+        stockvaluerv.Visible = True
+        stockvaluerv.RefreshReport()
     End Sub
 
 End Class

@@ -16,7 +16,10 @@ Public Class tbdst
         Inherits typedtable
 
         Public Sub New()
-            MyBase.New("ACCT_TRANSACTIONS")
+            MyBase.New("ACCT_TRANSACTIONS", "INVOICE_NO", GetType(String), "TRANSACTION_DATE", GetType(Date), "DESCR", GetType(String),
+                "DEBITED", GetType(Decimal), "DEBITEDS", GetType(Decimal), "CREDITED", GetType(Decimal), "CREDITEDS", GetType(Decimal),
+                "ACCOUNT_NAME", GetType(String), "bBY", GetType(String), "BANKING", GetType(String), "PR", GetType(String),
+                "Type", GetType(String), "Termid", GetType(String), "USER", GetType(String))
         End Sub
     End Class
 End Class
