@@ -27,9 +27,10 @@ Public Class reports
     End Sub
 
     ''' <summary>Signs in on the posted database, sets the dates, and runs body on Login.</summary>
-    Private Shared Sub report(ByVal sdate As Date, ByVal edate As Date, ByVal body As Action(Of fenviza.Login))
+    Private Shared Sub report(ByVal sdate As Date, ByVal edate As Date, ByVal body As Action(Of fenviza.Login), Optional ByVal right As String = "Administrator")
         db.reset()
         ui.run(Sub() signin.administrator("admin", "pw1"))
+        db.rows("UPDATE userpwd SET USER_RIGHT = @0", right)
         insert("mcurrency", "CURRENCY_SYMBOL", "BWP", "VAR", "var1", "home", True)
         insert("mcurrency", "CURRENCY_SYMBOL", "USD", "VAR", "var2", "home", False)
         Const till = "Local currency @ till", fc = "Foreign currency"
@@ -47,13 +48,19 @@ Public Class reports
         ledger("S1", "2024-03-06", "Sales", 0, 0, 480, 40, "Bob", till)
         ledger("S1", "2024-03-06", till, 480, 40, 0, 0, "Bob", fc)
         ledger("S1", "2024-03-06", "Cost of Sales", 400, 40, 0, 0, "Bob", fc)
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
-                   Dim login = ui.forms.Login
-                   login.sdate.Value = sdate
-                   login.edate.Value = edate
-                   body(login)
-               End Sub)
+        Try
+            ui.run(Sub()
+                       signin.user("admin", "pw1")
+                       Dim login = ui.forms.Login
+                       login.sdate.Value = sdate
+                       login.edate.Value = edate
+                       body(login)
+                   End Sub)
+        Finally
+            ' ui.run sets up again only the module fields that have initializers; a Teller's
+            ' right would stay in STADMIN and lock USERPG in the tests that follow.
+            fenviza.mbstart.STADMIN = Nothing
+        End Try
     End Sub
 
     ''' <summary>The value a report shows for a parameter.</summary>
@@ -98,6 +105,15 @@ Public Class reports
                                            Assert.Equal({"S1"}, col(login.Pcurrtrans._pcurrtrans, "invoiceno"))
                                            Assert.True(login.smdailyrviewer.Visible)
                                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub a_teller_sees_only_his_own_summary()
+        report(#3/6/2024#, #3/6/2024#, Sub(login)
+                                           login.SummerizedDailyToolStripMenuItem.PerformClick()
+                                           Assert.Equal("admin", login.cteller.Text)
+                                           Assert.False(login.cteller.Enabled)
+                                       End Sub, "Teller")
     End Sub
 
     <Fact>
