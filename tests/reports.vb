@@ -48,19 +48,13 @@ Public Class reports
         ledger("S1", "2024-03-06", "Sales", 0, 0, 480, 40, "Bob", till)
         ledger("S1", "2024-03-06", till, 480, 40, 0, 0, "Bob", fc)
         ledger("S1", "2024-03-06", "Cost of Sales", 400, 40, 0, 0, "Bob", fc)
-        Try
-            ui.run(Sub()
-                       signin.user("admin", "pw1")
-                       Dim login = ui.forms.Login
-                       login.sdate.Value = sdate
-                       login.edate.Value = edate
-                       body(login)
-                   End Sub)
-        Finally
-            ' ui.run sets up again only the module fields that have initializers; a Teller's
-            ' right would stay in STADMIN and lock USERPG in the tests that follow.
-            fenviza.mbstart.STADMIN = Nothing
-        End Try
+        ui.run(Sub()
+                   signin.user("admin", "pw1")
+                   Dim login = ui.forms.Login
+                   login.sdate.Value = sdate
+                   login.edate.Value = edate
+                   body(login)
+               End Sub)
     End Sub
 
     ''' <summary>The value a report shows for a parameter.</summary>
