@@ -27,7 +27,12 @@ Public Module ui
     ''' <summary>Sets modules' fields up again, as the program does when it first touches them.</summary>
     Private Sub touch(ByVal ParamArray modules() As String)
         For Each m As String In modules
-            GetType(fenviza.BSTART).Assembly.GetType("fenviza." & m).TypeInitializer.Invoke(Nothing, Nothing)
+            Dim t = GetType(fenviza.BSTART).Assembly.GetType("fenviza." & m)
+            ' Fields with no initializer are emptied too, as at a start.
+            For Each f In t.GetFields(BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Where(Function(x) Not x.IsLiteral AndAlso Not x.IsInitOnly)
+                f.SetValue(Nothing, If(f.FieldType.IsValueType, Activator.CreateInstance(f.FieldType), Nothing))
+            Next
+            t.TypeInitializer.Invoke(Nothing, Nothing)
         Next
     End Sub
 
