@@ -95,4 +95,55 @@ Enter your User Name", "Valderen Accounting Edition")
     Public Sub stockvalue()
     End Sub
 
+    ''' <summary>
+    ''' Signs the user out: closes the forms opened from here, hides the menu and the report area,
+    ''' and asks for a user name and password again as at start.
+    ''' </summary>
+    Private Sub signout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles signout.Click
+        For Each f As Form In My.Application.OpenForms.Cast(Of Form).ToArray()
+            If f IsNot Me AndAlso f IsNot BSTART Then f.Close()
+        Next
+        ExpenseToolStripMenuItem_Click(Nothing, Nothing)
+        ReportViewer3.Visible = False : stockvaluerv.Visible = False : acct.Visible = False : pslname.Visible = False
+        signoutpic.Visible = False : signout.Visible = False : change.Visible = False
+        uPictureBox.Visible = True
+        PasswordTextBox.Text = ""
+        ' Login_Load fills the users again.
+        User.USERPWD.Clear()
+        stusername = InputBox("
+Good day
+Please
+Enter your User Name", "Valderen Accounting Edition")
+        Login_Load(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Switches the place under the photo between Sign out and Change Photo.
+    ''' </summary>
+    Private Sub signoutpic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles signoutpic.Click
+        change.Visible = signout.Visible
+        signout.Visible = Not change.Visible
+    End Sub
+
+    ''' <summary>
+    ''' Saves a chosen picture as the signed-in user's photo and shows it.
+    ''' </summary>
+    Private Sub change_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles change.Click
+        Dim fd As New OpenFileDialog
+        fd.Filter = "Picture Files (*)|*.bmp;*.gif;*.jpg"
+        If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
+            Dim foto As Byte() = IO.File.ReadAllBytes(fd.FileName)
+            Dim mycon As New MySqlConnection(ConnStr)
+            Dim upcmd As New MySqlCommand("UPDATE userpwd SET upicture = @img WHERE user_name = @uname", mycon)
+            upcmd.Parameters.AddWithValue("@img", foto)
+            upcmd.Parameters.AddWithValue("@uname", UsernameTextBox.Text)
+            mycon.Open()
+            upcmd.ExecuteNonQuery()
+            mycon.Close()
+            mycon.Dispose()
+            uPictureBox.BackgroundImage = Image.FromStream(New IO.MemoryStream(foto))
+            signoutpic.BackgroundImage = uPictureBox.BackgroundImage
+        End If
+    End Sub
+
 End Class
