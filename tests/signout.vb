@@ -20,11 +20,9 @@ Public Class signout
 
     <Fact>
     Public Sub a_user_signs_out_and_another_signs_in()
-        db.reset()
-        ui.run(Sub() signin.administrator("admin", "pw1"))
+        users.withteller()
         ui.run(Sub()
                    signin.user("admin", "pw1")
-                   users.create("teller1", "pw2", "Teller")
                    Assert.True(ui.forms.trans.Visible)
                    ui.answers.Enqueue("teller1")
                    With ui.forms.Login
@@ -48,12 +46,11 @@ Public Class signout
 
     <Fact>
     Public Sub a_changed_photo_is_saved_shown_and_kept()
-        db.reset()
+        users.fresh()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "fenviza-photo.bmp")
         Using b As New Bitmap(7, 5)
             b.Save(path, Imaging.ImageFormat.Bmp)
         End Using
-        ui.run(Sub() signin.administrator("admin", "pw1"))
         ui.run(Sub()
                    signin.user("admin", "pw1")
                    With ui.forms.Login
