@@ -15,7 +15,11 @@ Public Class cstruct
         sql = "SELECT * FROM comstruct ORDER BY cfrom ASC"
         da = New MySqlDataAdapter(sql, cb)
         Dim cbl As New MySqlCommandBuilder(da)
+        ' Unbound while it fills: Mono's grid otherwise adds a blank row of its own and shows none
+        ' of the bands.
+        CstructureDataGridView.DataSource = Nothing
         da.Fill(Pcurrtrans.cstructure)
+        CstructureDataGridView.DataSource = CstructureBindingSource
         cbl.Dispose()
         cmd.Dispose()
         da.Dispose()
