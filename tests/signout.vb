@@ -21,8 +21,7 @@ Public Class signout
     <Fact>
     Public Sub a_user_signs_out_and_another_signs_in()
         users.withteller()
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        users.asadmin(Sub()
                    Assert.True(ui.forms.trans.Visible)
                    ui.answers.Enqueue("teller1")
                    With ui.forms.Login
@@ -51,8 +50,7 @@ Public Class signout
         Using b As New Bitmap(7, 5)
             b.Save(path, Imaging.ImageFormat.Bmp)
         End Using
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        users.asadmin(Sub()
                    With ui.forms.Login
                        clickphoto()
                        Assert.True(.change.Visible) : Assert.False(.signout.Visible)
@@ -68,8 +66,7 @@ Public Class signout
                    End With
                End Sub)
         Assert.Equal(IO.File.ReadAllBytes(path), db.value("SELECT upicture FROM userpwd WHERE user_name = @0", "admin"))
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        users.asadmin(Sub()
                    Assert.Equal(New Size(7, 5), ui.forms.Login.signoutpic.BackgroundImage.Size)
                End Sub)
     End Sub

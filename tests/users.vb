@@ -8,13 +8,18 @@ Public Class users
         ui.run(Sub() signin.administrator("admin", "pw1"))
     End Sub
 
+    ''' <summary>Runs body as a fresh program with the Administrator admin signed in.</summary>
+    Public Shared Sub asadmin(ByVal body As Action)
+        ui.run(Sub()
+                   signin.user("admin", "pw1")
+                   body()
+               End Sub)
+    End Sub
+
     ''' <summary>fresh, then the Administrator adds the Teller teller1 (pw2) through User settings.</summary>
     Public Shared Sub withteller()
         fresh()
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
-                   create("teller1", "pw2", "Teller")
-               End Sub)
+        asadmin(Sub() create("teller1", "pw2", "Teller"))
     End Sub
 
     ''' <summary>Adds a user through User settings as the signed-in user does.</summary>
@@ -42,8 +47,7 @@ Public Class users
     <Fact>
     Public Sub an_administrator_creates_a_user_but_not_under_a_taken_name()
         users.fresh()
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        asadmin(Sub()
                    create("teller1", "pw2", "Teller", "other")
                    Assert.Equal("ReConfirm the password", ui.said.Last())
                    create("teller1", "pw2", "Teller")
@@ -60,8 +64,7 @@ Public Class users
     <Fact>
     Public Sub the_password_changes_only_with_the_current_one()
         users.fresh()
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        asadmin(Sub()
                    changepassword("wrong", "pw9")
                    Assert.Equal("Your current password is no valid", ui.said.Last())
                    Assert.Equal("pw1", db.value("SELECT user_password FROM userpwd"))
@@ -77,8 +80,7 @@ Public Class users
     <Fact>
     Public Sub a_users_privileges_load_and_save()
         withteller()
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        asadmin(Sub()
                    ui.forms.Login.UserSettingsToolStripMenuItem.PerformClick()
                    With ui.forms.USERPG
                        .TabControl1.SelectedTab = .TabPage1
