@@ -20,11 +20,8 @@ Public Class signout
 
     <Fact>
     Public Sub a_user_signs_out_and_another_signs_in()
-        db.reset()
-        ui.run(Sub() signin.administrator("admin", "pw1"))
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
-                   users.create("teller1", "pw2", "Teller")
+        users.withteller()
+        users.asadmin(Sub()
                    Assert.True(ui.forms.trans.Visible)
                    ui.answers.Enqueue("teller1")
                    With ui.forms.Login
@@ -48,14 +45,12 @@ Public Class signout
 
     <Fact>
     Public Sub a_changed_photo_is_saved_shown_and_kept()
-        db.reset()
+        users.fresh()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "fenviza-photo.bmp")
         Using b As New Bitmap(7, 5)
             b.Save(path, Imaging.ImageFormat.Bmp)
         End Using
-        ui.run(Sub() signin.administrator("admin", "pw1"))
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        users.asadmin(Sub()
                    With ui.forms.Login
                        clickphoto()
                        Assert.True(.change.Visible) : Assert.False(.signout.Visible)
@@ -71,8 +66,7 @@ Public Class signout
                    End With
                End Sub)
         Assert.Equal(IO.File.ReadAllBytes(path), db.value("SELECT upicture FROM userpwd WHERE user_name = @0", "admin"))
-        ui.run(Sub()
-                   signin.user("admin", "pw1")
+        users.asadmin(Sub()
                    Assert.Equal(New Size(7, 5), ui.forms.Login.signoutpic.BackgroundImage.Size)
                End Sub)
     End Sub
