@@ -191,27 +191,7 @@ CREATE TABLE IF NOT EXISTS acct_transactions (
 ) DEFAULT CHARSET=utf8mb4 COLLATE=utf8mb4_general_ci;
 
 -- Reversed ledger rows, copied with INSERT ... SELECT *: same columns in the same order.
-CREATE TABLE IF NOT EXISTS acct_transactions_reversed (
-    INVOICE_NO       VARCHAR(50) NOT NULL,
-    TRANSACTION_DATE DATE NOT NULL,
-    DESCR            VARCHAR(50),
-    DEBITED          DECIMAL(18,2) NOT NULL DEFAULT 0,
-    DEBITEDS         DECIMAL(18,2) NOT NULL DEFAULT 0,
-    CREDITED         DECIMAL(18,2) NOT NULL DEFAULT 0,
-    CREDITEDS        DECIMAL(18,2) NOT NULL DEFAULT 0,
-    ACCOUNT_NAME     VARCHAR(255) NOT NULL,
-    bBY              VARCHAR(255),
-    BANKING          VARCHAR(50),
-    PR               VARCHAR(255),
-    Type             VARCHAR(50),
-    Termid           VARCHAR(50),
-    upload           BIT(1) NOT NULL DEFAULT 0,
-    INTERT           BIT(1) NOT NULL DEFAULT 0,
-    USER             VARCHAR(50),
-    tremaks          TEXT,
-    sofund           TEXT DEFAULT '',
-    pfund            TEXT DEFAULT ''
-) DEFAULT CHARSET=utf8mb4 COLLATE=utf8mb4_general_ci;
+CREATE TABLE IF NOT EXISTS acct_transactions_reversed LIKE acct_transactions;
 
 -- Seed rows, each added only when missing.
 
