@@ -19,10 +19,10 @@ if [ -n "$need" ]; then
 fi
 command -v dotnet >/dev/null || { echo "the .NET SDK (dotnet) is needed to build" >&2; exit 1; }
 
-# the display
+# the display, large enough for the widest window (Login, 1537 pixels wide; trans, 1436)
 if [ -z "${DISPLAY:-}" ]; then
     export DISPLAY=:99
-    pgrep -f "Xvfb :99" >/dev/null || { Xvfb :99 -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & sleep 1; }
+    pgrep -f "Xvfb :99" >/dev/null || { Xvfb :99 -screen 0 1920x1200x24 -nolisten tcp >/dev/null 2>&1 & sleep 1; }
 fi
 
 # the database server: MariaDB on 127.0.0.1:3306

@@ -41,6 +41,19 @@ Namespace Microsoft.VisualBasic.PowerPacks
             End Get
         End Property
 
+        ''' <summary>
+        ''' Mono can leave the first control of a page at the bottom of the page's stacking order,
+        ''' under this page-sized container; moving it out of first place and back stacks it over
+        ''' its siblings again, as the designer orders them.
+        ''' </summary>
+        Protected Overrides Sub OnVisibleChanged(e As EventArgs)
+            MyBase.OnVisibleChanged(e)
+            If Parent Is Nothing OrElse Parent.Controls(0) Is Me Then Return
+            Dim first As Control = Parent.Controls(0)
+            Parent.Controls.SetChildIndex(first, 1)
+            Parent.Controls.SetChildIndex(first, 0)
+        End Sub
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             e.Graphics.SmoothingMode = SmoothingMode.AntiAlias

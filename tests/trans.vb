@@ -216,6 +216,7 @@ Public Class transjobs
                        Assert.Equal("S1", .txtinvoiceno.Text)
                        Assert.Equal(100D, CDec(.sforeign.Text))
                        Assert.Equal("1226.90", .srnded.Text)
+                       Assert.Same(.sreverse, ui.under(.sreverse))
                        .sreverse.PerformClick()
                        Assert.Equal("Reversed", .STATUS1.Text)
                    End With

@@ -90,6 +90,26 @@ Public Module ui
         Next
     End Sub
 
+    Private Declare Function XOpenDisplay Lib "libX11" (ByVal name As IntPtr) As IntPtr
+    Private Declare Function XDefaultRootWindow Lib "libX11" (ByVal display As IntPtr) As IntPtr
+    Private Declare Function XTranslateCoordinates Lib "libX11" (ByVal display As IntPtr, ByVal src As IntPtr, ByVal dest As IntPtr, ByVal x As Integer, ByVal y As Integer, ByRef destx As Integer, ByRef desty As Integer, ByRef child As IntPtr) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11" (ByVal display As IntPtr) As Integer
+
+    ''' <summary>The control that the X server gives a click at the centre of c: the top window there.</summary>
+    Public Function under(ByVal c As Control) As Control
+        pump()
+        Dim p = c.PointToScreen(New Point(c.Width \ 2, c.Height \ 2))
+        Dim d = XOpenDisplay(IntPtr.Zero)
+        Dim root = XDefaultRootWindow(d), w = root, child As IntPtr, x, y As Integer
+        Do
+            XTranslateCoordinates(d, root, w, p.X, p.Y, x, y, child)
+            If child = IntPtr.Zero Then Exit Do
+            w = child
+        Loop
+        XCloseDisplay(d)
+        Return Control.FromHandle(w)
+    End Function
+
     Private Sub answer(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.GetType().Name = "MessageBoxForm" Then
