@@ -267,34 +267,7 @@ Partial Public Class Login
             Exit Sub
 
         End If
-        accountViewer1.Visible = False
-
-        Lreport.Visible = True ' caption for transaction date
-        sdate.Visible = True   '' start date for transaction report 
-        Lto.Visible = True
-        edate.Visible = True
-        acct.Visible = False
-        '  account filter
-        cteller.Visible = False
-        'user or teller filter
-        ctermid.Visible = True
-        'branch filter
-        Lteller.Visible = False
-        Ltermid.Visible = True
-
-
-        rtype.Text = "btr"
-
-        ctermid.Text = Termid.Text
-
-        Lreport.Text = "Branch transaction report from"
-
-        Call termiddailcode()
-
-        tbViewer1.Visible = False
-        ReportViewer1.Visible = False
-        ReportViewer2.Visible = False
-        ReportViewer3.Visible = False
+        showreport("Branch transaction report from", "btr", True, False, True)
 
     End Sub
 

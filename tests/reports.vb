@@ -123,10 +123,12 @@ Public Class reports
     End Sub
 
     <Fact>
-    Public Sub the_teller_and_interbranch_reports_give_opening_and_closing_balances()
+    Public Sub the_teller_branch_and_interbranch_reports_give_opening_and_closing_balances()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
-                                           For Each item In {login.TellerReportToolStripMenuItem, login.InterbranchTransactionReportToolStripMenuItem}
+                                           For Each item In {login.TellerReportToolStripMenuItem, login.DailyReportToolStripMenuItem, login.InterbranchTransactionReportToolStripMenuItem}
+                                               login.SummerizedDailyToolStripMenuItem.PerformClick()
                                                item.PerformClick()
+                                               Assert.False(login.smdailyrviewer.Visible)
                                                Dim shown = {"var1", "op1", "cl1", "var2", "op2", "cl2"}.Select(Function(p) param(login.Reportdaily, p))
                                                Assert.Equal({"BWP", "-1000.00", "-520.00", "USD", "100.00", "60.00"}, shown)
                                                Assert.Contains("Less sales", col(login.Pcurrtrans.purch, "Trans"))
