@@ -50,6 +50,7 @@ Partial Public Class Login
         ReportViewer2.Visible = False
         smdailyrviewer.Visible = False
         pslistReportViewer.Visible = False
+        ReportViewer3.Visible = False : stockvaluerv.Visible = False : acct.Visible = False : pslname.Visible = False
 
     End Sub
 

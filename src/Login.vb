@@ -122,7 +122,6 @@ Enter your User Name", "Valderen Accounting Edition")
             If f IsNot Me AndAlso f IsNot BSTART Then f.Close()
         Next
         ExpenseToolStripMenuItem_Click(Nothing, Nothing)
-        ReportViewer3.Visible = False : stockvaluerv.Visible = False : acct.Visible = False : pslname.Visible = False
         signoutpic.Visible = False : signout.Visible = False : change.Visible = False
         uPictureBox.Visible = True
         PasswordTextBox.Text = ""

@@ -197,10 +197,11 @@ Public Class reports
     <Fact>
     Public Sub the_file_menu_clears_the_report_area()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
-                                           login.TrialBalanceToolStripMenuItem.PerformClick()
-                                           login.PrintToolStripMenuItem.PerformClick()
-                                           Assert.False(login.tbViewer1.Visible)
-                                           Assert.False(login.sdate.Visible)
+                                           For Each item In {login.IncomeStatementToolStripMenuItem, login.StockValueToolStripMenuItem, login.ReturnsToolStripMenuItem}
+                                               item.PerformClick()
+                                               login.PrintToolStripMenuItem.PerformClick()
+                                               Assert.Equal({False, False, False, False, False}, {login.ReportViewer3.Visible, login.stockvaluerv.Visible, login.ReportViewer1.Visible, login.pslname.Visible, login.sdate.Visible})
+                                           Next
                                        End Sub)
     End Sub
 End Class
