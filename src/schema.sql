@@ -213,18 +213,19 @@ SELECT s.acctcat, s.accounttype FROM (
 ) s
 WHERE NOT EXISTS (SELECT 1 FROM actype a WHERE a.acctcat = s.acctcat AND a.accounttype = s.accounttype);
 
--- The accounts the posting code names.
+-- The accounts the posting code names. Every purchase debits Purchases and credits Supplier
+-- alike: they are memorandum accounts, outside the five categories the statements read.
 INSERT INTO accts (cat, subcat, name, acur)
 SELECT s.cat, s.subcat, s.name, s.acur FROM (
     SELECT 'Asset' AS cat, 'Current Assets' AS subcat, 'Local currency @ till' AS name, 'Home' AS acur
     UNION ALL SELECT 'Asset',     'Current Assets',      'Foreign currency',     'Foreign'
     UNION ALL SELECT 'Liability', 'Current Liabilities', 'VAT Payable',          'Home'
-    UNION ALL SELECT 'Liability', 'Current Liabilities', 'Supplier',             'Home'
+    UNION ALL SELECT 'Memorandum', 'Purchases',          'Supplier',             'Home'
     UNION ALL SELECT 'Income',    'Operating Income',    'Sales',                'Home'
     UNION ALL SELECT 'Income',    'Operating Income',    'Sales commission',     'Home'
     UNION ALL SELECT 'Income',    'Operating Income',    'Purchase commission',  'Home'
     UNION ALL SELECT 'Expenses',  'Cost of Sales',       'Cost of Sales',        'Home'
-    UNION ALL SELECT 'Expenses',  'Cost of Sales',       'Purchases',            'Home'
+    UNION ALL SELECT 'Memorandum', 'Purchases',          'Purchases',            'Home'
     UNION ALL SELECT 'Expenses',  'Operating Expenses',  'Acc Rounding figures', 'Home'
 ) s
 WHERE NOT EXISTS (SELECT 1 FROM accts a WHERE a.name = s.name);
