@@ -123,10 +123,12 @@ Public Class reports
     End Sub
 
     <Fact>
-    Public Sub the_teller_and_interbranch_reports_give_opening_and_closing_balances()
+    Public Sub the_teller_branch_and_interbranch_reports_give_opening_and_closing_balances()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
-                                           For Each item In {login.TellerReportToolStripMenuItem, login.InterbranchTransactionReportToolStripMenuItem}
+                                           For Each item In {login.TellerReportToolStripMenuItem, login.DailyReportToolStripMenuItem, login.InterbranchTransactionReportToolStripMenuItem}
+                                               login.SummerizedDailyToolStripMenuItem.PerformClick()
                                                item.PerformClick()
+                                               Assert.False(login.smdailyrviewer.Visible)
                                                Dim shown = {"var1", "op1", "cl1", "var2", "op2", "cl2"}.Select(Function(p) param(login.Reportdaily, p))
                                                Assert.Equal({"BWP", "-1000.00", "-520.00", "USD", "100.00", "60.00"}, shown)
                                                Assert.Contains("Less sales", col(login.Pcurrtrans.purch, "Trans"))
@@ -170,11 +172,13 @@ Public Class reports
     Public Sub the_income_statement_and_balance_sheet_give_the_periods_result()
         report(#3/1/2024#, #3/31/2024#, Sub(login)
                                             login.IncomeStatementToolStripMenuItem.PerformClick()
-                                            Assert.Equal({"Sales", "Cost of Sales", "Purchases"}, col(login.tbdst.ACCT_TRANSACTIONS, "ACCOUNT_NAME"))
-                                            Assert.Equal({"0", "0", "1"}, col(login.tbdst.ACCT_TRANSACTIONS, "USER"))
+                                            Assert.Equal({"Sales", "Cost of Sales"}, col(login.tbdst.ACCT_TRANSACTIONS, "ACCOUNT_NAME"))
+                                            Assert.Equal({"0", "0"}, col(login.tbdst.ACCT_TRANSACTIONS, "USER"))
                                             login.BalanceSheetToolStripMenuItem.PerformClick()
-                                            Dim net = login.tbdst.ACCT_TRANSACTIONS.Rows.Cast(Of DataRow).Single(Function(r) r("ACCOUNT_NAME").ToString = "Net Loss")
-                                            Assert.Equal(920D, CDec(net("DEBITED")))
+                                            Dim lines = login.tbdst.ACCT_TRANSACTIONS.Rows.Cast(Of DataRow)
+                                            Assert.DoesNotContain("Supplier", col(login.tbdst.ACCT_TRANSACTIONS, "ACCOUNT_NAME"))
+                                            Assert.Equal(80D, CDec(lines.Single(Function(r) r("ACCOUNT_NAME").ToString = "Net income")("CREDITED")))
+                                            Assert.Equal(lines.Sum(Function(r) CDec(r("DEBITED"))), lines.Sum(Function(r) CDec(r("CREDITED"))))
                                             Assert.Equal("Balance sheet ending 31/03/2024", param(login.ReportViewer3, "repname"))
                                         End Sub)
     End Sub
@@ -195,10 +199,11 @@ Public Class reports
     <Fact>
     Public Sub the_file_menu_clears_the_report_area()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
-                                           login.TrialBalanceToolStripMenuItem.PerformClick()
-                                           login.PrintToolStripMenuItem.PerformClick()
-                                           Assert.False(login.tbViewer1.Visible)
-                                           Assert.False(login.sdate.Visible)
+                                           For Each item In {login.IncomeStatementToolStripMenuItem, login.StockValueToolStripMenuItem, login.ReturnsToolStripMenuItem}
+                                               item.PerformClick()
+                                               login.PrintToolStripMenuItem.PerformClick()
+                                               Assert.Equal({False, False, False, False, False}, {login.ReportViewer3.Visible, login.stockvaluerv.Visible, login.ReportViewer1.Visible, login.pslname.Visible, login.sdate.Visible})
+                                           Next
                                        End Sub)
     End Sub
 End Class
