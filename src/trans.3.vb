@@ -135,7 +135,7 @@ Partial Public Class trans
             End If
         End If
 
-        marup = marup * 0.01
+        marup = Bcomm * 0.01
         vat = vat_symbol * 0.01
         ' With hcav set, the foreign amount times the rate is the net payout, and the gross is
         ' grossed up so that gross minus commission minus VAT equals it. With 2% commission and

@@ -52,7 +52,7 @@ Public Class commission
     <Fact>
     Public Sub a_saved_band_sets_the_commission_of_a_quote()
         users.fresh()
-        db.rows("INSERT INTO mcurrency (CURRENCY_CODE, CURRENCY_SYMBOL, commission, BRATE1, SRATE1) VALUES ('840', 'USD', 2, 10, 11)")
+        db.rows("INSERT INTO mcurrency (CURRENCY_CODE, CURRENCY_SYMBOL, commission, Bcommission, BRATE1, SRATE1) VALUES ('840', 'USD', 2, 2, 10, 11)")
         users.asadmin(Sub()
                    quote()
                    Assert.Equal("1000", ui.forms.trans.pamount.Text)

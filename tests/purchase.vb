@@ -7,8 +7,8 @@ Imports MySql.Data.MySqlClient
 Public Class purchase
     ''' <summary>
     ''' A fresh database with the Administrator "admin", the home currency BWP and USD (buy 10,
-    ''' sell 12, commission 1%, VAT 10%) as the rates screen saves them, the Public customer C1 as
-    ''' the customer screen saves it, and 5000 deposited in the till.
+    ''' sell 12, buy commission 1%, sell commission 2%, VAT 10%) as the rates screen saves them,
+    ''' the Public customer C1 as the customer screen saves it, and 5000 deposited in the till.
     ''' </summary>
     Private Shared Sub setup()
         db.reset()
@@ -16,7 +16,7 @@ Public Class purchase
         Dim ins = "INSERT INTO MCURRENCY (currency_code,Qty_in_stock,VAR,CURRENCY_SYMBOL,DESCRIPTION,commission,Bcommission,VAT_PERCENT,SRATE1,SRATE2,SRATE3,SRATE4,BRATE1,BRATE2,BRATE3,BRATE4,format,home,ratelock)VALUES('0000','0',@0,@1,@2,@3,@4,@5,@6,@6,@6,@6,@7,@7,@7,@7,0,@8,0)"
         db.exec(ins, "", "BWP", "Pula", 0, 0, 0, 1, 1, 1)
         db.exec("UPDATE accts SET acur =@0 where acur='Home'", "BWP")
-        db.exec(ins, "", "USD", "Dollar", 1, 1, 10, 12, 10, 0)
+        db.exec(ins, "", "USD", "Dollar", 2, 1, 10, 12, 10, 0)
         db.exec("INSERT INTO CUSTOMER_DETAIL (FILE_NO,SURNAME, FIRSTNAMES,CUSTOMER_TYPE,REGISTRATION_DATE,CUSTOMER_NAME,POSTAL_ADDRESS,cell,TELEPHONE_WORK,NATIONALITY,cemail,alstatus,occupation) VALUES ('C1','Moyo','Ann','Public','2099-01-01','Moyo Ann','Box 1','71','31','Botswana','','Normal','Non')")
         db.exec("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,DEBITED,DEBITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks)VALUES ('BT1',CURDATE(),'BWP',5000,5000,'Local currency @ till','admin','DEBIT','Capital','Deposit','T1',0,0,'admin','')")
     End Sub
