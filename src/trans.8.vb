@@ -400,6 +400,7 @@ Partial Public Class trans
             ctel.Text = acreadno("TELEPHONE_WORK").ToString
             cnatinality.Text = acreadno("NATIONALITY").ToString
             txtexpdate.Text = acreadno("REGISTRATION_DATE").ToString
+            cexpiry.Value = CDate(txtexpdate.Text)
             cemail.Text = acreadno("cemail").ToString
             alstatus.Text = acreadno("alstatus").ToString
             Me.Label47.Text = acreadno("alstatus").ToString

@@ -139,6 +139,7 @@ Public Class transjobs
                        tab(.Sales)
                        .txtcustid.Text = "ID1"
                        leave(.txtcustid, .scurrency)
+                       Assert.Equal(Today.AddYears(2), .cexpiry.Value.Date)
                        .purchsales.SelectTab(.cdetails)
                        .caddress.Text = "Box 1" : .cexpiry.Value = Today.AddYears(3)
                        .CSAVE.PerformClick()
