@@ -122,7 +122,7 @@ Partial Public Class trans
             Dim cross_var As String = "var" & conv, home_format As Boolean = False
 
             ' Only the exact text "Local currency" marks a newly inserted row as home. This path
-            ' does not clear HOME on other rows or move any accounts.
+            ' does not clear HOME on other rows; it moves the accounts tagged 'Home' to it.
             If tctype.Text = "Local currency" Then home_format = True Else home_format = False
 
             ' A new currency gets the single entered sell rate in all four SRATE slots and the buy
@@ -148,6 +148,11 @@ Partial Public Class trans
                 conz.Open()
             End If
             cmdz.ExecuteNonQuery()
+            If home_format Then
+                cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE accts SET acur =@cur where acur='Home'", conz)
+                cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.ExecuteNonQuery()
+            End If
             conz.Close()
             conz.Dispose()
 

@@ -75,9 +75,9 @@ Public Class transjobs
     End Sub
 
     ''' <summary>
-    ''' A fresh database with the administrator, the local currency BWP (saved twice: only the
-    ''' second save, an update, moves the accounts to it), USD at sell 12 / buy 10 with 2%
-    ''' commission and 12% VAT, the customer ID1, a bank account and a purchase P1 of 200 USD.
+    ''' A fresh database with the administrator, the local currency BWP, USD at sell 12 / buy 10
+    ''' with 2% commission and 12% VAT, the customer ID1, a bank account and a purchase P1 of 200
+    ''' USD.
     ''' </summary>
     Public Shared Sub setup()
         db.reset()
@@ -85,7 +85,7 @@ Public Class transjobs
         Global.fenviza.Tests.purchase.settings("PDF", "A4")
         ui.run(Sub()
                    open()
-                   rate("BWP", "Local currency") : rate("BWP", "Local currency")
+                   rate("BWP", "Local currency")
                    rate("USD", "Forex stock", "12", "10", "2", "12")
                    customer("ID1", "Doe", "John")
                End Sub)
