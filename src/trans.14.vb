@@ -149,6 +149,7 @@ Partial Public Class trans
                     ' reversal is refused.
                     If soldfig >= 1 Then
                         If opcl >= soldfig Then
+                            BALFW = soldfig
                             transvalue()
                         Else
 

@@ -384,6 +384,7 @@ Partial Public Class trans
         ' If nothing from this lot was sold, no sale needs revaluing.
         If soldfig >= 1 Then
             If SUMBAL >= soldfig Then
+                Me.BALFW = soldfig
                 transvalue()
             Else
                 MsgBox("This transaction " & INVU & "  " & soldfig & " of " & vvalue & " has been used to value a sale please make purchase of not less than " & BALFW & " and try again")

@@ -355,6 +355,25 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub reversing_a_lot_that_valued_stock_draws_that_stock_from_the_other_lots()
+        setup()
+        db.exec("UPDATE userpwd SET revt=1")
+        ui.run(Sub()
+                   open()
+                   entry("Transfer in", "USD", "Bank", Nothing, "30")
+                   entry("Transfer out", "USD", Nothing, "Bank", "230")
+                   With ui.forms.trans
+                       click(.Button7) : click(.Button3)
+                       click(.Button7) : click(.Button3)
+                       tab(.Purchases)
+                       click(.TXTBACK) : click(.Reverse)
+                   End With
+               End Sub)
+        Assert.Equal({"BT1 Reversed 0.00", "BT2 ACTIVE 0.00", "P1 Reversed 0.00"}, db.rows("SELECT invoice_no, status, bal FROM purchase_transaction_currency ORDER BY invoice_no").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+        Assert.Equal(0D, CDec(db.value("SELECT qty_in_stock FROM mcurrency WHERE currency_symbol='USD'")))
+    End Sub
+
+    <Fact>
     Public Sub interteller_transfers_are_sent_received_and_rejected()
         setup()
         db.exec("INSERT INTO userpwd (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle) SELECT '@clerk','pw2','clerk','Teller',1000,'user2',upicture,1,0,1,1,1,1,1,0,sysdate,printer,printerpaper,rndstyle FROM userpwd")
