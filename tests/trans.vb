@@ -75,9 +75,9 @@ Public Class transjobs
     End Sub
 
     ''' <summary>
-    ''' A fresh database with the administrator, the local currency BWP (saved twice: only the
-    ''' second save, an update, moves the accounts to it), USD at sell 12 / buy 10 with 2%
-    ''' commission and 12% VAT, the customer ID1, a bank account and a purchase P1 of 200 USD.
+    ''' A fresh database with the administrator, the local currency BWP, USD at sell 12 / buy 10
+    ''' with 2% commission and 12% VAT, the customer ID1, a bank account and a purchase P1 of 200
+    ''' USD.
     ''' </summary>
     Public Shared Sub setup()
         db.reset()
@@ -85,7 +85,7 @@ Public Class transjobs
         Global.fenviza.Tests.purchase.settings("PDF", "A4")
         ui.run(Sub()
                    open()
-                   rate("BWP", "Local currency") : rate("BWP", "Local currency")
+                   rate("BWP", "Local currency")
                    rate("USD", "Forex stock", "12", "10", "2", "12")
                    customer("ID1", "Doe", "John")
                End Sub)
@@ -139,6 +139,7 @@ Public Class transjobs
                        tab(.Sales)
                        .txtcustid.Text = "ID1"
                        leave(.txtcustid, .scurrency)
+                       Assert.Equal(Today.AddYears(2), .cexpiry.Value.Date)
                        .purchsales.SelectTab(.cdetails)
                        .caddress.Text = "Box 1" : .cexpiry.Value = Today.AddYears(3)
                        .CSAVE.PerformClick()
@@ -352,6 +353,25 @@ Public Class transjobs
         Assert.Equal(0L, db.value("SELECT count(*) FROM acct_transactions WHERE invoice_no='BT1'"))
         Assert.Equal(2L, db.value("SELECT count(*) FROM acct_transactions_reversed WHERE invoice_no='BT1'"))
         Assert.Equal(2L, db.value("SELECT count(*) FROM acct_transactions WHERE invoice_no='BT2'"))
+    End Sub
+
+    <Fact>
+    Public Sub reversing_a_lot_that_valued_stock_draws_that_stock_from_the_other_lots()
+        setup()
+        db.exec("UPDATE userpwd SET revt=1")
+        ui.run(Sub()
+                   open()
+                   entry("Transfer in", "USD", "Bank", Nothing, "30")
+                   entry("Transfer out", "USD", Nothing, "Bank", "230")
+                   With ui.forms.trans
+                       click(.Button7) : click(.Button3)
+                       click(.Button7) : click(.Button3)
+                       tab(.Purchases)
+                       click(.TXTBACK) : click(.Reverse)
+                   End With
+               End Sub)
+        Assert.Equal({"BT1 Reversed 0.00", "BT2 ACTIVE 0.00", "P1 Reversed 0.00"}, db.rows("SELECT invoice_no, status, bal FROM purchase_transaction_currency ORDER BY invoice_no").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+        Assert.Equal(0D, CDec(db.value("SELECT qty_in_stock FROM mcurrency WHERE currency_symbol='USD'")))
     End Sub
 
     <Fact>
