@@ -15,11 +15,13 @@ Public Class cstruct
         sql = "SELECT * FROM comstruct ORDER BY cfrom ASC"
         da = New MySqlDataAdapter(sql, cb)
         Dim cbl As New MySqlCommandBuilder(da)
-        ' Unbound while it fills: Mono's grid otherwise adds a blank row of its own and shows none
-        ' of the bands.
+        ' Mono's grid, bound, shows none of the bands filled while bound and loses those typed into
+        ' its new row: it is left unbound and holds the bands as its own rows, in cells that take
+        ' decimals as the table does (set before unbinding, which makes its new row afresh).
+        For Each c As DataGridViewColumn In CstructureDataGridView.Columns : c.CellTemplate.ValueType = GetType(Decimal) : Next
         CstructureDataGridView.DataSource = Nothing
         da.Fill(Pcurrtrans.cstructure)
-        CstructureDataGridView.DataSource = CstructureBindingSource
+        For Each r As DataRow In Pcurrtrans.cstructure.Rows : CstructureDataGridView.Rows.Add(r.ItemArray) : Next
         cbl.Dispose()
         cmd.Dispose()
         da.Dispose()
@@ -46,19 +48,19 @@ Public Class cstruct
 
 
         ''' re-ENTER NEW RECORDS
-        Dim rw() As DataRow
+        Dim rw() As DataGridViewRow
         Dim sq As Integer
 
-        ' Select() skips rows deleted in the grid.
-        rw = Pcurrtrans.cstructure.Select()
+        ' The grid's rows but its new row; rows deleted in the grid are gone from it.
+        rw = CstructureDataGridView.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToArray()
         sq = rw.Count
         ' Rows go in last first; loading sorts by cfrom anyway.
         While sq > 0
             sq -= 1
             cmd.CommandText = " INSERT INTO comstruct (cfrom,cto, com) VALUES (@cfrom,@cto,@com)"
-            cmd.Parameters.AddWithValue("@cfrom", rw(sq).Item("cfrom"))
-            cmd.Parameters.AddWithValue("@cto", rw(sq).Item("cto"))
-            cmd.Parameters.AddWithValue("@com", rw(sq).Item("Com"))
+            cmd.Parameters.AddWithValue("@cfrom", rw(sq).Cells(0).Value)
+            cmd.Parameters.AddWithValue("@cto", rw(sq).Cells(1).Value)
+            cmd.Parameters.AddWithValue("@com", rw(sq).Cells(2).Value)
             cmd.ExecuteNonQuery()
             ' Lets the next row add the same parameter names.
             cmd.Parameters.Clear()

@@ -3,18 +3,33 @@
 ''' </summary>
 Public Class commission
     ''' <summary>
-    ''' Types a band into a row of the grid as the user does: From, To and commission. Under Mono
-    ''' the first entry in the grid's new row only opens that row, so From is typed first twice.
+    ''' Types into the grid as the user does: clicks the first cell of a row, then types each value
+    ''' into the cell's editing control, pressing Tab before the next, so that the bands run on into
+    ''' the new row.
     ''' </summary>
-    Private Shared Sub band(ByVal row As Integer, ByVal ParamArray values() As String)
+    Private Shared Sub bands(ByVal row As Integer, ByVal ParamArray values() As String)
         With ui.forms.cstruct.CstructureDataGridView
-            For Each i In {0, 0, 1, 2}
-                .CurrentCell = .Rows(row).Cells(i)
+            .CurrentCell = .Rows(row).Cells(0)
+            For Each v In values
+                If .IsCurrentCellInEditMode Then key(Keys.Tab)
                 .BeginEdit(True)
-                .EditingControl.Text = values(i)
-                .EndEdit()
+                .EditingControl.Text = v
             Next
         End With
+    End Sub
+
+    ''' <summary>Presses a key in the cell being typed into.</summary>
+    Private Shared Sub key(ByVal k As Keys)
+        With ui.forms.cstruct.CstructureDataGridView.EditingControl
+            .PreProcessMessage(Message.Create(.Handle, &H100, New IntPtr(k), IntPtr.Zero))
+        End With
+    End Sub
+
+    ''' <summary>Clicks Save, the focus leaving the grid for the button as it does for the user.</summary>
+    Private Shared Sub save()
+        ui.forms.cstruct.save.Focus()
+        ui.forms.cstruct.save.PerformClick()
+        ui.pump()
     End Sub
 
     ''' <summary>Quotes a purchase and a sale of 100 USD as the teller types them on trans.</summary>
@@ -34,19 +49,23 @@ Public Class commission
         users.fresh()
         users.asadmin(Sub()
                    ui.forms.Login.CommisionToolStripMenuItem.PerformClick()
-                   band(0, "1000", "5000", "20")
-                   band(1, "0", "999.99", "7")
-                   ui.forms.cstruct.save.PerformClick()
-                   ui.pump()
+                   bands(0, "1000", "5000", "20", "0", "999.99", "7")
+                   key(Keys.Return)
+                   ui.forms.cstruct.CstructureDataGridView.CurrentCell = ui.forms.cstruct.CstructureDataGridView.Rows(1).Cells(0)
+                   save()
                    Assert.Equal("saved", ui.said.Last())
                    ui.forms.Login.CommisionToolStripMenuItem.PerformClick()
                    With ui.forms.cstruct.CstructureDataGridView
                        Assert.Equal("0.00", .Rows(0).Cells(0).FormattedValue)
+                       Assert.Equal("999.99", .Rows(0).Cells(1).FormattedValue)
                        Assert.Equal("7.00", .Rows(0).Cells(2).FormattedValue)
                        Assert.Equal("1000.00", .Rows(1).Cells(0).FormattedValue)
                    End With
+                   bands(1, "1000", "5000", "25")
+                   save()
                End Sub)
         Assert.Equal(2L, db.value("SELECT COUNT(*) FROM comstruct"))
+        Assert.Equal(25D, CDec(db.value("SELECT com FROM comstruct WHERE cfrom = 1000")))
     End Sub
 
     <Fact>
@@ -60,8 +79,8 @@ Public Class commission
                    Assert.Equal("1100", ui.forms.trans.samount.Text)
                    Assert.Equal("22", ui.forms.trans.scommission.Text)
                    ui.forms.Login.CommisionToolStripMenuItem.PerformClick()
-                   band(0, "500", "5000", "7")
-                   ui.forms.cstruct.save.PerformClick()
+                   bands(0, "500", "5000", "7")
+                   save()
                    quote()
                    Assert.Equal("7", ui.forms.trans.pcommission.Text)
                    Assert.Equal("7", ui.forms.trans.scommission.Text)
