@@ -346,15 +346,20 @@ Public Module mbstart
         Dim da As New MySqlDataAdapter("SELECT * FROM invoicecount", ConnStr)
         da.Fill(INVOICECOUNT)
         da.Dispose()
-        Dim mydb As New SQLite.SQLiteConnection(lConnStr)
-        Dim cmd As New SQLite.SQLiteCommand("SELECT cletterhd FROM mySLOCATE WHERE sname=@sname", mydb)
-        cmd.Parameters.AddWithValue("@sname", xjfsp11036)
-        mydb.Open()
-        Dim img As Object = cmd.ExecuteScalar()
-        mydb.Close()
-        mydb.Dispose()
+        Dim img As Object = savedletterhd()
         For Each row As DataRow In INVOICECOUNT.Rows
             row("cletterhd") = If(img, DBNull.Value)
         Next
     End Sub
+
+    ''' <summary>The letter head saved for the current server (mySLOCATE.cletterhd), or Nothing.</summary>
+    Public Function savedletterhd() As Object
+        Dim mydb As New SQLite.SQLiteConnection(lConnStr)
+        Dim cmd As New SQLite.SQLiteCommand("SELECT cletterhd FROM mySLOCATE WHERE sname=@sname", mydb)
+        cmd.Parameters.AddWithValue("@sname", xjfsp11036)
+        mydb.Open()
+        savedletterhd = cmd.ExecuteScalar()
+        mydb.Close()
+        mydb.Dispose()
+    End Function
 End Module

@@ -12,13 +12,7 @@ Public Class bforexactive
         Else
             Lexpired.Text = ""
         End If
-        Dim mydb As New SQLiteConnection(lConnStr)
-        Dim cmd As New SQLiteCommand("SELECT cletterhd FROM mySLOCATE WHERE sname=@sname", mydb)
-        cmd.Parameters.AddWithValue("@sname", xjfsp11036)
-        mydb.Open()
-        Dim img As Object = cmd.ExecuteScalar()
-        mydb.Close()
-        mydb.Dispose()
+        Dim img As Object = savedletterhd()
         If TypeOf img Is Byte() Then letterhead.Image = Image.FromStream(New MemoryStream(CType(img, Byte())))
     End Sub
 
