@@ -51,6 +51,8 @@ Partial Public Class Login
         smdailyrviewer.Visible = False
         pslistReportViewer.Visible = False
         ReportViewer3.Visible = False : stockvaluerv.Visible = False : acct.Visible = False : pslname.Visible = False
+        ' No report is shown now, so a refill of a filter's list runs none again.
+        rtype.Text = ""
 
     End Sub
 

@@ -32,6 +32,18 @@ Public Class cstruct
         End If
     End Sub
 
+    ''' <summary>
+    ''' Removes the selected bands on Delete before the grid does: Mono's grid removes them one by
+    ''' one while removing the current row selects afresh, and fails past two rows.
+    ''' </summary>
+    Private Sub CstructureDataGridView_KeyDown(sender As Object, e As KeyEventArgs) Handles CstructureDataGridView.KeyDown
+        If e.KeyCode <> Keys.Delete Then Exit Sub
+        For Each r As DataGridViewRow In CstructureDataGridView.SelectedRows.Cast(Of DataGridViewRow).ToArray()
+            If Not r.IsNewRow Then CstructureDataGridView.Rows.Remove(r)
+        Next
+        CstructureDataGridView.ClearSelection()
+    End Sub
+
     Private Sub save_Click(sender As System.Object, e As System.EventArgs) Handles save.Click
 
         Dim cb As New MySqlConnection(ConnStr)

@@ -69,6 +69,24 @@ Public Class commission
     End Sub
 
     <Fact>
+    Public Sub several_bands_selected_are_deleted_with_the_delete_key()
+        users.fresh()
+        db.rows("INSERT INTO comstruct (cfrom, cto, com) VALUES (0, 999.99, 7), (1000, 4999.99, 20), (5000, 9999.99, 30), (10000, 50000, 40)")
+        users.asadmin(Sub()
+                   ui.forms.Login.CommisionToolStripMenuItem.PerformClick()
+                   ui.pump()
+                   With ui.forms.cstruct.CstructureDataGridView
+                       Dim header = Function(row As Integer) New Point(.RowHeadersWidth \ 2, .GetRowDisplayRectangle(row, False).Y + .RowTemplate.Height \ 2)
+                       ui.click(ui.forms.cstruct.CstructureDataGridView, header(0))
+                       ui.click(ui.forms.cstruct.CstructureDataGridView, header(2), shift:=True)
+                       ui.delete()
+                   End With
+                   save()
+               End Sub)
+        Assert.Equal({10000D}, db.rows("SELECT cfrom FROM comstruct").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))))
+    End Sub
+
+    <Fact>
     Public Sub a_saved_band_sets_the_commission_of_a_quote()
         users.fresh()
         db.rows("INSERT INTO mcurrency (CURRENCY_CODE, CURRENCY_SYMBOL, commission, Bcommission, BRATE1, SRATE1) VALUES ('840', 'USD', 2, 2, 10, 11)")

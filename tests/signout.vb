@@ -44,6 +44,22 @@ Public Class signout
     End Sub
 
     <Fact>
+    Public Sub signing_out_after_a_report_leaves_no_report_over_the_sign_in()
+        users.fresh()
+        users.asadmin(Sub()
+                   ui.answers.Enqueue("admin")
+                   With ui.forms.Login
+                       .StockValueToolStripMenuItem.PerformClick()
+                       Assert.True(.stockvaluerv.Visible)
+                       .signout.PerformClick()
+                       ui.pump()
+                       Assert.DoesNotContain(.Controls.OfType(Of Microsoft.Reporting.WinForms.ReportViewer)(), Function(v As Control) v.Visible)
+                       Assert.Same(.OK, ui.under(.OK))
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub a_changed_photo_is_saved_shown_and_kept()
         users.fresh()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "fenviza-photo.bmp")

@@ -94,6 +94,36 @@ Public Module ui
     Private Declare Function XDefaultRootWindow Lib "libX11" (ByVal display As IntPtr) As IntPtr
     Private Declare Function XTranslateCoordinates Lib "libX11" (ByVal display As IntPtr, ByVal src As IntPtr, ByVal dest As IntPtr, ByVal x As Integer, ByVal y As Integer, ByRef destx As Integer, ByRef desty As Integer, ByRef child As IntPtr) As Integer
     Private Declare Function XCloseDisplay Lib "libX11" (ByVal display As IntPtr) As Integer
+    Private Declare Function XFlush Lib "libX11" (ByVal display As IntPtr) As Integer
+    Private Declare Function XKeysymToKeycode Lib "libX11" (ByVal display As IntPtr, ByVal keysym As IntPtr) As Byte
+    Private Declare Function XTestFakeKeyEvent Lib "libXtst.so.6" (ByVal display As IntPtr, ByVal keycode As Integer, ByVal down As Boolean, ByVal delay As IntPtr) As Integer
+    Private Declare Function XTestFakeButtonEvent Lib "libXtst.so.6" (ByVal display As IntPtr, ByVal button As Integer, ByVal down As Boolean, ByVal delay As IntPtr) As Integer
+    Private Declare Function XTestFakeMotionEvent Lib "libXtst.so.6" (ByVal display As IntPtr, ByVal screen As Integer, ByVal x As Integer, ByVal y As Integer, ByVal delay As IntPtr) As Integer
+    Private Const XK_Shift_L = &HFFE1, XK_Delete = &HFFFF
+
+    ''' <summary>Presses (down) or releases an X key, then lets the program read it.</summary>
+    Private Sub xkey(ByVal d As IntPtr, ByVal keysym As Integer, ByVal down As Boolean)
+        XTestFakeKeyEvent(d, XKeysymToKeycode(d, New IntPtr(keysym)), down, IntPtr.Zero)
+        XFlush(d) : pump()
+    End Sub
+
+    ''' <summary>Clicks at p in c through the X server, as the user's mouse does, Shift held if asked.</summary>
+    Public Sub click(ByVal c As Control, ByVal p As Point, Optional ByVal shift As Boolean = False)
+        Dim d = XOpenDisplay(IntPtr.Zero), s = c.PointToScreen(p)
+        XTestFakeMotionEvent(d, -1, s.X, s.Y, IntPtr.Zero)
+        If shift Then xkey(d, XK_Shift_L, True)
+        XTestFakeButtonEvent(d, 1, True, IntPtr.Zero) : XTestFakeButtonEvent(d, 1, False, IntPtr.Zero)
+        XFlush(d) : pump()
+        If shift Then xkey(d, XK_Shift_L, False)
+        XCloseDisplay(d)
+    End Sub
+
+    ''' <summary>Presses Delete through the X server in the control that has the focus.</summary>
+    Public Sub delete()
+        Dim d = XOpenDisplay(IntPtr.Zero)
+        xkey(d, XK_Delete, True) : xkey(d, XK_Delete, False)
+        XCloseDisplay(d)
+    End Sub
 
     ''' <summary>The control that the X server gives a click at the centre of c: the top window there.</summary>
     Public Function under(ByVal c As Control) As Control
