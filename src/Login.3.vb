@@ -85,6 +85,7 @@ Partial Public Class Login
             purchvarrate = "op" & itemcode
             purchtotal = "cl" & itemcode
             pcashvar = "purch" & itemcode
+            opcash = False
             Dim spcurr As MySqlCommand
             Dim constrpcurr As New MySqlConnection(mysqldb.ConnStr)
             spcurr = New MySqlCommand()

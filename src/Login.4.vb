@@ -73,6 +73,7 @@ Partial Public Class Login
             deptvar = "cl" & cc
 
             phrase = "purch" & cc
+            pbrought = False
             Dim sqlCom As New MySqlCommand
             Dim myConnecte As New MySqlConnection(ConnStr)
             sqlCom.Connection = myConnecte
@@ -96,7 +97,7 @@ Partial Public Class Login
             myConnecte.Dispose()
 
 
-            ' Nothing is done while no currency row has been read.
+            ' Nothing is done for a slot whose currency row was not read.
             If pbrought = False Then
             Else
 

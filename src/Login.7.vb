@@ -82,6 +82,7 @@ Partial Public Class Login
             toto = "op" & i
             tclo = "cl" & i
             grou = "purch" & i
+            cerr = False
 
             Dim connn As New MySqlConnection(ConnStr)
             Dim cmdd As New MySqlCommand

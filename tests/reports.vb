@@ -197,6 +197,18 @@ Public Class reports
     End Sub
 
     <Fact>
+    Public Sub a_slot_without_a_currency_repeats_nothing_of_the_slot_before()
+        report(#3/6/2024#, #3/6/2024#, Sub(login)
+                                           db.exec("UPDATE mcurrency SET VAR = 'var3' WHERE CURRENCY_SYMBOL = 'USD'")
+                                           For Each item In {login.TellerReportToolStripMenuItem, login.DailyReportToolStripMenuItem, login.InterbranchTransactionReportToolStripMenuItem}
+                                               item.PerformClick()
+                                               Assert.Equal({"S1"}, col(login.Pcurrtrans.purch, "INVOICENO"))
+                                               Assert.Equal({"USD", "100.00", "60.00"}, {"var3", "op3", "cl3"}.Select(Function(p) param(login.Reportdaily, p)))
+                                           Next
+                                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub the_file_menu_clears_the_report_area()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
                                            For Each item In {login.IncomeStatementToolStripMenuItem, login.StockValueToolStripMenuItem, login.ReturnsToolStripMenuItem}
