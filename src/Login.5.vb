@@ -379,9 +379,8 @@ Partial Public Class Login
             cmd2.Dispose()
             myconnection2.Dispose()
 
-            ' Credits minus debits before the start date. Credits 1000 and debits 700 give 300,
-            ' written to debited. Credits 700 and debits 1000 give -300, written to credited with
-            ' its sign kept.
+            ' Credits minus debits before the start date, written to credited. Credits 1000 and
+            ' debits 700 give 300; credits 700 and debits 1000 give -300, its sign kept.
             total1 = total1 + credit
             total2 = total2 + debit
             total3 = total1 - total2
@@ -398,8 +397,8 @@ Partial Public Class Login
             dsNewRow("termid") = "-"
             dsNewRow("user") = "user"
             If total3 > 0 Then
-                dsNewRow("debited") = total3
-                dsNewRow("credited") = 0
+                dsNewRow("credited") = total3
+                dsNewRow("debited") = 0
             Else
                 dsNewRow("credited") = total3
                 dsNewRow("debited") = 0

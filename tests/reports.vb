@@ -209,6 +209,17 @@ Public Class reports
     End Sub
 
     <Fact>
+    Public Sub a_credit_balance_is_brought_forward_in_the_credited_column()
+        report(#3/6/2024#, #3/31/2024#, Sub(login)
+                                            login.AccountStatementToolStripMenuItem.PerformClick()
+                                            login.acct.SelectedValue = "Local currency @ till"
+                                            Dim bf = login.tbdst.ACCT_TRANSACTIONS.Rows(0)
+                                            Assert.Equal("Brought forward", bf("bBY"))
+                                            Assert.Equal({0D, 1000D}, {CDec(bf("DEBITED")), CDec(bf("CREDITED"))})
+                                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub the_file_menu_clears_the_report_area()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
                                            For Each item In {login.IncomeStatementToolStripMenuItem, login.StockValueToolStripMenuItem, login.ReturnsToolStripMenuItem}
