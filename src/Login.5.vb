@@ -481,7 +481,7 @@ Partial Public Class Login
             cmd14.Connection = myconnection14
             myconnection14.Open()
 
-            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnection14)
+            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnection14)
             da.SelectCommand.Parameters.AddWithValue("@name", exitcode)
             da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
             da.SelectCommand.Parameters.AddWithValue("@edate", date9)
@@ -523,7 +523,7 @@ Partial Public Class Login
             cmdex.Connection = myconnectionex
             myconnectionex.Open()
 
-            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnectionex)
+            da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnectionex)
             da.SelectCommand.Parameters.AddWithValue("@name", credital21)
             da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
             da.SelectCommand.Parameters.AddWithValue("@edate", date9)

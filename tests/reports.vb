@@ -220,6 +220,17 @@ Public Class reports
     End Sub
 
     <Fact>
+    Public Sub the_income_statement_leaves_out_internal_transfers_as_the_balance_sheet_does()
+        report(#3/1/2024#, #3/31/2024#, Sub(login)
+                                            ledger("I1", "2024-03-07", "Sales", 0, 0, 50, 5, "Ann", "Cost of Sales")
+                                            ledger("I1", "2024-03-07", "Cost of Sales", 50, 5, 0, 0, "Ann", "Sales")
+                                            db.exec("UPDATE acct_transactions SET intert = 1 WHERE INVOICE_NO = 'I1'")
+                                            login.IncomeStatementToolStripMenuItem.PerformClick()
+                                            Assert.Equal({"S1", "S1"}, col(login.tbdst.ACCT_TRANSACTIONS, "INVOICE_NO"))
+                                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub the_file_menu_clears_the_report_area()
         report(#3/6/2024#, #3/6/2024#, Sub(login)
                                            For Each item In {login.IncomeStatementToolStripMenuItem, login.StockValueToolStripMenuItem, login.ReturnsToolStripMenuItem}
