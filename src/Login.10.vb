@@ -78,6 +78,8 @@ Partial Public Class Login
 
         cmd.Connection = dbConn
         dbConn.Open()
+        dbConn.Close()
+        dbConn.Dispose()
 
     End Sub
 

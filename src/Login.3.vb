@@ -147,7 +147,7 @@ Partial Public Class Login
 
                     s2.Dispose()
 
-                    constrpcurr.Dispose()
+                    constr2p.Dispose()
                     ' The balance is debits minus credits. For example, debits 1500.005 and
                     ' credits 400 give 1100.005. Math.Round uses banker's rounding, so this
                     ' becomes 1100.00, while 1100.015 would become 1100.02.

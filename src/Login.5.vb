@@ -492,6 +492,10 @@ Partial Public Class Login
                 dr2("Termid") = " "
                 dr2("user") = "0"
             Next
+            da.Dispose()
+            myconnection14.Close()
+            cmd14.Dispose()
+            myconnection14.Dispose()
 
         Next
         command.Dispose()
@@ -529,6 +533,9 @@ Partial Public Class Login
             da.SelectCommand.Parameters.AddWithValue("@edate", date9)
             da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
             da.Dispose()
+            myconnectionex.Close()
+            cmdex.Dispose()
+            myconnectionex.Dispose()
 
             For Each dr2 In tbdst.ACCT_TRANSACTIONS
                 If dr2("ACCOUNT_NAME") = credital21 Then
