@@ -184,9 +184,11 @@ Partial Public Class Login
                 Next
 
 
+                mstrm.Position = 0
                 uPictureBox.BackgroundImage = Image.FromStream(mstrm)
 
 
+                mstrm.Position = 0
                 signoutpic.BackgroundImage = Image.FromStream(mstrm)
 
                 BSTART.MinimizeBox = True
@@ -205,12 +207,14 @@ Partial Public Class Login
 
                 stusername = InputBox("Sorry!.." & vbCrLf & "Unrecognised user," & vbCrLf & "Please try again or ask the administrator to add you in " & vbCrLf & vbCrLf & " User Name", "Valderen Accounting  Edition")
                 Call Login_Load(Nothing, Nothing)
+                Exit Sub
 
             End If
 
         Else
 
             Me.Close()
+            Exit Sub
 
         End If
 
