@@ -191,13 +191,14 @@ Partial Public Class trans
         conn1.Close()
         dr.Dispose()
         conn1.Dispose()
-        ' This assigns STADMIN itself, not a copy, so the promotion to Administrator stays in
-        ' effect after this reversal.
-        If STADMIN = "Supervisor" Then
-            STADMIN = "Administrator"
+        ' A Supervisor counts as Administrator for this check only: the copy is raised, and
+        ' STADMIN keeps the user's own right.
+        Dim revright As String = STADMIN
+        If revright = "Supervisor" Then
+            revright = "Administrator"
         End If
         ' Only an administrator or the user who recorded the sale may reverse it.
-        If STADMIN = "Administrator" Or login_user = stusernames Then
+        If revright = "Administrator" Or login_user = stusernames Then
 
         Else
             MsgBox("This is not your transaction ask for assistance from '" & login_user & "'")

@@ -367,12 +367,14 @@ Partial Public Class trans
         readerpuv.Dispose()
         connpuv.Dispose()
 
-        ' This overwrites STADMIN, so every later check also sees a supervisor as Administrator.
-        If STADMIN = "Supervisor" Then
-            STADMIN = "Administrator"
+        ' A Supervisor counts as Administrator for this check only: the copy is raised, and
+        ' STADMIN keeps the user's own right.
+        Dim revright As String = STADMIN
+        If revright = "Supervisor" Then
+            revright = "Administrator"
         End If
         ' Only an administrator or the user who entered the purchase may reverse it.
-        If (STADMIN = "Administrator") Or (vuservuser54 = stusernames) Then
+        If (revright = "Administrator") Or (vuservuser54 = stusernames) Then
 
         Else
             MsgBox("This is not your transaction ask for assistance from '" & vuservuser54 & "'")

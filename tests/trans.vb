@@ -279,6 +279,31 @@ Public Class transjobs
         Assert.Equal("ACTIVE", db.value("SELECT status FROM purchase_transaction_currency"))
     End Sub
 
+    <Fact>
+    Public Sub a_supervisor_reverses_a_sale_and_a_purchase_of_another_user_and_stays_a_supervisor()
+        setup()
+        db.exec("INSERT INTO userpwd (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle) SELECT '@super','pw3','super','Supervisor',1000,'user3',upicture,1,1,1,1,1,1,1,0,sysdate,printer,printerpaper,rndstyle FROM userpwd")
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   click(ui.forms.trans.sprint)
+               End Sub)
+        ui.run(Sub()
+                   open("super", "pw3")
+                   With ui.forms.trans
+                       tab(.Sales)
+                       click(.Button4)
+                       .sreverse.PerformClick()
+                       Assert.Equal("Reversed", .STATUS1.Text)
+                       Assert.Equal("Supervisor", mbstart.STADMIN)
+                       tab(.Purchases)
+                       click(.TXTBACK) : click(.Reverse)
+                       Assert.Equal("Reversed", .STATUS.Text)
+                       Assert.Equal("Supervisor", mbstart.STADMIN)
+                   End With
+               End Sub)
+    End Sub
+
     ''' <summary>Enters one bank or cash entry on the Accounts tab and clicks its button.</summary>
     Public Shared Sub entry(ByVal type As String, ByVal cur As String, ByVal from As String, ByVal [to] As String, ByVal amount As String)
         With ui.forms.trans
