@@ -24,8 +24,11 @@ Partial Public Class trans
         End If
 
         ' curcur is taken before the "All" default below, so an empty currency queries with an
-        ' empty acur, not "All".
+        ' empty acur, not "All". Pay out runs in the home currency, so its lists are loaded for it.
         curcur = bcurrency.Text
+        If btype.Text = "Pay out" Then
+            curcur = opcur
+        End If
         bcurrency.Enabled = True
 
         If bcurrency.Text = "" Then

@@ -345,6 +345,24 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub pay_out_chosen_after_a_foreign_currency_offers_the_local_expense_and_asset_accounts()
+        setup()
+        ui.run(Sub()
+                   open()
+                   With ui.forms.trans
+                       tab(.TRANSBANK)
+                       .btype.Text = "Transfer out" : .bcurrency.Text = "USD"
+                       leave(.btype, .bamount)
+                       .btype.Text = "Pay out"
+                       leave(.btype, .bamount)
+                       Dim names = Function(t As DataTable) t.Rows.Cast(Of DataRow).Select(Function(r) r("name").ToString()).OrderBy(Function(n) n)
+                       Assert.Equal({"Acc Rounding figures", "Cost of Sales"}, names(.ACCTDST.accts1))
+                       Assert.Equal({"Bank", "Local currency @ till"}, names(.ACCTDST.accts))
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub a_foreign_transfer_out_needs_the_stock_and_the_cash()
         setup()
         ui.run(Sub()
