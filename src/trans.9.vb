@@ -220,6 +220,9 @@ Partial Public Class trans
             End If
 
         Loop
+        readeruv.Dispose()
+        connuv.Dispose()
+        connup.Dispose()
         ' The untouched lots are read only if the partly used lots did not cover the quantity.
         If BALFW > 0 Then
             Dim connuv2 As New MySqlConnection(ConnStr)
@@ -273,6 +276,9 @@ Partial Public Class trans
                     BALFW = BALFW - stbal
                 End If
             Loop
+            readeruv2.Dispose()
+            connuv2.Dispose()
+            connup2.Dispose()
         End If
 
         ' Any remainder over 0.1 is costed at the fee of the last lot read, or at 1 if no lot was

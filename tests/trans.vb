@@ -363,6 +363,23 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub foreign_transfers_out_give_back_the_connections_that_value_their_stock()
+        setup()
+        Dim held = Function() CLng(db.value("SELECT count(*) FROM information_schema.processlist WHERE user=@0", db.name))
+        Dim before, after As Long
+        ui.run(Sub()
+                   open()
+                   entry("Transfer out", "USD", Nothing, "Bank", "10")
+                   before = held()
+                   For i = 1 To 3
+                       entry("Transfer out", "USD", Nothing, "Bank", "10")
+                   Next
+                   after = held()
+               End Sub)
+        Assert.Equal(before, after)
+    End Sub
+
+    <Fact>
     Public Sub a_foreign_transfer_out_needs_the_stock_and_the_cash()
         setup()
         ui.run(Sub()
