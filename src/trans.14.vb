@@ -355,7 +355,7 @@ Partial Public Class trans
     Private Sub nillcom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nillcom.CheckedChanged
 
 
-        If Sales.Focus = True Then
+        If purchsales.SelectedTab Is Sales Then
             If nillcom.Checked = True Then
                 scommission.Text = 0
                 svat.Text = 0
@@ -387,7 +387,7 @@ Partial Public Class trans
 
         End If
 
-        If Purchases.Focus = True Then
+        If purchsales.SelectedTab Is Purchases Then
 
             If nillcom.Checked = True Then
                 pcommission.Text = 0

@@ -468,6 +468,21 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub no_commission_is_waived_on_the_open_tab_and_the_box_keeps_the_focus()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   With ui.forms.trans
+                       ui.click(.nillcom, New Point(6, .nillcom.Height \ 2))
+                       Assert.True(.nillcom.Checked)
+                       Assert.True(.nillcom.Focused)
+                       Assert.Equal({"0", "0", "1200.00"}, {.scommission.Text, .svat.Text, .srnded.Text})
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub quotes_take_commission_bands_vat_and_the_rounding_style()
         setup()
         ui.run(Sub()
