@@ -351,7 +351,8 @@ Partial Public Class trans
 
 
         readered = comed.ExecuteReader
-        ' Finding any row with this file number is enough to choose the update path.
+        ' Finding any row with this file number chooses the update path; no row, the insert.
+        SAVED.Checked = False
         While readered.Read
             SAVED.Checked = True
             Exit While
@@ -365,8 +366,7 @@ Partial Public Class trans
         Dim custname = csname.Text & " " & cfname.Text, expiry As String = ""
         expiry = cexpiry.Text
 
-        ' This code only ever sets SAVED to true and never clears it; Button1 clears it. A box
-        ' left ticked therefore sends a new id down the update path.
+        ' SAVED is set by the lookup above, so only a file number already on file is updated.
         If SAVED.Checked = True Then
             Dim cid3 As String = cid.Text
             ' With idedit ticked, the row is found by the old id (cid) and its FILE_NO is changed
@@ -420,6 +420,8 @@ Partial Public Class trans
 
             'this section will update the current customer
             com2.ExecuteNonQuery()
+            ' The row now has the new id, which the boxes below and the next save use.
+            cid.Text = cid3
             conn2.Close()
             conn2.Dispose()
 

@@ -157,6 +157,27 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub a_customer_typed_after_another_is_saved_is_added_and_its_edited_id_kept()
+        setup()
+        ui.run(Sub()
+                   open()
+                   customer("ID2", "Roe", "Ann")
+                   With ui.forms.trans
+                       .purchsales.SelectTab(.cdetails)
+                       .cid.Text = "ID3" : .csname.Text = "Poe" : .cfname.Text = "Ed"
+                       .CSAVE.PerformClick()
+                       .purchsales.SelectTab(.cdetails)
+                       .idedit.Checked = True : .cid2.Text = "ID4"
+                       .CSAVE.PerformClick()
+                       .purchsales.SelectTab(.cdetails)
+                       .idedit.Checked = False : .caddress.Text = "Box 4"
+                       .CSAVE.PerformClick()
+                   End With
+               End Sub)
+        Assert.Equal({"ID1 Doe ", "ID2 Roe ", "ID4 Poe Box 4"}, db.rows("SELECT file_no, surname, postal_address FROM customer_detail ORDER BY file_no").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+    End Sub
+
+    <Fact>
     Public Sub a_sale_records_its_rows_and_values_its_cost_from_the_purchases()
         setup()
         ui.run(Sub()
