@@ -299,6 +299,10 @@ Partial Public Class trans
     ''' </summary>
     Private Sub Reverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Reverse.Click
         curcur = pcurrency.Text
+        If STATUS.Text = "Reversed" Then
+            MsgBox("Reversed already")
+            Exit Sub
+        End If
         Dim conn As New MySqlConnection(ConnStr)
         Dim command As New MySqlCommand
         Dim commandD As MySqlCommand

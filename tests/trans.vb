@@ -251,7 +251,7 @@ Public Class transjobs
     End Sub
 
     <Fact>
-    Public Sub a_purchase_is_reversed_by_a_user_with_the_right_and_the_purchases_browsed()
+    Public Sub a_purchase_is_reversed_once_by_a_user_with_the_right_and_the_purchases_browsed()
         setup()
         purchase("P2", "USD", 50, 11)
         ui.run(Sub()
@@ -275,6 +275,8 @@ Public Class transjobs
                        Assert.Equal("2000.00", .prnded.Text)
                        .Reverse.PerformClick()
                        Assert.Equal("Reversed", .STATUS.Text)
+                       .Reverse.PerformClick()
+                       Assert.Contains("Reversed already", ui.said)
                    End With
                End Sub)
         Assert.Equal("Reversed", db.value("SELECT status FROM purchase_transaction_currency WHERE invoice_no='P1'"))
