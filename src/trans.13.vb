@@ -476,9 +476,8 @@ Partial Public Class trans
     Private Sub ireceive_Click(sender As System.Object, e As System.EventArgs) Handles ireceive.Click
 
         Try
-            ' Disabled first so a second click cannot post the same receipt again. Any exception
-            ' is swallowed by the empty Catch, and the button stays disabled until intersync runs
-            ' again.
+            ' Disabled first so a second click cannot post the same receipt again. An exception is
+            ' shown, and the button stays disabled until intersync runs again.
             ireceive.Enabled = False
 
             ' invoicedate.Text must be exactly dd/MM/yyyy, and the database gets yyyy-MM-dd.
@@ -585,7 +584,7 @@ Partial Public Class trans
             MsgBox("RECEIVED")
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
