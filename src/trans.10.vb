@@ -273,8 +273,7 @@ Partial Public Class trans
         com3.Parameters.AddWithValue("@PULA", cos)
         com3.Parameters.AddWithValue("@RNDOFF", 0)
         com3.Parameters.AddWithValue("@TOTAL", cos)
-        ' Only the date part of CTTIME is stored, so the time portion is midnight.
-        com3.Parameters.AddWithValue("@Ttime", CTTIME.Value.Date)
+        com3.Parameters.AddWithValue("@Ttime", CTTIME.Value)
         com3.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
         com3.Parameters.AddWithValue("@DISC", pdisignal.Text)
         com3.Parameters.AddWithValue("@REMARKS", "dep")

@@ -353,7 +353,7 @@ Partial Public Class trans
                 cmd1.Parameters.AddWithValue("@PULA", amt)
                 cmd1.Parameters.AddWithValue("@RNDOFF", 0)
                 cmd1.Parameters.AddWithValue("@TOTAL", amt)
-                cmd1.Parameters.AddWithValue("@Ttime", CTTIME.Value.Date)
+                cmd1.Parameters.AddWithValue("@Ttime", CTTIME.Value)
                 cmd1.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
                 cmd1.Parameters.AddWithValue("@DISC", pdisignal.Text)
                 cmd1.Parameters.AddWithValue("@REMARKS", "dep")
@@ -588,8 +588,7 @@ Partial Public Class trans
         pdateparameters.Add(New ReportParameter("pdate", invoicedate.Value.Date))
         ReportViewer2.LocalReport.SetParameters(pdateparameters)
 
-        ' Only the date part of CTTIME is passed, so the time shows as midnight.
-        ptimeparameters.Add(New ReportParameter("ptime", CTTIME.Value.Date))
+        ptimeparameters.Add(New ReportParameter("ptime", CTTIME.Value))
         ReportViewer2.LocalReport.SetParameters(ptimeparameters)
         cparameters.Add(New ReportParameter("pfinpar", finnapalr))
         ReportViewer2.LocalReport.SetParameters(cparameters)

@@ -319,8 +319,7 @@ Partial Public Class trans
         dbcomm20.Parameters.AddWithValue("@PULA", dram)
         dbcomm20.Parameters.AddWithValue("@RNDOFF", 0)
         dbcomm20.Parameters.AddWithValue("@TOTAL", dram)
-        ' .Date drops the time of day.
-        dbcomm20.Parameters.AddWithValue("@Ttime", CTTIME.Value.Date)
+        dbcomm20.Parameters.AddWithValue("@Ttime", CTTIME.Value)
         dbcomm20.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
         dbcomm20.Parameters.AddWithValue("@DISC", "")
         dbcomm20.Parameters.AddWithValue("@REMARKS", "dep")
