@@ -650,8 +650,8 @@ Partial Public Class trans
             Dim command2 As New MySql.Data.MySqlClient.MySqlCommand
             Dim reader2 As MySql.Data.MySqlClient.MySqlDataReader
             command2.Connection = conn2
-            ' These are out rows addressed to this teller that are no longer waiting. Each is
-            ' checked in every tick.
+            ' These are out rows addressed to this teller that are no longer waiting. Only the
+            ' first is checked in each tick because of the Exit While below.
             command2.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE bby<>'interwait' and type='Interteller out' and pr=@pr"
             command2.Parameters.AddWithValue("@pr", username)
             If conn2.State = ConnectionState.Closed Then
@@ -691,6 +691,12 @@ Partial Public Class trans
                 command3.Dispose()
                 conn1.Close()
                 conn1.Dispose()
+
+
+                ' The loop stops after the first out row, so at most one transfer is restored per
+                ' tick. conn and conn1 are disposed inside the loop and could not serve a second
+                ' pass.
+                Exit While
             End While
             command2.Dispose()
             conn2.Close()
