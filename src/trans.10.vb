@@ -191,13 +191,14 @@ Partial Public Class trans
         conn1.Close()
         dr.Dispose()
         conn1.Dispose()
-        ' This assigns STADMIN itself, not a copy, so the promotion to Administrator stays in
-        ' effect after this reversal.
-        If STADMIN = "Supervisor" Then
-            STADMIN = "Administrator"
+        ' A Supervisor counts as Administrator for this check only: the copy is raised, and
+        ' STADMIN keeps the user's own right.
+        Dim revright As String = STADMIN
+        If revright = "Supervisor" Then
+            revright = "Administrator"
         End If
         ' Only an administrator or the user who recorded the sale may reverse it.
-        If STADMIN = "Administrator" Or login_user = stusernames Then
+        If revright = "Administrator" Or login_user = stusernames Then
 
         Else
             MsgBox("This is not your transaction ask for assistance from '" & login_user & "'")
@@ -272,8 +273,7 @@ Partial Public Class trans
         com3.Parameters.AddWithValue("@PULA", cos)
         com3.Parameters.AddWithValue("@RNDOFF", 0)
         com3.Parameters.AddWithValue("@TOTAL", cos)
-        ' Only the date part of CTTIME is stored, so the time portion is midnight.
-        com3.Parameters.AddWithValue("@Ttime", CTTIME.Value.Date)
+        com3.Parameters.AddWithValue("@Ttime", CTTIME.Value)
         com3.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
         com3.Parameters.AddWithValue("@DISC", pdisignal.Text)
         com3.Parameters.AddWithValue("@REMARKS", "dep")
@@ -350,7 +350,8 @@ Partial Public Class trans
 
 
         readered = comed.ExecuteReader
-        ' Finding any row with this file number is enough to choose the update path.
+        ' Finding any row with this file number chooses the update path; no row, the insert.
+        SAVED.Checked = False
         While readered.Read
             SAVED.Checked = True
             Exit While
@@ -364,8 +365,7 @@ Partial Public Class trans
         Dim custname = csname.Text & " " & cfname.Text, expiry As String = ""
         expiry = cexpiry.Text
 
-        ' This code only ever sets SAVED to true and never clears it; Button1 clears it. A box
-        ' left ticked therefore sends a new id down the update path.
+        ' SAVED is set by the lookup above, so only a file number already on file is updated.
         If SAVED.Checked = True Then
             Dim cid3 As String = cid.Text
             ' With idedit ticked, the row is found by the old id (cid) and its FILE_NO is changed
@@ -419,6 +419,8 @@ Partial Public Class trans
 
             'this section will update the current customer
             com2.ExecuteNonQuery()
+            ' The row now has the new id, which the boxes below and the next save use.
+            cid.Text = cid3
             conn2.Close()
             conn2.Dispose()
 

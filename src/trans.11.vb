@@ -24,8 +24,11 @@ Partial Public Class trans
         End If
 
         ' curcur is taken before the "All" default below, so an empty currency queries with an
-        ' empty acur, not "All".
+        ' empty acur, not "All". Pay out runs in the home currency, so its lists are loaded for it.
         curcur = bcurrency.Text
+        If btype.Text = "Pay out" Then
+            curcur = opcur
+        End If
         bcurrency.Enabled = True
 
         If bcurrency.Text = "" Then
@@ -350,7 +353,7 @@ Partial Public Class trans
                 cmd1.Parameters.AddWithValue("@PULA", amt)
                 cmd1.Parameters.AddWithValue("@RNDOFF", 0)
                 cmd1.Parameters.AddWithValue("@TOTAL", amt)
-                cmd1.Parameters.AddWithValue("@Ttime", CTTIME.Value.Date)
+                cmd1.Parameters.AddWithValue("@Ttime", CTTIME.Value)
                 cmd1.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
                 cmd1.Parameters.AddWithValue("@DISC", pdisignal.Text)
                 cmd1.Parameters.AddWithValue("@REMARKS", "dep")
@@ -585,8 +588,7 @@ Partial Public Class trans
         pdateparameters.Add(New ReportParameter("pdate", invoicedate.Value.Date))
         ReportViewer2.LocalReport.SetParameters(pdateparameters)
 
-        ' Only the date part of CTTIME is passed, so the time shows as midnight.
-        ptimeparameters.Add(New ReportParameter("ptime", CTTIME.Value.Date))
+        ptimeparameters.Add(New ReportParameter("ptime", CTTIME.Value))
         ReportViewer2.LocalReport.SetParameters(ptimeparameters)
         cparameters.Add(New ReportParameter("pfinpar", finnapalr))
         ReportViewer2.LocalReport.SetParameters(cparameters)

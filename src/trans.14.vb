@@ -319,8 +319,7 @@ Partial Public Class trans
         dbcomm20.Parameters.AddWithValue("@PULA", dram)
         dbcomm20.Parameters.AddWithValue("@RNDOFF", 0)
         dbcomm20.Parameters.AddWithValue("@TOTAL", dram)
-        ' .Date drops the time of day.
-        dbcomm20.Parameters.AddWithValue("@Ttime", CTTIME.Value.Date)
+        dbcomm20.Parameters.AddWithValue("@Ttime", CTTIME.Value)
         dbcomm20.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
         dbcomm20.Parameters.AddWithValue("@DISC", "")
         dbcomm20.Parameters.AddWithValue("@REMARKS", "dep")
@@ -355,7 +354,7 @@ Partial Public Class trans
     Private Sub nillcom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nillcom.CheckedChanged
 
 
-        If Sales.Focus = True Then
+        If purchsales.SelectedTab Is Sales Then
             If nillcom.Checked = True Then
                 scommission.Text = 0
                 svat.Text = 0
@@ -387,7 +386,7 @@ Partial Public Class trans
 
         End If
 
-        If Purchases.Focus = True Then
+        If purchsales.SelectedTab Is Purchases Then
 
             If nillcom.Checked = True Then
                 pcommission.Text = 0

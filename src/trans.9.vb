@@ -220,6 +220,9 @@ Partial Public Class trans
             End If
 
         Loop
+        readeruv.Dispose()
+        connuv.Dispose()
+        connup.Dispose()
         ' The untouched lots are read only if the partly used lots did not cover the quantity.
         If BALFW > 0 Then
             Dim connuv2 As New MySqlConnection(ConnStr)
@@ -273,6 +276,9 @@ Partial Public Class trans
                     BALFW = BALFW - stbal
                 End If
             Loop
+            readeruv2.Dispose()
+            connuv2.Dispose()
+            connup2.Dispose()
         End If
 
         ' Any remainder over 0.1 is costed at the fee of the last lot read, or at 1 if no lot was
@@ -293,6 +299,10 @@ Partial Public Class trans
     ''' </summary>
     Private Sub Reverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Reverse.Click
         curcur = pcurrency.Text
+        If STATUS.Text = "Reversed" Then
+            MsgBox("Reversed already")
+            Exit Sub
+        End If
         Dim conn As New MySqlConnection(ConnStr)
         Dim command As New MySqlCommand
         Dim commandD As MySqlCommand
@@ -367,12 +377,14 @@ Partial Public Class trans
         readerpuv.Dispose()
         connpuv.Dispose()
 
-        ' This overwrites STADMIN, so every later check also sees a supervisor as Administrator.
-        If STADMIN = "Supervisor" Then
-            STADMIN = "Administrator"
+        ' A Supervisor counts as Administrator for this check only: the copy is raised, and
+        ' STADMIN keeps the user's own right.
+        Dim revright As String = STADMIN
+        If revright = "Supervisor" Then
+            revright = "Administrator"
         End If
         ' Only an administrator or the user who entered the purchase may reverse it.
-        If (STADMIN = "Administrator") Or (vuservuser54 = stusernames) Then
+        If (revright = "Administrator") Or (vuservuser54 = stusernames) Then
 
         Else
             MsgBox("This is not your transaction ask for assistance from '" & vuservuser54 & "'")

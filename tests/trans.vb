@@ -157,6 +157,27 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub a_customer_typed_after_another_is_saved_is_added_and_its_edited_id_kept()
+        setup()
+        ui.run(Sub()
+                   open()
+                   customer("ID2", "Roe", "Ann")
+                   With ui.forms.trans
+                       .purchsales.SelectTab(.cdetails)
+                       .cid.Text = "ID3" : .csname.Text = "Poe" : .cfname.Text = "Ed"
+                       .CSAVE.PerformClick()
+                       .purchsales.SelectTab(.cdetails)
+                       .idedit.Checked = True : .cid2.Text = "ID4"
+                       .CSAVE.PerformClick()
+                       .purchsales.SelectTab(.cdetails)
+                       .idedit.Checked = False : .caddress.Text = "Box 4"
+                       .CSAVE.PerformClick()
+                   End With
+               End Sub)
+        Assert.Equal({"ID1 Doe ", "ID2 Roe ", "ID4 Poe Box 4"}, db.rows("SELECT file_no, surname, postal_address FROM customer_detail ORDER BY file_no").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+    End Sub
+
+    <Fact>
     Public Sub a_sale_records_its_rows_and_values_its_cost_from_the_purchases()
         setup()
         ui.run(Sub()
@@ -230,7 +251,7 @@ Public Class transjobs
     End Sub
 
     <Fact>
-    Public Sub a_purchase_is_reversed_by_a_user_with_the_right_and_the_purchases_browsed()
+    Public Sub a_purchase_is_reversed_once_by_a_user_with_the_right_and_the_purchases_browsed()
         setup()
         purchase("P2", "USD", 50, 11)
         ui.run(Sub()
@@ -254,6 +275,8 @@ Public Class transjobs
                        Assert.Equal("2000.00", .prnded.Text)
                        .Reverse.PerformClick()
                        Assert.Equal("Reversed", .STATUS.Text)
+                       .Reverse.PerformClick()
+                       Assert.Contains("Reversed already", ui.said)
                    End With
                End Sub)
         Assert.Equal("Reversed", db.value("SELECT status FROM purchase_transaction_currency WHERE invoice_no='P1'"))
@@ -277,6 +300,31 @@ Public Class transjobs
                    Assert.Contains("This transaction P1  150.00 of 200 has been used to value a sale please make purchase of not less than 150.00 and try again", ui.said)
                End Sub)
         Assert.Equal("ACTIVE", db.value("SELECT status FROM purchase_transaction_currency"))
+    End Sub
+
+    <Fact>
+    Public Sub a_supervisor_reverses_a_sale_and_a_purchase_of_another_user_and_stays_a_supervisor()
+        setup()
+        db.exec("INSERT INTO userpwd (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle) SELECT '@super','pw3','super','Supervisor',1000,'user3',upicture,1,1,1,1,1,1,1,0,sysdate,printer,printerpaper,rndstyle FROM userpwd")
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   click(ui.forms.trans.sprint)
+               End Sub)
+        ui.run(Sub()
+                   open("super", "pw3")
+                   With ui.forms.trans
+                       tab(.Sales)
+                       click(.Button4)
+                       .sreverse.PerformClick()
+                       Assert.Equal("Reversed", .STATUS1.Text)
+                       Assert.Equal("Supervisor", mbstart.STADMIN)
+                       tab(.Purchases)
+                       click(.TXTBACK) : click(.Reverse)
+                       Assert.Equal("Reversed", .STATUS.Text)
+                       Assert.Equal("Supervisor", mbstart.STADMIN)
+                   End With
+               End Sub)
     End Sub
 
     ''' <summary>Enters one bank or cash entry on the Accounts tab and clicks its button.</summary>
@@ -317,6 +365,41 @@ Public Class transjobs
         Assert.Equal(30D, CDec(db.value("SELECT bal FROM purchase_transaction_currency WHERE invoice_no='BT4'")))
         Assert.Equal(180D, CDec(db.value("SELECT qty_in_stock FROM mcurrency WHERE currency_symbol='USD'")))
         Assert.Equal(7, CInt(db.value("SELECT btransferinvoice FROM invoicecount")))
+    End Sub
+
+    <Fact>
+    Public Sub pay_out_chosen_after_a_foreign_currency_offers_the_local_expense_and_asset_accounts()
+        setup()
+        ui.run(Sub()
+                   open()
+                   With ui.forms.trans
+                       tab(.TRANSBANK)
+                       .btype.Text = "Transfer out" : .bcurrency.Text = "USD"
+                       leave(.btype, .bamount)
+                       .btype.Text = "Pay out"
+                       leave(.btype, .bamount)
+                       Dim names = Function(t As DataTable) t.Rows.Cast(Of DataRow).Select(Function(r) r("name").ToString()).OrderBy(Function(n) n)
+                       Assert.Equal({"Acc Rounding figures", "Cost of Sales"}, names(.ACCTDST.accts1))
+                       Assert.Equal({"Bank", "Local currency @ till"}, names(.ACCTDST.accts))
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub foreign_transfers_out_give_back_the_connections_that_value_their_stock()
+        setup()
+        Dim held = Function() CLng(db.value("SELECT count(*) FROM information_schema.processlist WHERE user=@0", db.name))
+        Dim before, after As Long
+        ui.run(Sub()
+                   open()
+                   entry("Transfer out", "USD", Nothing, "Bank", "10")
+                   before = held()
+                   For i = 1 To 3
+                       entry("Transfer out", "USD", Nothing, "Bank", "10")
+                   Next
+                   after = held()
+               End Sub)
+        Assert.Equal(before, after)
     End Sub
 
     <Fact>
@@ -405,6 +488,21 @@ Public Class transjobs
                End Sub)
         Assert.Equal(0L, db.value("SELECT count(*) FROM acct_transactions WHERE invoice_no='INT2'"))
         Assert.Equal({"CREDIT Local currency @ till admin", "DEBIT Local currency @ till admin"}, db.rows("SELECT banking, account_name, bby FROM acct_transactions WHERE invoice_no='INT1' ORDER BY banking").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)))
+    End Sub
+
+    <Fact>
+    Public Sub no_commission_is_waived_on_the_open_tab_and_the_box_keeps_the_focus()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   With ui.forms.trans
+                       ui.click(.nillcom, New Point(6, .nillcom.Height \ 2))
+                       Assert.True(.nillcom.Checked)
+                       Assert.True(.nillcom.Focused)
+                       Assert.Equal({"0", "0", "1200.00"}, {.scommission.Text, .svat.Text, .srnded.Text})
+                   End With
+               End Sub)
     End Sub
 
     <Fact>
