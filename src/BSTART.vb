@@ -470,7 +470,7 @@ Public Class BSTART
             cmd.Parameters.AddWithValue("@spwd", Tpwd.Text)
             cmd.ExecuteNonQuery()
         ElseIf found = True Then
-            Dim comd As String = "update mySLOCATE SET sname=@sname,sip=@sip,suserid=@suserid,spwd=@spwd"
+            Dim comd As String = "update mySLOCATE SET sname=@sname,sip=@sip,suserid=@suserid,spwd=@spwd where sname=@sname"
             cmd.CommandText = comd
             cmd.Parameters.AddWithValue("@sname", servername.Text)
             cmd.Parameters.AddWithValue("@sip", Tipaddress.Text)

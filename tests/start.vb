@@ -35,4 +35,20 @@ Public Class start
                    Assert.Equal("127.0.0.1", ui.forms.BSTART.Tipaddress.Text)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub saving_a_stored_server_again_leaves_the_other_servers_as_they_are()
+        ui.run(Sub()
+                   If IO.File.Exists(lpath) Then IO.File.Delete(lpath)
+                   With ui.forms.BSTART
+                       .Show()
+                       .Browse.PerformClick()
+                       For Each server In {"one|10.0.0.1", "two|10.0.0.2", "one|10.0.0.3"}
+                           .servername.Text = server.Split("|"c)(0) : .Tipaddress.Text = server.Split("|"c)(1) : .Tuserid.Text = "u" : .Tpwd.Text = "p"
+                           .Button3.PerformClick()
+                       Next
+                   End With
+               End Sub)
+        Assert.Equal({"one 10.0.0.3", "two 10.0.0.2"}, query("SELECT sname, sip FROM mySLOCATE ORDER BY sname").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+    End Sub
 End Class
