@@ -53,6 +53,10 @@ Public Class cstruct
         Dim cmd As New MySqlCommand
         cmd.Connection = cb
         cb.Open()
+        ' The old bands go only when every new band is in: the delete and the inserts are one
+        ' transaction, rolled back if an insert fails.
+        Dim tr As MySqlTransaction = cb.BeginTransaction()
+        cmd.Transaction = tr
 
         ' Any band not in the grid is dropped.
         cmd.CommandText = "delete  from comstruct"
@@ -73,11 +77,18 @@ Public Class cstruct
             cmd.Parameters.AddWithValue("@cfrom", rw(sq).Cells(0).Value)
             cmd.Parameters.AddWithValue("@cto", rw(sq).Cells(1).Value)
             cmd.Parameters.AddWithValue("@com", rw(sq).Cells(2).Value)
-            cmd.ExecuteNonQuery()
+            Try
+                cmd.ExecuteNonQuery()
+            Catch
+                tr.Rollback()
+                cb.Close()
+                Throw
+            End Try
             ' Lets the next row add the same parameter names.
             cmd.Parameters.Clear()
 
         End While
+        tr.Commit()
 
         cb.Close()
         MsgBox("saved")

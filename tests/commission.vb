@@ -87,6 +87,23 @@ Public Class commission
     End Sub
 
     <Fact>
+    Public Sub a_band_that_cannot_be_saved_leaves_the_saved_bands_in_place_and_the_corrected_one_saves()
+        users.fresh()
+        db.rows("INSERT INTO comstruct (cfrom, cto, com) VALUES (0, 999.99, 7), (1000, 4999.99, 20)")
+        Dim saved = Function() db.rows("SELECT cfrom FROM comstruct ORDER BY cfrom").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0))).ToArray()
+        users.asadmin(Sub()
+                   ui.forms.Login.CommisionToolStripMenuItem.PerformClick()
+                   ui.pump()
+                   bands(2, "5000", "99999999999999999", "30")
+                   Assert.ThrowsAny(Of Exception)(Sub() save())
+                   Assert.Equal({0D, 1000D}, saved())
+                   bands(2, "5000", "9999.99", "30")
+                   save()
+               End Sub)
+        Assert.Equal({0D, 1000D, 5000D}, saved())
+    End Sub
+
+    <Fact>
     Public Sub a_saved_band_sets_the_commission_of_a_quote()
         users.fresh()
         db.rows("INSERT INTO mcurrency (CURRENCY_CODE, CURRENCY_SYMBOL, commission, Bcommission, BRATE1, SRATE1) VALUES ('840', 'USD', 2, 2, 10, 11)")
