@@ -7,8 +7,9 @@ Partial Public Class trans
         home, home2, home3, home4, cbtns_home, irate1, irate2, irate3 As Object, dbtns_home, ratelock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, hformat As String, formatt, curformat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, homef As Boolean
         cmd1.Connection = con
         Dim conv, cbtns_rate As Decimal
-        ' The text is converted to Decimal implicitly. Text that is empty or not numeric throws
-        ' here, before any database work.
+        ' The text is converted to Decimal implicitly, so text that is empty or not numeric is
+        ' turned back here, before any database work.
+        If Not IsNumeric(tsrate.Text) Or Not IsNumeric(tbrate.Text) Or Not IsNumeric(Me.ratelock.Text) Then MsgBox("Enter the rates and the rate lock as numbers") : Exit Sub
         dbtns_home = tsrate.Text
         cbtns_rate = tbrate.Text
         ratelock = Me.ratelock.Text

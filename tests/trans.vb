@@ -131,6 +131,20 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub a_rate_left_empty_or_not_a_number_is_asked_for_again_and_nothing_is_saved()
+        db.reset()
+        ui.run(Sub() signin.administrator("admin", "pw1"))
+        ui.run(Sub()
+                   open()
+                   For Each sell In {"", "abc"}
+                       rate("USD", "Forex stock", sell, "10")
+                       Assert.Equal("Enter the rates and the rate lock as numbers", ui.said.Last())
+                   Next
+               End Sub)
+        Assert.Equal(0L, db.value("SELECT count(*) FROM mcurrency"))
+    End Sub
+
+    <Fact>
     Public Sub customers_are_added_saved_and_their_id_edited()
         setup()
         ui.run(Sub()
