@@ -89,8 +89,8 @@ Partial Public Class trans
         conc = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
         Dim delc As New MySql.Data.MySqlClient.MySqlCommand
         delc.Connection = conc
-        ' Rows with an empty symbol are deleted on every save. This runs before the count at 112,
-        ' so they never add to the VAR number given to a new currency.
+        ' Rows with an empty symbol are deleted on every save, before the VAR labels in use are
+        ' read below.
         delc = New MySql.Data.MySqlClient.MySqlCommand("delete  FROM MCURRENCY WHERE CURRENCY_SYMBOL=''", conc)
         If conc.State = ConnectionState.Closed Then
             conc.Open()
@@ -103,7 +103,7 @@ Partial Public Class trans
         If homef = False Then
             conv = 0
             Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
-            Dim cmdv As New MySql.Data.MySqlClient.MySqlCommand, datareaderx As MySql.Data.MySqlClient.MySqlDataReader
+            Dim cmdv As New MySql.Data.MySqlClient.MySqlCommand, datareaderx As MySql.Data.MySqlClient.MySqlDataReader, vars As New List(Of String)
             cmdv.Connection = connx
             If connx.State = ConnectionState.Closed Then
                 connx.Open()
@@ -111,15 +111,16 @@ Partial Public Class trans
             cmdv.CommandText = "SELECT *  FROM MCURRENCY"
             datareaderx = cmdv.ExecuteReader
             While datareaderx.Read
-                conv = conv + 1
+                vars.Add(LCase(datareaderx("VAR").ToString))
             End While
             connx.Close()
             datareaderx.Dispose()
             connx.Dispose()
             cmdv.Dispose()
-            ' The new row's VAR is the row count plus one. For example, with 5 rows the new one
-            ' gets "var6".
+            ' The new row's VAR is the lowest label no currency holds. For example, with var1,
+            ' var2 and var4 held the new one gets "var3".
             conv = conv + 1
+            Do While vars.Contains("var" & conv) : conv = conv + 1 : Loop
             Dim cross_var As String = "var" & conv, home_format As Boolean = False
 
             ' Only the exact text "Local currency" marks a newly inserted row as home. This path
