@@ -123,8 +123,9 @@ Partial Public Class trans
             Do While vars.Contains("var" & conv) : conv = conv + 1 : Loop
             Dim cross_var As String = "var" & conv, home_format As Boolean = False
 
-            ' Only the exact text "Local currency" marks a newly inserted row as home. This path
-            ' does not clear HOME on other rows; it moves the accounts tagged 'Home' to it.
+            ' Only the exact text "Local currency" marks a newly inserted row as home. As on the
+            ' update path, HOME is cleared on the other rows and the accounts tagged 'Home' or in
+            ' mbstart.opcur move to it.
             If tctype.Text = "Local currency" Then home_format = True Else home_format = False
 
             ' A new currency gets the single entered sell rate in all four SRATE slots and the buy
@@ -151,8 +152,15 @@ Partial Public Class trans
             End If
             cmdz.ExecuteNonQuery()
             If home_format Then
+                cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET HOME =0 WHERE CURRENCY_SYMBOL<>@cur", conz)
+                cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.ExecuteNonQuery()
                 cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE accts SET acur =@cur where acur='Home'", conz)
                 cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.ExecuteNonQuery()
+                cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE accts SET acur =@cur where acur=@opcur", conz)
+                cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.Parameters.AddWithValue("@opcur", mbstart.opcur)
                 cmdz.ExecuteNonQuery()
             End If
             conz.Close()

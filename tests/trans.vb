@@ -131,6 +131,24 @@ Public Class transjobs
     End Sub
 
     <Fact>
+    Public Sub a_new_currency_takes_a_var_no_other_holds_and_as_local_currency_becomes_the_only_home()
+        db.reset()
+        ui.run(Sub() signin.administrator("admin", "pw1"))
+        ui.run(Sub()
+                   open()
+                   rate("BWP", "Local currency") : rate("USD", "Forex stock", "12", "10") : rate("EUR", "Forex stock", "13", "11")
+               End Sub)
+        db.exec("DELETE FROM mcurrency WHERE currency_symbol='USD'")
+        ui.run(Sub()
+                   open()
+                   rate("GBP", "Forex stock", "15", "14") : rate("ZAR", "Local currency")
+               End Sub)
+        Assert.Equal(4L, db.value("SELECT count(DISTINCT var) FROM mcurrency"))
+        Assert.Equal("ZAR", db.value("SELECT group_concat(currency_symbol) FROM mcurrency WHERE home=1"))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM accts WHERE acur IN ('BWP', 'Home')"))
+    End Sub
+
+    <Fact>
     Public Sub a_rate_left_empty_or_not_a_number_is_asked_for_again_and_nothing_is_saved()
         db.reset()
         ui.run(Sub() signin.administrator("admin", "pw1"))
