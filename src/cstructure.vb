@@ -95,11 +95,12 @@ Public Class cstructure
         mhead()
         BASECUR = opcur
 
-        ' For the base currency the rate is fixed at 1 and locked. Nothing here re-enables it when
-        ' another currency is chosen.
+        ' For the base currency the rate is fixed at 1 and locked; another currency unlocks it.
         If acurrency.Text = BASECUR Then
             RVALUE.Text = 1
             RVALUE.Enabled = False
+        Else
+            RVALUE.Enabled = True
         End If
 
         LVALUE.Text = Val(RVALUE.Text) * Val(CAMOUNT.Text)

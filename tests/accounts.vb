@@ -22,6 +22,21 @@ Public Class accounts
     End Sub
 
     <Fact>
+    Public Sub the_rate_locked_at_1_for_the_base_currency_opens_again_for_a_foreign_one()
+        users.fresh()
+        db.exec("INSERT INTO mcurrency (CURRENCY_SYMBOL, home) VALUES ('BWP', 1), ('USD', 0)")
+        users.asadmin(Sub()
+                   ui.forms.Login.AddNewAccountToolStripMenuItem.PerformClick()
+                   With ui.forms.cstructure
+                       .acurrency.SelectedValue = "BWP"
+                       Assert.False(.RVALUE.Enabled)
+                       .acurrency.SelectedValue = "USD"
+                       Assert.True(.RVALUE.Enabled)
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub trans_offers_a_new_account_only_for_an_unknown_name()
         users.fresh()
         users.asadmin(Sub()
