@@ -161,6 +161,7 @@ Namespace userTableAdapters
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Private Sub InitConnection()
             Me._connection = New Global.System.Data.SQLite.SQLiteConnection()
+            Me._connection.ConnectionString = Global.fenviza.fm.lConnStr
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
