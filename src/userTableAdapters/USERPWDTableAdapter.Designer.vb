@@ -153,7 +153,7 @@ Namespace userTableAdapters
                 "]) VALUES (@p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, "& _ 
                 "@p14, @p15, @p16, @p17)"
             For i As Integer = 1 To 17
-                Me._adapter.InsertCommand.Parameters.Add(New Global.System.Data.SQLite.SQLiteParameter("@p" & i))
+                Me._adapter.InsertCommand.Parameters.Add(New Global.System.Data.SQLite.SQLiteParameter("@p" & i) With {.SourceColumn = tableMapping.ColumnMappings(i - 1).SourceColumn})
             Next
         End Sub
         
