@@ -24,7 +24,7 @@ Public Class USERPG
 
         If IsNothing(PictureBox.Image) = False Then
             PictureBox.Image.Save(MS, PictureBox.Image.RawFormat)
-            imgs = MS.GetBuffer
+            imgs = MS.ToArray
             fimg = True
         Else
             imgs = Nothing
@@ -62,6 +62,8 @@ Public Class USERPG
         reader = command1.ExecuteReader
         Do While reader.Read
             MsgBox("This user name is already saved")
+            reader.Close()
+            connection1.Close()
             Exit Sub
 
 
@@ -169,6 +171,8 @@ Public Class USERPG
         sqlstate = "SELECT * FROM USERPWD"
         mdataAdapter = New MySqlDataAdapter(sqlstate, connection1)
         mdataAdapter.Fill(User.USERPWD)
+        connection1.Close()
+        connection1.Dispose()
 
         If STADMIN = "Teller" Then
             OK.Enabled = False
