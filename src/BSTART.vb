@@ -28,7 +28,7 @@ Public Class BSTART
             cmd.ExecuteNonQuery()
             '---------ensuring fields exists
             Dim fld As Boolean = False
-            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_name = 'customer_detail'AND column_name = 'cemail'"
+            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_schema = DATABASE() AND table_name = 'customer_detail'AND column_name = 'cemail'"
             Dim Reader As MySql.Data.MySqlClient.MySqlDataReader
             Reader = cmd.ExecuteReader
             fld = Reader.Read
@@ -44,7 +44,7 @@ Public Class BSTART
                 cmd.CommandText = "ALTER TABLE ACCT_TRANSACTIONS_REVERSED ADD tremaks text"
                 cmd.ExecuteNonQuery()
             End If
-            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_name = 'customer_detail'AND column_name = 'occupation'"
+            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_schema = DATABASE() AND table_name = 'customer_detail'AND column_name = 'occupation'"
             Dim r0 As MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader
             Dim ex0 As Boolean = r0.Read
             r0.Close()
@@ -75,7 +75,7 @@ Public Class BSTART
                 cmd.CommandText = "ALTER TABLE customer_detail ADD occupation VARCHAR(255) NOT NULL"
                 cmd.ExecuteNonQuery()
             End If
-            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_name = 'userpwd'AND column_name = 'hcav'"
+            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_schema = DATABASE() AND table_name = 'userpwd'AND column_name = 'hcav'"
             Dim r As MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader
             Dim ex As Boolean = r.Read
             r.Close()
@@ -83,7 +83,7 @@ Public Class BSTART
                 cmd.CommandText = "ALTER TABLE userpwd ADD hcav BIT"
                 cmd.ExecuteNonQuery()
             End If
-            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_name = 'userpwd'AND column_name = 'rndstyle'"
+            cmd.CommandText = "SELECT * FROM information_schema.columns WHERE  table_schema = DATABASE() AND table_name = 'userpwd'AND column_name = 'rndstyle'"
             Dim r2 As MySql.Data.MySqlClient.MySqlDataReader = cmd.ExecuteReader
             Dim ex2 As Boolean = r2.Read
             r2.Close()
@@ -99,6 +99,8 @@ Public Class BSTART
                 gotuser = 1
             End While
             dr.Close()
+            mydb.Close()
+            mydb.Dispose()
             If gotuser = True Then
                 '-----him had  a user already
                 Dim mydb4 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
@@ -430,7 +432,7 @@ Public Class BSTART
         'Insert that image to database table
         If Not IsNothing(dbuser.Image) Then
             dbuser.Image.Save(strm, dbuser.Image.RawFormat)
-            image = strm.GetBuffer()
+            image = strm.ToArray()
             imagestrd = True
         Else
             image = Nothing
