@@ -7,8 +7,9 @@ Partial Public Class trans
         home, home2, home3, home4, cbtns_home, irate1, irate2, irate3 As Object, dbtns_home, ratelock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, hformat As String, formatt, curformat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, homef As Boolean
         cmd1.Connection = con
         Dim conv, cbtns_rate As Decimal
-        ' The text is converted to Decimal implicitly. Text that is empty or not numeric throws
-        ' here, before any database work.
+        ' The text is converted to Decimal implicitly, so text that is empty or not numeric is
+        ' turned back here, before any database work.
+        If Not IsNumeric(tsrate.Text) Or Not IsNumeric(tbrate.Text) Or Not IsNumeric(Me.ratelock.Text) Then MsgBox("Enter the rates and the rate lock as numbers") : Exit Sub
         dbtns_home = tsrate.Text
         cbtns_rate = tbrate.Text
         ratelock = Me.ratelock.Text
@@ -88,8 +89,8 @@ Partial Public Class trans
         conc = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
         Dim delc As New MySql.Data.MySqlClient.MySqlCommand
         delc.Connection = conc
-        ' Rows with an empty symbol are deleted on every save. This runs before the count at 112,
-        ' so they never add to the VAR number given to a new currency.
+        ' Rows with an empty symbol are deleted on every save, before the VAR labels in use are
+        ' read below.
         delc = New MySql.Data.MySqlClient.MySqlCommand("delete  FROM MCURRENCY WHERE CURRENCY_SYMBOL=''", conc)
         If conc.State = ConnectionState.Closed Then
             conc.Open()
@@ -102,7 +103,7 @@ Partial Public Class trans
         If homef = False Then
             conv = 0
             Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
-            Dim cmdv As New MySql.Data.MySqlClient.MySqlCommand, datareaderx As MySql.Data.MySqlClient.MySqlDataReader
+            Dim cmdv As New MySql.Data.MySqlClient.MySqlCommand, datareaderx As MySql.Data.MySqlClient.MySqlDataReader, vars As New List(Of String)
             cmdv.Connection = connx
             If connx.State = ConnectionState.Closed Then
                 connx.Open()
@@ -110,19 +111,21 @@ Partial Public Class trans
             cmdv.CommandText = "SELECT *  FROM MCURRENCY"
             datareaderx = cmdv.ExecuteReader
             While datareaderx.Read
-                conv = conv + 1
+                vars.Add(LCase(datareaderx("VAR").ToString))
             End While
             connx.Close()
             datareaderx.Dispose()
             connx.Dispose()
             cmdv.Dispose()
-            ' The new row's VAR is the row count plus one. For example, with 5 rows the new one
-            ' gets "var6".
+            ' The new row's VAR is the lowest label no currency holds. For example, with var1,
+            ' var2 and var4 held the new one gets "var3".
             conv = conv + 1
+            Do While vars.Contains("var" & conv) : conv = conv + 1 : Loop
             Dim cross_var As String = "var" & conv, home_format As Boolean = False
 
-            ' Only the exact text "Local currency" marks a newly inserted row as home. This path
-            ' does not clear HOME on other rows; it moves the accounts tagged 'Home' to it.
+            ' Only the exact text "Local currency" marks a newly inserted row as home. As on the
+            ' update path, HOME is cleared on the other rows and the accounts tagged 'Home' or in
+            ' mbstart.opcur move to it.
             If tctype.Text = "Local currency" Then home_format = True Else home_format = False
 
             ' A new currency gets the single entered sell rate in all four SRATE slots and the buy
@@ -149,8 +152,15 @@ Partial Public Class trans
             End If
             cmdz.ExecuteNonQuery()
             If home_format Then
+                cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET HOME =0 WHERE CURRENCY_SYMBOL<>@cur", conz)
+                cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.ExecuteNonQuery()
                 cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE accts SET acur =@cur where acur='Home'", conz)
                 cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.ExecuteNonQuery()
+                cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE accts SET acur =@cur where acur=@opcur", conz)
+                cmdz.Parameters.AddWithValue("@cur", tecur.Text)
+                cmdz.Parameters.AddWithValue("@opcur", mbstart.opcur)
                 cmdz.ExecuteNonQuery()
             End If
             conz.Close()
