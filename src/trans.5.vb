@@ -54,7 +54,10 @@ Partial Public Class trans
 
         Me.CTTIME.Value = Now()
         pincount()
-        CPROCESS()
+        Using scope As New Transactions.TransactionScope
+            CPROCESS()
+            scope.Complete()
+        End Using
         STATUS.Text = "-"
         ppreview()
         preceipt()
@@ -65,9 +68,9 @@ Partial Public Class trans
 
     ''' <summary>
     ''' Saves one foreign-currency purchase, posts its ledger rows and moves stock. Each step opens
-    ''' its own connection and commits alone, with no shared transaction, so if a later step throws,
-    ''' the rows already written stay. All conversions of the form text happen as each value is
-    ''' bound, so bad text can stop the run partway.
+    ''' its own connection, and Pprint_Click runs them all in one transaction, so if a later step
+    ''' throws, the rows already written are undone. All conversions of the form text happen as
+    ''' each value is bound, so bad text can stop the run partway.
     ''' </summary>
     Private Sub CPROCESS()
         'Connection string 

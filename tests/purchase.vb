@@ -134,6 +134,22 @@ Public Class purchase
     End Sub
 
     <Fact>
+    Public Sub a_purchase_whose_stock_update_fails_leaves_no_rows_behind()
+        setup()
+        ui.run(Sub()
+                   signin.user("admin", "pw1")
+                   With ui.forms.trans
+                       quote(.pcurrency, .pforeign, "USD", "100")
+                       db.exec("CREATE TRIGGER stockfails BEFORE UPDATE ON mcurrency FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT='stock locked'")
+                       Assert.ThrowsAny(Of Exception)(Sub() .Pprint.PerformClick())
+                   End With
+               End Sub)
+        db.exec("DROP TRIGGER stockfails")
+        Assert.Equal(0L, db.value("SELECT count(*) FROM PURCHASE_TRANSACTION_currency"))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM ACCT_TRANSACTIONS WHERE INVOICE_NO='P1'"))
+    End Sub
+
+    <Fact>
     Public Sub a_purchase_paid_from_a_bank_account_credits_it_as_a_cheque_deposit()
         setup()
         db.exec("INSERT INTO ACCTS (cat,subcat,name,acur)VALUES ('Asset','Current Assets','Bank','BWP')")
