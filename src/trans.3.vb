@@ -185,12 +185,12 @@ Partial Public Class trans
         comm1 = Math.Round(20 * Val(ptotalpaid.Text), 0) / 20
         comm = Math.Round(20 * (comm1 - Val(ptotalpaid.Text)), 3) / 20
         pfigure.Text = comm
-        ' When rounding went up by at least 0.0061, the payout steps down one 0.05 unit. For
-        ' example, 123.48 would round to 123.50 and becomes 123.45.
+        ' When rounding went down by at least 0.0061, the payout steps up one 0.05 unit, so the
+        ' customer gets the more. For example, 123.47 would round to 123.45 and becomes 123.50.
         If mbstart.srndstyl = "More to customer" Then
-            If comm >= 0.0061 Or comm <= -0.1 Then
-                comm1 = comm1 - 0.05
-                pfigure.Text = comm - 0.05
+            If comm <= -0.0061 Or comm >= 0.1 Then
+                comm1 = comm1 + 0.05
+                pfigure.Text = comm + 0.05
             End If
         End If
         prnded.Text = Format((comm1), "0.00")
@@ -379,14 +379,14 @@ Partial Public Class trans
         Dim comm As Decimal
         Dim comm1 As Decimal
         ' The same five-cent rounding as purchases. Under "More to customer", a rounding up of
-        ' 0.0061 or more adds a further 0.05 to the amount received.
+        ' 0.0061 or more steps the amount received down one 0.05 unit instead.
         comm1 = Math.Round(20 * Val(stotalreceived.Text), 0) / 20
         comm = Math.Round(20 * (comm1 - Val(stotalreceived.Text)), 3) / 20
         sfigure.Text = comm
         If mbstart.srndstyl = "More to customer" Then
             If comm >= 0.0061 Or comm <= -0.1 Then
-                comm1 = comm1 + 0.05
-                sfigure.Text = comm + 0.05
+                comm1 = comm1 - 0.05
+                sfigure.Text = comm - 0.05
             End If
         End If
         srnded.Text = Format((comm1), "0.00")

@@ -432,7 +432,14 @@ Public Class transjobs
                        Assert.Equal({"30", "3.6", "1233.6", "1233.60"}, {.scommission.Text, .svat.Text, .stotalreceived.Text, .srnded.Text})
                        .sforeign.Text = "99.99"
                        leave(.sforeign, .SREMARKS)
-                       Assert.Equal({"1199.88", "1233.48", "1233.55"}, {.samount.Text, .stotalreceived.Text, .srnded.Text})
+                       Assert.Equal({"1199.88", "1233.48", "1233.45"}, {.samount.Text, .stotalreceived.Text, .srnded.Text})
+                       tab(.Purchases)
+                       .pcurrency.Text = "USD"
+                       For Each q In {"600.1 5866.58 5866.60", "600.15 5867.07 5867.10"}
+                           .pforeign.Text = q.Split(" "c)(0)
+                           leave(.pforeign, .PREMARKS)
+                           Assert.Equal(q.Split(" "c).Skip(1), {.ptotalpaid.Text, .prnded.Text})
+                       Next
                    End With
                End Sub)
     End Sub
