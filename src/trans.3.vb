@@ -38,8 +38,10 @@ Partial Public Class trans
             consql.Open()
         End If
 
-        ' Rates stay zero when no MCURRENCY row matches, and the last row wins when several do. A
-        ' NULL column reads as an empty string, and its conversion to Decimal throws.
+        ' Rates stay zero and the format false when no MCURRENCY row matches, and the last row
+        ' wins when several do. A NULL column reads as an empty string, and its conversion to
+        ' Decimal throws.
+        pformat = False
         Dsreader = dssql.ExecuteReader
         While Dsreader.Read
 
@@ -245,6 +247,7 @@ Partial Public Class trans
         Dim brate1, brate2, brate3, brate4, dlockrnge, Dmark, vat As Decimal
         Dim srate1 As Decimal
 
+        pformat = False
         While Dsreader.Read
 
             pformat = Dsreader("format").ToString

@@ -443,4 +443,25 @@ Public Class transjobs
                    End With
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub quotes_in_a_currency_with_no_rates_after_an_inverted_one_come_to_nothing()
+        setup()
+        db.exec("UPDATE mcurrency SET format=1 WHERE currency_symbol='USD'")
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   With ui.forms.trans
+                       .scurrency.Text = "EUR"
+                       leave(.sforeign, .SREMARKS)
+                       Assert.Equal("0", .samount.Text)
+                       tab(.Purchases)
+                       .pcurrency.Text = "USD" : .pforeign.Text = "100"
+                       leave(.pforeign, .PREMARKS)
+                       .pcurrency.Text = "EUR"
+                       leave(.pforeign, .PREMARKS)
+                       Assert.Equal("0", .pamount.Text)
+                   End With
+               End Sub)
+    End Sub
 End Class
