@@ -149,8 +149,7 @@ Partial Public Class trans
         comspfile.Parameters.AddWithValue("@inv", STINV)
         If spconn.State = ConnectionState.Closed Then spconn.Open()
         readspfile = comspfile.ExecuteReader()
-        ' If several rows share the invoice number, the last one read wins. If none match, the TX
-        ' values from the previous load are shown.
+        ' If several rows share the invoice number, the last one read wins.
         While readspfile.Read
             STFOUND = True
             INVDATE = CDate(readspfile("TDATE").ToString)
@@ -181,6 +180,8 @@ Partial Public Class trans
         spconn.Close()
         readspfile.Dispose()
         spconn.Dispose()
+        ' Leaves the screen untouched when no row matched, as PURCHFILE does.
+        If STFOUND = False Then Exit Sub
         Me.CTTIME.Text = tmptime
         ' A zero AMOUNT raises DivideByZeroException. With QTY 1500 and AMOUNT 100 the rate is 15.
         ' A rate of 1/3 shows as 0.3333.

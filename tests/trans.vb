@@ -464,4 +464,24 @@ Public Class transjobs
                    End With
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub browsing_sales_passes_over_an_invoice_number_with_no_row()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   click(ui.forms.trans.sprint)
+               End Sub)
+        db.exec("UPDATE invoicecount SET saleinvoice=2")
+        ui.run(Sub()
+                   open()
+                   With ui.forms.trans
+                       tab(.Sales)
+                       click(.Button4)
+                       Assert.Equal("S1", .txtinvoiceno.Text)
+                       Assert.Equal(100D, CDec(.sforeign.Text))
+                   End With
+               End Sub)
+    End Sub
 End Class
