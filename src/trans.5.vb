@@ -30,7 +30,7 @@ Partial Public Class trans
             MsgBox("System date is changed . You  are not allowed transact now . Ask Admin for help or you may try loging out and in again") : Exit Sub
         End If
 
-        If Val(ptotalpaid.Text) > 0 Then Else MsgBox("Please Enter the Amount") : Exit Sub
+        If Val(ptotalpaid.Text) > 0 And Val(pforeign.Text) > 0 Then Else MsgBox("Please Enter the Amount") : Exit Sub
 
         ' Only on the newest invoice; otherwise the click ends with no message.
         If Me.TXTCOUNTER.Text <> invoicecount.Text Then Exit Sub
@@ -134,7 +134,7 @@ Partial Public Class trans
         mc.Parameters.AddWithValue("@fee", sr)
         mc.Parameters.AddWithValue("@AMOUNT", pforeign.Text)
         mc.Parameters.AddWithValue("@VAT_AMOUNT", pvat.Text)
-        mc.Parameters.AddWithValue("@commission", pcommission.Text)
+        mc.Parameters.AddWithValue("@commission", Val(pcommission.Text))
         ' Rate stored as local total per foreign unit. For example, ptotalpaid 1350 over pforeign
         ' 100 gives 13.5.
         mc.Parameters.AddWithValue("@hideratE", ptotalpaid.Text / Val(pforeign.Text))
@@ -289,7 +289,7 @@ Partial Public Class trans
 
 
         'Connection string 
-        If pcommission.Text <> 0 Then
+        If Val(pcommission.Text) <> 0 Then
             ' The VAT credit is posted only inside this commission test. With zero commission no
             ' VAT row is written, whatever pvat holds.
             Dim conn5 As New MySqlConnection(ConnStr)

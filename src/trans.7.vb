@@ -65,7 +65,7 @@ Partial Public Class trans
         mysqlcmd4.Parameters.AddWithValue("@fee", sr)
         mysqlcmd4.Parameters.AddWithValue("@AMOUNT", sforeign.Text)
         mysqlcmd4.Parameters.AddWithValue("@VAT_AMOUNT", svat.Text)
-        mysqlcmd4.Parameters.AddWithValue("@commission", scommission.Text)
+        mysqlcmd4.Parameters.AddWithValue("@commission", Val(scommission.Text))
         ' Rate including charges, e.g. 1530 received for 100 foreign gives 15.3.
         mysqlcmd4.Parameters.AddWithValue("@hideratE", Val(stotalreceived.Text) / Val(sforeign.Text))
         mysqlcmd4.Parameters.AddWithValue("@PULA", stotalreceived.Text)
@@ -146,10 +146,9 @@ Partial Public Class trans
         mycon3.Close()
         mysqlcmd3.Dispose()
         mycon3.Dispose()
-        ' The text is compared with a number, so it is converted to Double first. Empty text
-        ' throws InvalidCastException after the rows above are already saved. VAT is posted only
-        ' inside this branch, so with zero commission no VAT line is written, whatever svat holds.
-        If scommission.Text <> 0 Then
+        ' Val reads empty text as 0, as the sale row above does. VAT is posted only inside this
+        ' branch, so with zero commission no VAT line is written, whatever svat holds.
+        If Val(scommission.Text) <> 0 Then
             mycon5 = New MySqlConnection(mysqldb.ConnStr)
             mysqlcmd5 = New MySqlCommand
             mysqlcmd5.Connection = mycon5

@@ -49,7 +49,7 @@ Partial Public Class trans
 
         ' The text is converted to a number for this comparison. Non-numeric text raises
         ' InvalidCastException instead of showing the message.
-        If stotalreceived.Text > 0.0 Then
+        If stotalreceived.Text > 0.0 And Val(sforeign.Text) > 0 Then
             Dim rate As Decimal = Val(samount.Text) / Val(sforeign.Text)
             Me.CTTIME.Value = Now()
         Else

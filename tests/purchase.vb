@@ -122,6 +122,9 @@ Public Class purchase
                        quote(.pcurrency, .pforeign, "USD", "0")
                        .Pprint.PerformClick()
                        Assert.Contains("Please Enter the Amount", ui.said)
+                       .ptotalpaid.Text = "500" : .pforeign.Text = ""
+                       .Pprint.PerformClick()
+                       Assert.Equal(2, ui.said.Where(Function(m) m = "Please Enter the Amount").Count())
                        .txtcustid.Text = "C9" : .CUSTOMER_TYPE.Text = ""
                        .Pprint.PerformClick()
                        Assert.Contains("Add customer details.", ui.said)
@@ -147,6 +150,21 @@ Public Class purchase
         db.exec("DROP TRIGGER stockfails")
         Assert.Equal(0L, db.value("SELECT count(*) FROM PURCHASE_TRANSACTION_currency"))
         Assert.Equal(0L, db.value("SELECT count(*) FROM ACCT_TRANSACTIONS WHERE INVOICE_NO='P1'"))
+    End Sub
+
+    <Fact>
+    Public Sub process_takes_an_emptied_commission_box_as_no_commission()
+        setup()
+        ui.run(Sub()
+                   signin.user("admin", "pw1")
+                   With ui.forms.trans
+                       quote(.pcurrency, .pforeign, "USD", "100")
+                       .pcommission.Text = ""
+                       .Pprint.PerformClick()
+                   End With
+               End Sub)
+        Assert.Equal(0D, CDec(db.value("SELECT commission FROM PURCHASE_TRANSACTION_currency")))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM ACCT_TRANSACTIONS WHERE ACCOUNT_NAME='Purchase commission'"))
     End Sub
 
     <Fact>

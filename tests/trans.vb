@@ -484,4 +484,21 @@ Public Class transjobs
                    End With
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub a_sale_asks_for_a_blank_foreign_amount_and_takes_a_blank_commission_as_none()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   ui.forms.trans.sforeign.Text = ""
+                   click(ui.forms.trans.sprint)
+                   Assert.Contains("Please Enter the Amount", ui.said)
+                   quote("USD", "100")
+                   ui.forms.trans.scommission.Text = ""
+                   click(ui.forms.trans.sprint)
+               End Sub)
+        Assert.Equal(0D, CDec(db.value("SELECT commission FROM sales_transaction_currency WHERE invoice_no='S1'")))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM acct_transactions WHERE account_name='Sales commission'"))
+    End Sub
 End Class
