@@ -367,6 +367,7 @@ Partial Public Class trans
         Else
             debitbal = mycom.ExecuteScalar
         End If
+        mysqlcon.Close()
         cash.Text = Decimal.Subtract(debitbal, credibal)
     End Sub
     ''' <summary>

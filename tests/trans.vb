@@ -501,4 +501,19 @@ Public Class transjobs
         Assert.Equal(0D, CDec(db.value("SELECT commission FROM sales_transaction_currency WHERE invoice_no='S1'")))
         Assert.Equal(0L, db.value("SELECT count(*) FROM acct_transactions WHERE account_name='Sales commission'"))
     End Sub
+
+    <Fact>
+    Public Sub sale_quotes_give_their_connections_back()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   Dim count = Function() CLng(db.value("SELECT count(*) FROM information_schema.processlist WHERE user=@0", db.name))
+                   Dim before = count()
+                   For i = 1 To 10
+                       leave(ui.forms.trans.sforeign, ui.forms.trans.SREMARKS)
+                   Next
+                   Assert.InRange(count() - before, -100, 5)
+               End Sub)
+    End Sub
 End Class
