@@ -57,8 +57,8 @@ Partial Public Class trans
     End Sub
 
     ''' <summary>
-    ''' Any error in this block is swallowed, which leaves the form partly set up. Timer1 starts
-    ''' only if every step succeeded.
+    ''' Any error in this block is shown in a message and leaves the form partly set up. Timer1
+    ''' starts only if every step succeeded.
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -201,7 +201,8 @@ Partial Public Class trans
             Timer1.Enabled = True
             Timer1.Start()
 
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         ' This clean-up runs on every load, even when the Try block above failed, and any error
         ' here is not caught by that Catch.

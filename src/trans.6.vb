@@ -229,8 +229,8 @@ Partial Public Class trans
             End If
 
 
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class

@@ -516,4 +516,26 @@ Public Class transjobs
                    Assert.InRange(count() - before, -100, 5)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub an_error_while_trans_opens_and_a_receipt_preview_that_fails_are_shown()
+        setup()
+        ui.run(Sub()
+                   ui.answers.Enqueue("admin")
+                   ui.connect()
+                   db.exec("RENAME TABLE customer_detail TO customer_hold")
+                   ui.forms.Login.PasswordTextBox.Text = "pw1"
+                   ui.forms.Login.OK.PerformClick()
+                   ui.pump()
+                   Assert.Contains(ui.said, Function(m) m.Contains("customer_detail"))
+               End Sub)
+        db.exec("RENAME TABLE customer_hold TO customer_detail")
+        ui.run(Sub()
+                   open()
+                   tab(ui.forms.trans.Sales)
+                   ui.said.Clear()
+                   GetType(Control).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ui.forms.trans.avw, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                   Assert.Single(ui.said)
+               End Sub)
+    End Sub
 End Class
