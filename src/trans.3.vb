@@ -203,7 +203,7 @@ Partial Public Class trans
 
         ' The 0.1 margin is 0.5 / 5. The hint turns the cash on hand back into foreign units at
         ' the rate in use.
-        If Val(cash.Text) < Val(prnded.Text) + ((0.5 / 5)) And transaction_type.Text = "Cash" Then
+        If Val(cash.Text) < Val(prnded.Text) + ((0.5 / 5)) And transaction_type.Text = "cash" Then
             signal.Text = "You can only buy " & curcur & (Val(cash.Text) / rate)
         Else
             signal.Text = ""

@@ -200,7 +200,7 @@ Partial Public Class trans
             mysqlcmd6.ExecuteNonQuery()
             mycon6.Close()
             mysqlcmd6.Dispose()
-            mycon5.Dispose()
+            mycon6.Dispose()
 
         End If
         ' Same text-to-number test as for commission, so the block is skipped when the rounding

@@ -108,7 +108,7 @@ Partial Public Class trans
             End If
             If sofund = True Then
                 sofunds = InputBox("Indicate source of funds", "Valderen Accounting  Edition", "")
-                sofundtxt.Text = sofunds
+                sofundtxt.Text = "Source of funds : " & sofunds
                 ' An empty answer cancels the sale.
                 If sofunds > "" Then Else sofundtxt.Text = "Source of funds : " & sofunds : Exit Sub
             End If
