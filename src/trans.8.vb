@@ -49,7 +49,7 @@ Partial Public Class trans
 
         ' The text is converted to a number for this comparison. Non-numeric text raises
         ' InvalidCastException instead of showing the message.
-        If stotalreceived.Text > 0.0 Then
+        If stotalreceived.Text > 0.0 And Val(sforeign.Text) > 0 Then
             Dim rate As Decimal = Val(samount.Text) / Val(sforeign.Text)
             Me.CTTIME.Value = Now()
         Else
@@ -108,7 +108,7 @@ Partial Public Class trans
             End If
             If sofund = True Then
                 sofunds = InputBox("Indicate source of funds", "Valderen Accounting  Edition", "")
-                sofundtxt.Text = sofunds
+                sofundtxt.Text = "Source of funds : " & sofunds
                 ' An empty answer cancels the sale.
                 If sofunds > "" Then Else sofundtxt.Text = "Source of funds : " & sofunds : Exit Sub
             End If
@@ -149,8 +149,7 @@ Partial Public Class trans
         comspfile.Parameters.AddWithValue("@inv", STINV)
         If spconn.State = ConnectionState.Closed Then spconn.Open()
         readspfile = comspfile.ExecuteReader()
-        ' If several rows share the invoice number, the last one read wins. If none match, the TX
-        ' values from the previous load are shown.
+        ' If several rows share the invoice number, the last one read wins.
         While readspfile.Read
             STFOUND = True
             INVDATE = CDate(readspfile("TDATE").ToString)
@@ -181,6 +180,8 @@ Partial Public Class trans
         spconn.Close()
         readspfile.Dispose()
         spconn.Dispose()
+        ' Leaves the screen untouched when no row matched, as PURCHFILE does.
+        If STFOUND = False Then Exit Sub
         Me.CTTIME.Text = tmptime
         ' A zero AMOUNT raises DivideByZeroException. With QTY 1500 and AMOUNT 100 the rate is 15.
         ' A rate of 1/3 shows as 0.3333.

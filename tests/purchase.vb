@@ -122,6 +122,9 @@ Public Class purchase
                        quote(.pcurrency, .pforeign, "USD", "0")
                        .Pprint.PerformClick()
                        Assert.Contains("Please Enter the Amount", ui.said)
+                       .ptotalpaid.Text = "500" : .pforeign.Text = ""
+                       .Pprint.PerformClick()
+                       Assert.Equal(2, ui.said.Where(Function(m) m = "Please Enter the Amount").Count())
                        .txtcustid.Text = "C9" : .CUSTOMER_TYPE.Text = ""
                        .Pprint.PerformClick()
                        Assert.Contains("Add customer details.", ui.said)
@@ -131,6 +134,37 @@ Public Class purchase
                End Sub)
         Assert.Equal(0, db.rows("SELECT * FROM PURCHASE_TRANSACTION_currency").Rows.Count)
         Assert.Equal(0, CInt(db.value("SELECT purchinvoice FROM invoicecount")))
+    End Sub
+
+    <Fact>
+    Public Sub a_purchase_whose_stock_update_fails_leaves_no_rows_behind()
+        setup()
+        ui.run(Sub()
+                   signin.user("admin", "pw1")
+                   With ui.forms.trans
+                       quote(.pcurrency, .pforeign, "USD", "100")
+                       db.exec("CREATE TRIGGER stockfails BEFORE UPDATE ON mcurrency FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT='stock locked'")
+                       Assert.ThrowsAny(Of Exception)(Sub() .Pprint.PerformClick())
+                   End With
+               End Sub)
+        db.exec("DROP TRIGGER stockfails")
+        Assert.Equal(0L, db.value("SELECT count(*) FROM PURCHASE_TRANSACTION_currency"))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM ACCT_TRANSACTIONS WHERE INVOICE_NO='P1'"))
+    End Sub
+
+    <Fact>
+    Public Sub process_takes_an_emptied_commission_box_as_no_commission()
+        setup()
+        ui.run(Sub()
+                   signin.user("admin", "pw1")
+                   With ui.forms.trans
+                       quote(.pcurrency, .pforeign, "USD", "100")
+                       .pcommission.Text = ""
+                       .Pprint.PerformClick()
+                   End With
+               End Sub)
+        Assert.Equal(0D, CDec(db.value("SELECT commission FROM PURCHASE_TRANSACTION_currency")))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM ACCT_TRANSACTIONS WHERE ACCOUNT_NAME='Purchase commission'"))
     End Sub
 
     <Fact>

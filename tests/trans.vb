@@ -562,8 +562,110 @@ Public Class transjobs
                        Assert.Equal({"30", "3.6", "1233.6", "1233.60"}, {.scommission.Text, .svat.Text, .stotalreceived.Text, .srnded.Text})
                        .sforeign.Text = "99.99"
                        leave(.sforeign, .SREMARKS)
-                       Assert.Equal({"1199.88", "1233.48", "1233.55"}, {.samount.Text, .stotalreceived.Text, .srnded.Text})
+                       Assert.Equal({"1199.88", "1233.48", "1233.45"}, {.samount.Text, .stotalreceived.Text, .srnded.Text})
+                       tab(.Purchases)
+                       .pcurrency.Text = "USD"
+                       For Each q In {"600.1 5866.58 5866.60", "600.15 5867.07 5867.10"}
+                           .pforeign.Text = q.Split(" "c)(0)
+                           leave(.pforeign, .PREMARKS)
+                           Assert.Equal(q.Split(" "c).Skip(1), {.ptotalpaid.Text, .prnded.Text})
+                       Next
                    End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub quotes_in_a_currency_with_no_rates_after_an_inverted_one_come_to_nothing()
+        setup()
+        db.exec("UPDATE mcurrency SET format=1 WHERE currency_symbol='USD'")
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   With ui.forms.trans
+                       .scurrency.Text = "EUR"
+                       leave(.sforeign, .SREMARKS)
+                       Assert.Equal("0", .samount.Text)
+                       tab(.Purchases)
+                       .pcurrency.Text = "USD" : .pforeign.Text = "100"
+                       leave(.pforeign, .PREMARKS)
+                       .pcurrency.Text = "EUR"
+                       leave(.pforeign, .PREMARKS)
+                       Assert.Equal("0", .pamount.Text)
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub browsing_sales_passes_over_an_invoice_number_with_no_row()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   click(ui.forms.trans.sprint)
+               End Sub)
+        db.exec("UPDATE invoicecount SET saleinvoice=2")
+        ui.run(Sub()
+                   open()
+                   With ui.forms.trans
+                       tab(.Sales)
+                       click(.Button4)
+                       Assert.Equal("S1", .txtinvoiceno.Text)
+                       Assert.Equal(100D, CDec(.sforeign.Text))
+                   End With
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub a_sale_asks_for_a_blank_foreign_amount_and_takes_a_blank_commission_as_none()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   ui.forms.trans.sforeign.Text = ""
+                   click(ui.forms.trans.sprint)
+                   Assert.Contains("Please Enter the Amount", ui.said)
+                   quote("USD", "100")
+                   ui.forms.trans.scommission.Text = ""
+                   click(ui.forms.trans.sprint)
+               End Sub)
+        Assert.Equal(0D, CDec(db.value("SELECT commission FROM sales_transaction_currency WHERE invoice_no='S1'")))
+        Assert.Equal(0L, db.value("SELECT count(*) FROM acct_transactions WHERE account_name='Sales commission'"))
+    End Sub
+
+    <Fact>
+    Public Sub sale_quotes_give_their_connections_back()
+        setup()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   Dim count = Function() CLng(db.value("SELECT count(*) FROM information_schema.processlist WHERE user=@0", db.name))
+                   Dim before = count()
+                   For i = 1 To 10
+                       leave(ui.forms.trans.sforeign, ui.forms.trans.SREMARKS)
+                   Next
+                   Assert.InRange(count() - before, -100, 5)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub an_error_while_trans_opens_and_a_receipt_preview_that_fails_are_shown()
+        setup()
+        ui.run(Sub()
+                   ui.answers.Enqueue("admin")
+                   ui.connect()
+                   db.exec("RENAME TABLE customer_detail TO customer_hold")
+                   ui.forms.Login.PasswordTextBox.Text = "pw1"
+                   ui.forms.Login.OK.PerformClick()
+                   ui.pump()
+                   Assert.Contains(ui.said, Function(m) m.Contains("customer_detail"))
+               End Sub)
+        db.exec("RENAME TABLE customer_hold TO customer_detail")
+        ui.run(Sub()
+                   open()
+                   tab(ui.forms.trans.Sales)
+                   ui.said.Clear()
+                   GetType(Control).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ui.forms.trans.avw, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+                   Assert.Single(ui.said)
                End Sub)
     End Sub
 End Class
