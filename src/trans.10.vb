@@ -21,8 +21,9 @@ Partial Public Class trans
 
             End If
             reader = command.ExecuteReader
-            ' If no row matches the symbol, every rate stays 0 and pformat keeps its value from
-            ' the previous lookup. If several rows match, the last one wins.
+            ' If no row matches the symbol, every rate stays 0 and pformat false. If several rows
+            ' match, the last one wins.
+            pformat = False
             While reader.Read
                 ' The column text must convert to Boolean ("True", "False" or a number, where "1"
                 ' is True). Any other text throws InvalidCastException.

@@ -371,11 +371,11 @@ Partial Public Class trans
                 sfigure.Text = figreal
 
                 If mbstart.srndstyl = "More to customer" Then
-                    ' Under "More to customer", a sale moves up by a further 0.05 when figreal is
-                    ' at least 0.0061. The purchase branch below moves down by 0.05 instead.
+                    ' Under "More to customer", a sale that rounded up by at least 0.0061 steps
+                    ' down 0.05; the purchase branch below steps a payout that rounded down up.
                     If figreal >= 0.0061 Or figreal <= -0.1 Then
-                        netptd = netptd + 0.05
-                        sfigure.Text = figreal + 0.05
+                        netptd = netptd - 0.05
+                        sfigure.Text = figreal - 0.05
                     End If
                 End If
                 srnded.Text = Format(netptd, "0.00")
@@ -398,9 +398,9 @@ Partial Public Class trans
                 figreal = Math.Round(20 * (netptd - Val(ptotalpaid.Text)), 3) / 20
                 pfigure.Text = figreal
                 If mbstart.srndstyl = "More to customer" Then
-                    If figreal >= 0.0061 Or figreal <= -0.1 Then
-                        netptd = netptd - 0.05
-                        pfigure.Text = figreal - 0.05
+                    If figreal <= -0.0061 Or figreal >= 0.1 Then
+                        netptd = netptd + 0.05
+                        pfigure.Text = figreal + 0.05
                     End If
                 End If
                 prnded.Text = Format(netptd, "0.00")

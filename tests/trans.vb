@@ -563,6 +563,9 @@ Public Class transjobs
                        .sforeign.Text = "99.99"
                        leave(.sforeign, .SREMARKS)
                        Assert.Equal({"1199.88", "1233.48", "1233.45"}, {.samount.Text, .stotalreceived.Text, .srnded.Text})
+                       .nillcom.Checked = True
+                       Assert.Equal("1199.85", .srnded.Text)
+                       .nillcom.Checked = False
                        tab(.Purchases)
                        .pcurrency.Text = "USD"
                        For Each q In {"600.1 5866.58 5866.60", "600.15 5867.07 5867.10"}
@@ -570,6 +573,10 @@ Public Class transjobs
                            leave(.pforeign, .PREMARKS)
                            Assert.Equal(q.Split(" "c).Skip(1), {.ptotalpaid.Text, .prnded.Text})
                        Next
+                       .pforeign.Text = "600.101"
+                       leave(.pforeign, .PREMARKS)
+                       .nillcom.Checked = True
+                       Assert.Equal("6001.05", .prnded.Text)
                    End With
                End Sub)
     End Sub
