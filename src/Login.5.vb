@@ -396,13 +396,8 @@ Partial Public Class Login
             dsNewRow("type") = "-"
             dsNewRow("termid") = "-"
             dsNewRow("user") = "user"
-            If total3 > 0 Then
-                dsNewRow("credited") = total3
-                dsNewRow("debited") = 0
-            Else
-                dsNewRow("credited") = total3
-                dsNewRow("debited") = 0
-            End If
+            dsNewRow("credited") = total3
+            dsNewRow("debited") = 0
             tbdst.ACCT_TRANSACTIONS.Rows.Add(dsNewRow)
 
 
