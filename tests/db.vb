@@ -41,6 +41,13 @@ Public Module db
         End Using
     End Sub
 
+    ''' <summary>The connections to the server that the program's account holds open, its idle pooled ones closed first.</summary>
+    Public Function connections() As Integer
+        MySqlConnection.ClearAllPools()
+        Threading.Thread.Sleep(200)
+        Return CInt(value("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER = @0", name))
+    End Function
+
     Public Function value(ByVal sql As String, ByVal ParamArray args() As Object) As Object
         Dim t = rows(sql, args)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))

@@ -230,20 +230,13 @@ Public Class reports
                                         End Sub)
     End Sub
 
-    ''' <summary>The connections to the server that the program's account holds open, its idle pooled ones closed first.</summary>
-    Private Shared Function connections() As Integer
-        MySqlConnection.ClearAllPools()
-        Threading.Thread.Sleep(200)
-        Return CInt(db.value("SELECT COUNT(*) FROM information_schema.PROCESSLIST WHERE USER = @0", db.name))
-    End Function
-
     <Fact>
     Public Sub the_income_statement_and_interbranch_report_hold_no_connection_open_after_they_run()
         report(#3/1/2024#, #3/31/2024#, Sub(login)
                                             For Each item In {login.IncomeStatementToolStripMenuItem, login.InterbranchTransactionReportToolStripMenuItem}
-                                                Dim held = connections()
+                                                Dim held = db.connections()
                                                 item.PerformClick()
-                                                Assert.InRange(connections(), 0, held)
+                                                Assert.InRange(db.connections(), 0, held)
                                             Next
                                         End Sub)
     End Sub

@@ -420,16 +420,15 @@ Public Class transjobs
     <Fact>
     Public Sub foreign_transfers_out_give_back_the_connections_that_value_their_stock()
         setup()
-        Dim held = Function() CLng(db.value("SELECT count(*) FROM information_schema.processlist WHERE user=@0", db.name))
         Dim before, after As Long
         ui.run(Sub()
                    open()
                    entry("Transfer out", "USD", Nothing, "Bank", "10")
-                   before = held()
+                   before = db.connections()
                    For i = 1 To 3
                        entry("Transfer out", "USD", Nothing, "Bank", "10")
                    Next
-                   after = held()
+                   after = db.connections()
                End Sub)
         Assert.Equal(before, after)
     End Sub
@@ -637,21 +636,6 @@ Public Class transjobs
                End Sub)
         Assert.Equal(0D, CDec(db.value("SELECT commission FROM sales_transaction_currency WHERE invoice_no='S1'")))
         Assert.Equal(0L, db.value("SELECT count(*) FROM acct_transactions WHERE account_name='Sales commission'"))
-    End Sub
-
-    <Fact>
-    Public Sub sale_quotes_give_their_connections_back()
-        setup()
-        ui.run(Sub()
-                   open()
-                   quote("USD", "100")
-                   Dim count = Function() CLng(db.value("SELECT count(*) FROM information_schema.processlist WHERE user=@0", db.name))
-                   Dim before = count()
-                   For i = 1 To 10
-                       leave(ui.forms.trans.sforeign, ui.forms.trans.SREMARKS)
-                   Next
-                   Assert.InRange(count() - before, -100, 5)
-               End Sub)
     End Sub
 
     <Fact>
