@@ -28,6 +28,7 @@ Public Class accounts
         users.asadmin(Sub()
                    ui.forms.Login.AddNewAccountToolStripMenuItem.PerformClick()
                    With ui.forms.cstructure
+                       .acurrency.SelectedValue = "USD"
                        .acurrency.SelectedValue = "BWP"
                        Assert.False(.RVALUE.Enabled)
                        .acurrency.SelectedValue = "USD"

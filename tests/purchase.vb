@@ -28,7 +28,10 @@ Public Class purchase
                    ui.forms.Login.UserSettingsToolStripMenuItem.PerformClick()
                    With ui.forms.USERPG
                        .TabControl1.SelectTab(.TabPage1)
-                       .username.Text = "admin" : .Printer.Text = printer : .rpaper.Text = paper
+                       .username.Text = "admin"
+                       ' the user shown first is loaded by a click on the page, as a user does when its boxes are empty
+                       ui.click(.TabPage1, Enumerable.Range(1, 60).Select(Function(i) New Point(i * 10, 5)).First(Function(p) .TabPage1.GetChildAtPoint(p) Is Nothing))
+                       .Printer.Text = printer : .rpaper.Text = paper
                        .userprok.PerformClick()
                    End With
                    ui.pump()

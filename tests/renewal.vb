@@ -37,22 +37,26 @@ Public Class renewal
         ui.run(Sub() ui.forms.BSTART.Show())
         installed(Today.AddMonths(-4).AddHours(10).AddMinutes(20))
         Dim shown As Boolean
-        ui.run(Sub()
-                   ui.ondialog = Sub(f)
-                                     If TypeOf f Is bforexactive Then shown = True : f.Close()
-                                 End Sub
-                   Dim ended As Boolean = True
-                   Dim guard As New Windows.Forms.Timer With {.Interval = 20000}
-                   AddHandler guard.Tick, Sub()
-                                              ended = False
-                                              Application.ExitThread()
-                                          End Sub
-                   guard.Start()
-                   Application.Run(ui.forms.BSTART)
-                   guard.Stop()
-                   Assert.True(shown)
-                   Assert.True(ended)
-               End Sub)
+        Try
+            ui.run(Sub()
+                       ui.ondialog = Sub(f)
+                                         If TypeOf f Is bforexactive Then shown = True : f.Close()
+                                     End Sub
+                       Dim ended As Boolean = True
+                       Dim guard As New Windows.Forms.Timer With {.Interval = 20000}
+                       AddHandler guard.Tick, Sub()
+                                                  ended = False
+                                                  Application.ExitThread()
+                                              End Sub
+                       guard.Start()
+                       Application.Run(ui.forms.BSTART)
+                       guard.Stop()
+                       Assert.True(shown)
+                       Assert.True(ended)
+                   End Sub)
+        Finally
+            installed(Today.AddHours(10).AddMinutes(20))
+        End Try
     End Sub
 
     <Fact>
