@@ -54,10 +54,18 @@ Partial Public Class trans
 
         Me.CTTIME.Value = Now()
         pincount()
-        Using scope As New Transactions.TransactionScope
-            CPROCESS()
-            scope.Complete()
-        End Using
+        Try
+            Using scope As New Transactions.TransactionScope
+                CPROCESS()
+                scope.Complete()
+            End Using
+        Catch
+            ' The step that failed left its connection open on the transaction's pooled session,
+            ' which the rollback has already given back; clearing the pool closes that session, so
+            ' closing the connection later cannot give it back a second time.
+            MySqlConnection.ClearAllPools()
+            Throw
+        End Try
         STATUS.Text = "-"
         ppreview()
         preceipt()

@@ -153,6 +153,14 @@ Public Class purchase
         db.exec("DROP TRIGGER stockfails")
         Assert.Equal(0L, db.value("SELECT count(*) FROM PURCHASE_TRANSACTION_currency"))
         Assert.Equal(0L, db.value("SELECT count(*) FROM ACCT_TRANSACTIONS WHERE INVOICE_NO='P1'"))
+        ' The failed step's connection, once collected, does not give its session to two connections.
+        GC.Collect() : GC.WaitForPendingFinalizers()
+        Dim open As New List(Of MySqlConnection)
+        For i = 1 To 6
+            open.Add(New MySqlConnection(Global.fenviza.mysqldb.ConnStr)) : open.Last().Open()
+        Next
+        Assert.Equal(6, open.Select(Function(c) c.ServerThread).Distinct().Count())
+        open.ForEach(Sub(c) c.Dispose())
     End Sub
 
     <Fact>
