@@ -104,6 +104,15 @@ Public Class transjobs
         End With
     End Sub
 
+    ''' <summary>Signs in and sells 100 USD to ID1 with "Process", in a run of its own.</summary>
+    Public Shared Sub sale()
+        ui.run(Sub()
+                   open()
+                   quote("USD", "100")
+                   click(ui.forms.trans.sprint)
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub exchange_rates_save_the_local_and_a_foreign_currency()
         setup()
@@ -257,11 +266,7 @@ Public Class transjobs
     <Fact>
     Public Sub a_sale_is_reversed_and_the_sales_browsed()
         setup()
-        ui.run(Sub()
-                   open()
-                   quote("USD", "100")
-                   click(ui.forms.trans.sprint)
-               End Sub)
+        sale()
         ui.run(Sub()
                    open()
                    With ui.forms.trans
@@ -338,11 +343,7 @@ Public Class transjobs
     Public Sub a_supervisor_reverses_a_sale_and_a_purchase_of_another_user_and_stays_a_supervisor()
         setup()
         db.exec("INSERT INTO userpwd (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle) SELECT '@super','pw3','super','Supervisor',1000,'user3',upicture,1,1,1,1,1,1,1,0,sysdate,printer,printerpaper,rndstyle FROM userpwd")
-        ui.run(Sub()
-                   open()
-                   quote("USD", "100")
-                   click(ui.forms.trans.sprint)
-               End Sub)
+        sale()
         ui.run(Sub()
                    open("super", "pw3")
                    With ui.forms.trans
@@ -604,11 +605,7 @@ Public Class transjobs
     <Fact>
     Public Sub browsing_sales_passes_over_an_invoice_number_with_no_row()
         setup()
-        ui.run(Sub()
-                   open()
-                   quote("USD", "100")
-                   click(ui.forms.trans.sprint)
-               End Sub)
+        sale()
         db.exec("UPDATE invoicecount SET saleinvoice=2")
         ui.run(Sub()
                    open()
