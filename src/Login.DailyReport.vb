@@ -18,17 +18,17 @@ Partial Public Class Login
         Dim pcash As List(Of ReportParameter)
         Dim pcashrate As List(Of ReportParameter)
         Dim pcashvar As String
-        Dim purchtotal As String
+        Dim closingName As String
 
         Dim wordvar As String
-        Dim pcashamttdy As String
-        Dim opcash As Boolean = False
-        Dim currhome As Boolean = False
-        Dim itemcode As Decimal = 9
+        Dim balanceText As String
+        Dim slotFound As Boolean = False
+        Dim isHome As Boolean = False
+        Dim slotNo As Decimal = 9
         Dim possymc As String = "non"
 
         sletterhd()
-        Dim pcashvar2 As Decimal = 0
+        Dim slotBalance As Decimal = 0
         Dim fdate As Date
         ' ParseExact requires the picker text in dd/MM/yyyy and throws FormatException otherwise.
         ' The yyyy-MM-dd string below is what the SQL date comparisons receive.
@@ -66,7 +66,7 @@ Partial Public Class Login
         constr.Dispose()
 
         Dim purchvar As String
-        Dim purchvarrate As String
+        Dim openingName As String
         Dim ParamList1 = New List(Of ReportParameter)()
         pcash = New List(Of ReportParameter)()
         pcashrate = New List(Of ReportParameter)
@@ -79,13 +79,13 @@ Partial Public Class Login
 
         ' Slot N maps to mcurrency.var = "varN" and to report parameters varN, opN and clN. The
         ' report definition must declare all of them for slots 1 to 9.
-        While (itemcode) >= (1)
+        While (slotNo) >= (1)
 
-            purchvar = "var" & itemcode
-            purchvarrate = "op" & itemcode
-            purchtotal = "cl" & itemcode
-            pcashvar = "purch" & itemcode
-            opcash = False
+            purchvar = "var" & slotNo
+            openingName = "op" & slotNo
+            closingName = "cl" & slotNo
+            pcashvar = "purch" & slotNo
+            slotFound = False
             Dim spcurr As MySqlCommand
             Dim constrpcurr As New MySqlConnection(mysqldb.ConnStr)
             spcurr = New MySqlCommand()
@@ -95,28 +95,28 @@ Partial Public Class Login
             If (constrpcurr.State = ConnectionState.Closed) Then
                 constrpcurr.Open()
             End If
-            Dim dr4 As MySqlDataReader = spcurr.ExecuteReader()
-            While dr4.Read()
-                possymc = dr4("currency_symbol").ToString()
+            Dim currencyReader As MySqlDataReader = spcurr.ExecuteReader()
+            While currencyReader.Read()
+                possymc = currencyReader("currency_symbol").ToString()
                 ' This relies on VB's implicit string-to-Boolean conversion. "True", "False" and
                 ' numeric text convert, and any other text throws InvalidCastException.
-                currhome = dr4("home").ToString()
-                opcash = True
+                isHome = currencyReader("home").ToString()
+                slotFound = True
             End While
             constrpcurr.Close()
-            dr4.Dispose()
+            currencyReader.Dispose()
             spcurr.Dispose()
             constrpcurr.Dispose()
-            ' opcash is set only when a slot's mcurrency row was read above. Only then are
+            ' slotFound is set only when a slot's mcurrency row was read above. Only then are
             ' balances and rows produced for that slot.
-            If (opcash = True) Then
+            If (slotFound = True) Then
 
                 ' The home currency's balance comes from the local till account's CREDITED and
                 ' DEBITED columns. Other currencies use the Foreign currency account's CREDITEDS
                 ' and DEBITEDS, filtered by symbol.
-                If (currhome = True) Then
-                    Dim ocredit1 As Decimal
-                    Dim ocredit As Decimal
+                If (isHome = True) Then
+                    Dim homeDebit As Decimal
+                    Dim homeCredit As Decimal
                     Dim constr2p As New MySqlConnection(mysqldb.ConnStr)
                     Dim s2 As New MySqlCommand()
                     s2.Connection = constr2p
@@ -129,9 +129,9 @@ Partial Public Class Login
                     ' ExecuteScalar runs twice, once to test for NULL and once to read the value.
                     ' SUM over no matching rows gives NULL, which becomes 0 here.
                     If (Convert.IsDBNull(s2.ExecuteScalar())) Then
-                        ocredit = 0
+                        homeCredit = 0
                     Else
-                        ocredit = s2.ExecuteScalar()
+                        homeCredit = s2.ExecuteScalar()
 
                     End If
 
@@ -139,9 +139,9 @@ Partial Public Class Login
                     ' debit sum uses the same cut-off date.
                     s2.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till' and transaction_date < @sdate"
                     If (Convert.IsDBNull(s2.ExecuteScalar())) Then
-                        ocredit1 = 0
+                        homeDebit = 0
                     Else
-                        ocredit1 = s2.ExecuteScalar()
+                        homeDebit = s2.ExecuteScalar()
 
                     End If
 
@@ -151,15 +151,15 @@ Partial Public Class Login
                     ' The balance is debits minus credits. For example, debits 1500.005 and
                     ' credits 400 give 1100.005. Math.Round uses banker's rounding, so this
                     ' becomes 1100.00, while 1100.015 would become 1100.02.
-                    pcashvar2 = ocredit1 - ocredit
-                    pcashvar2 = Math.Round(pcashvar2, 2)
+                    slotBalance = homeDebit - homeCredit
+                    slotBalance = Math.Round(slotBalance, 2)
                     ' Format follows the current culture's decimal separator. The report receives
                     ' the balance as text, not as a number.
-                    pcashamttdy = Format(pcashvar2, "0.00")
+                    balanceText = Format(slotBalance, "0.00")
 
                     ' pcash keeps growing across slots. Each SetParameters call resends every op
                     ' value collected so far, and later calls overwrite values with the same name.
-                    pcash.Add(New ReportParameter("" & purchvarrate & "", pcashamttdy))
+                    pcash.Add(New ReportParameter("" & openingName & "", balanceText))
 
                     Reportdaily.LocalReport.SetParameters(pcash)
 
@@ -173,29 +173,29 @@ Partial Public Class Login
                     s2c1.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till'   and  transaction_date <= @edate"
                     s2c1.Parameters.AddWithValue("@edate", edate1)
                     If (Convert.IsDBNull(s2c1.ExecuteScalar())) Then
-                        ocredit = 0
+                        homeCredit = 0
                     Else
-                        ocredit = s2c1.ExecuteScalar()
+                        homeCredit = s2c1.ExecuteScalar()
 
                     End If
 
                     s2c1.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till'   and  transaction_date <= @edate"
                     If (Convert.IsDBNull(s2c1.ExecuteScalar())) Then
-                        ocredit1 = 0
+                        homeDebit = 0
                     Else
-                        ocredit1 = s2c1.ExecuteScalar()
+                        homeDebit = s2c1.ExecuteScalar()
 
                     End If
 
                     s2c1.Dispose()
 
                     constr2pc1.Dispose()
-                    pcashvar2 = ocredit1 - ocredit
-                    pcashvar2 = Math.Round(pcashvar2, 2)
+                    slotBalance = homeDebit - homeCredit
+                    slotBalance = Math.Round(slotBalance, 2)
 
-                    pcashamttdy = Format(pcashvar2, "0.00")
+                    balanceText = Format(slotBalance, "0.00")
 
-                    pcashrate.Add(New ReportParameter("" & purchtotal & "", pcashamttdy))
+                    pcashrate.Add(New ReportParameter("" & closingName & "", balanceText))
 
                     Reportdaily.LocalReport.SetParameters(pcashrate)
 
@@ -210,26 +210,26 @@ Partial Public Class Login
                     scomp.Parameters.AddWithValue("@sdate", sdate1)
                     scomp.Parameters.AddWithValue("@edate", edate1)
                     contracomp.Open()
-                    Dim dr111 As MySqlDataReader = scomp.ExecuteReader()
-                    While dr111.Read()
+                    Dim chqdpReader As MySqlDataReader = scomp.ExecuteReader()
+                    While chqdpReader.Read()
 
                         ' The home-currency column is set to 0 and the amount goes in this slot's
                         ' column, so the row adds nothing to the home total.
                         dsNewRow = Pcurrtrans.purch.NewRow()
-                        dsNewRow("TDATE") = dr111("transaction_date").ToString()
+                        dsNewRow("TDATE") = chqdpReader("transaction_date").ToString()
                         dsNewRow("Trans") = "Add Non cash issued"
-                        dsNewRow("INVOICENO") = dr111("INVOICE_NO").ToString()
-                        dsNewRow("custname") = dr111("pr").ToString()
+                        dsNewRow("INVOICENO") = chqdpReader("INVOICE_NO").ToString()
+                        dsNewRow("custname") = chqdpReader("pr").ToString()
                         dsNewRow("" & DVAR & "") = 0
                         ' Val returns 0 for a NULL amount, since the reader's ToString gives no
                         ' digits. The row is still listed.
-                        dsNewRow("" & purchvar & "") = Val(dr111("credited").ToString())
+                        dsNewRow("" & purchvar & "") = Val(chqdpReader("credited").ToString())
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
                     End While
 
                     contracomp.Close()
 
-                    dr111.Dispose()
+                    chqdpReader.Dispose()
                     scomp.Dispose()
                     contracomp.Dispose()
                     Dim contracomp1 As New MySqlConnection(mysqldb.ConnStr)
@@ -239,28 +239,28 @@ Partial Public Class Login
                     scomp1.Parameters.AddWithValue("@sdate", sdate1)
                     scomp1.Parameters.AddWithValue("@edate", edate1)
                     contracomp1.Open()
-                    Dim dr1111 As MySqlDataReader = scomp1.ExecuteReader()
-                    While dr1111.Read()
+                    Dim chqwReader As MySqlDataReader = scomp1.ExecuteReader()
+                    While chqwReader.Read()
 
                         dsNewRow = Pcurrtrans.purch.NewRow()
-                        dsNewRow("TDATE") = dr1111("transaction_date").ToString()
+                        dsNewRow("TDATE") = chqwReader("transaction_date").ToString()
                         dsNewRow("Trans") = "Less Non cash received"
-                        dsNewRow("INVOICENO") = dr1111("INVOICE_NO").ToString()
-                        dsNewRow("custname") = dr1111("pr").ToString()
+                        dsNewRow("INVOICENO") = chqwReader("INVOICE_NO").ToString()
+                        dsNewRow("custname") = chqwReader("pr").ToString()
                         dsNewRow("" & DVAR & "") = 0
-                        dsNewRow("" & purchvar & "") = Val(dr1111("debited").ToString())
+                        dsNewRow("" & purchvar & "") = Val(chqwReader("debited").ToString())
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
                     End While
 
                     contracomp1.Close()
 
-                    dr1111.Dispose()
+                    chqwReader.Dispose()
                     scomp1.Dispose()
                     contracomp1.Dispose()
                 Else
 
-                    Dim ccredit1 As Decimal
-                    Dim ccredit As Decimal
+                    Dim foreignDebit As Decimal
+                    Dim foreignCredit As Decimal
                     Dim constr2pc As New MySqlConnection(mysqldb.ConnStr)
                     Dim s2c As New MySqlCommand()
                     s2c.Connection = constr2pc
@@ -273,17 +273,17 @@ Partial Public Class Login
                     s2c.Parameters.AddWithValue("@sym", possymc)
                     s2c.Parameters.AddWithValue("@sdate", sdate1)
                     If (Convert.IsDBNull(s2c.ExecuteScalar())) Then
-                        ccredit = 0
+                        foreignCredit = 0
                     Else
-                        ccredit = s2c.ExecuteScalar()
+                        foreignCredit = s2c.ExecuteScalar()
 
                     End If
 
                     s2c.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date < @sdate"
                     If (Convert.IsDBNull(s2c.ExecuteScalar())) Then
-                        ccredit1 = 0
+                        foreignDebit = 0
                     Else
-                        ccredit1 = s2c.ExecuteScalar()
+                        foreignDebit = s2c.ExecuteScalar()
 
                     End If
 
@@ -293,11 +293,11 @@ Partial Public Class Login
 
                     ' Same debit-minus-credit rule as the home branch, but in the foreign
                     ' currency's own units.
-                    pcashvar2 = ccredit1 - ccredit
-                    pcashvar2 = Math.Round(pcashvar2, 2)
-                    pcashamttdy = Format(pcashvar2, "0.00")
+                    slotBalance = foreignDebit - foreignCredit
+                    slotBalance = Math.Round(slotBalance, 2)
+                    balanceText = Format(slotBalance, "0.00")
 
-                    pcash.Add(New ReportParameter("" & purchvarrate & "", pcashamttdy))
+                    pcash.Add(New ReportParameter("" & openingName & "", balanceText))
 
                     Reportdaily.LocalReport.SetParameters(pcash)
 
@@ -311,29 +311,29 @@ Partial Public Class Login
                     s2c2.Parameters.AddWithValue("@sym", possymc)
                     s2c2.Parameters.AddWithValue("@edate", edate1)
                     If (Convert.IsDBNull(s2c2.ExecuteScalar())) Then
-                        ccredit = 0
+                        foreignCredit = 0
                     Else
-                        ccredit = s2c2.ExecuteScalar()
+                        foreignCredit = s2c2.ExecuteScalar()
 
                     End If
 
                     s2c2.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date <= @edate"
                     If (Convert.IsDBNull(s2c2.ExecuteScalar())) Then
-                        ccredit1 = 0
+                        foreignDebit = 0
                     Else
-                        ccredit1 = s2c2.ExecuteScalar()
+                        foreignDebit = s2c2.ExecuteScalar()
 
                     End If
 
                     s2c2.Dispose()
 
                     constr2pc2.Dispose()
-                    pcashvar2 = ccredit1 - ccredit
-                    pcashvar2 = Math.Round(pcashvar2, 2)
+                    slotBalance = foreignDebit - foreignCredit
+                    slotBalance = Math.Round(slotBalance, 2)
 
-                    pcashamttdy = Format(pcashvar2, "0.00")
+                    balanceText = Format(slotBalance, "0.00")
 
-                    pcashrate.Add(New ReportParameter("" & purchtotal & "", pcashamttdy))
+                    pcashrate.Add(New ReportParameter("" & closingName & "", balanceText))
 
                     Reportdaily.LocalReport.SetParameters(pcashrate)
 
@@ -354,24 +354,24 @@ Partial Public Class Login
                 If (contr3.State = ConnectionState.Closed) Then
                     contr3.Open()
                 End If
-                Dim dr22 As MySqlDataReader = sopt3.ExecuteReader()
-                While dr22.Read()
+                Dim foreignWithdrawReader As MySqlDataReader = sopt3.ExecuteReader()
+                While foreignWithdrawReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = dr22("transaction_date").ToString()
+                    dsNewRow("TDATE") = foreignWithdrawReader("transaction_date").ToString()
                     ' Withdrawals and transfers in are shown with an "Add" prefix and their
                     ' Debiteds amount. Deposits, transfers out and pay outs below are shown with a
                     ' "Less" prefix and their crediteds amount.
-                    dsNewRow("Trans") = "Add " & dr22("type").ToString()
-                    dsNewRow("INVOICENO") = dr22("INVOICE_NO").ToString()
+                    dsNewRow("Trans") = "Add " & foreignWithdrawReader("type").ToString()
+                    dsNewRow("INVOICENO") = foreignWithdrawReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(dr22("Debiteds").ToString())
+                    dsNewRow("" & purchvar & "") = Val(foreignWithdrawReader("Debiteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contr3.Close()
                 sopt3.Dispose()
-                dr22.Dispose()
+                foreignWithdrawReader.Dispose()
                 contr3.Dispose()
 
                 Dim contr33 As New MySqlConnection(mysqldb.ConnStr)
@@ -387,20 +387,20 @@ Partial Public Class Login
                 If (contr33.State = ConnectionState.Closed) Then
                     contr33.Open()
                 End If
-                Dim dr223 As MySqlDataReader = sopt33.ExecuteReader()
-                While dr223.Read()
+                Dim localWithdrawReader As MySqlDataReader = sopt33.ExecuteReader()
+                While localWithdrawReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = dr223("transaction_date").ToString()
-                    dsNewRow("Trans") = "Add " & dr223("type").ToString()
-                    dsNewRow("INVOICENO") = dr223("INVOICE_NO").ToString()
+                    dsNewRow("TDATE") = localWithdrawReader("transaction_date").ToString()
+                    dsNewRow("Trans") = "Add " & localWithdrawReader("type").ToString()
+                    dsNewRow("INVOICENO") = localWithdrawReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(dr223("Debiteds").ToString())
+                    dsNewRow("" & purchvar & "") = Val(localWithdrawReader("Debiteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contr33.Close()
-                dr223.Dispose()
+                localWithdrawReader.Dispose()
                 sopt33.Dispose()
                 contr33.Dispose()
 
@@ -414,21 +414,21 @@ Partial Public Class Login
                 If (contr33d.State = ConnectionState.Closed) Then
                     contr33d.Open()
                 End If
-                Dim dr223d As MySqlDataReader = sopt33d.ExecuteReader()
-                While dr223d.Read()
+                Dim foreignDepositReader As MySqlDataReader = sopt33d.ExecuteReader()
+                While foreignDepositReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = dr223d("transaction_date").ToString()
-                    dsNewRow("Trans") = "Less " & dr223d("type").ToString()
-                    dsNewRow("INVOICENO") = dr223d("INVOICE_NO").ToString()
+                    dsNewRow("TDATE") = foreignDepositReader("transaction_date").ToString()
+                    dsNewRow("Trans") = "Less " & foreignDepositReader("type").ToString()
+                    dsNewRow("INVOICENO") = foreignDepositReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(dr223d("crediteds").ToString())
+                    dsNewRow("" & purchvar & "") = Val(foreignDepositReader("crediteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contr33d.Close()
                 sopt33d.Dispose()
-                dr223d.Dispose()
+                foreignDepositReader.Dispose()
                 contr33d.Dispose()
                 Dim contr33dh As New MySqlConnection(mysqldb.ConnStr)
                 Dim sopt33dh As New MySqlCommand()
@@ -442,21 +442,21 @@ Partial Public Class Login
                 If (contr33dh.State = ConnectionState.Closed) Then
                     contr33dh.Open()
                 End If
-                Dim dr223dh As MySqlDataReader = sopt33dh.ExecuteReader()
-                While dr223dh.Read()
+                Dim localDepositReader As MySqlDataReader = sopt33dh.ExecuteReader()
+                While localDepositReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = dr223dh("transaction_date").ToString()
-                    dsNewRow("Trans") = "Less " & dr223dh("type").ToString()
-                    dsNewRow("INVOICENO") = dr223dh("INVOICE_NO").ToString()
+                    dsNewRow("TDATE") = localDepositReader("transaction_date").ToString()
+                    dsNewRow("Trans") = "Less " & localDepositReader("type").ToString()
+                    dsNewRow("INVOICENO") = localDepositReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(dr223dh("crediteds").ToString())
+                    dsNewRow("" & purchvar & "") = Val(localDepositReader("crediteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contr33dh.Close()
                 sopt33dh.Dispose()
-                dr223dh.Dispose()
+                localDepositReader.Dispose()
                 contr33dh.Dispose()
                 Dim contra1 As New MySqlConnection(mysqldb.ConnStr)
                 Dim spurch As New MySqlCommand()
@@ -581,7 +581,7 @@ Partial Public Class Login
 
             ' Counting down means slot 9 is handled first, so its rows are appended before those
             ' of lower slots.
-            itemcode -= 1
+            slotNo -= 1
         End While
         ' Only Reportdaily stays visible, and RefreshReport renders it with the parameters and
         ' rows set above.
