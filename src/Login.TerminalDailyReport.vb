@@ -12,13 +12,13 @@ Partial Public Class Login
     ''' </summary>
     Private Sub termiddailcode()
 
-        Dim pbrought As Boolean = False
-        Dim cbrought As Boolean = False
+        Dim slotFound As Boolean = False
+        Dim isHome As Boolean = False
         ' cc walks the slots from 9 down to 1. A Decimal joins to text without a fraction, so slot
         ' 3 gives the names "var3", "op3" and "cl3".
         Dim cc As Decimal = 9
         Dim cred As Decimal
-        Dim stref As String = "non"
+        Dim currencySymbol As String = "non"
         Dim ddebit As Decimal
         ' ParseExact throws a FormatException unless the box holds exactly a two-digit day, a
         ' two-digit month and a four-digit year separated by slashes. Both dates are then
@@ -28,16 +28,15 @@ Partial Public Class Login
         Dim enddate As Date = Date.ParseExact(edate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         Dim fenddate As String = enddate.ToString("yyyy-MM-dd")
         sletterhd()
-        Dim stcap As Decimal = Nothing
+        Dim slotBalance As Decimal = Nothing
         Dim phrase As String
         ' Clearing the rows first keeps a second run from appending to the rows of the previous
         ' run.
         Pcurrtrans.purch.Clear()
 
-        Dim deptvar As String
-        Dim wdvar As String
+        Dim closingName As String
+        Dim openingName As String
         Dim varchar As String
-        Dim xcompx As String
 
         Dim ccurrency As New List(Of ReportParameter)()
         Dim coldet As New List(Of ReportParameter)()
@@ -69,11 +68,11 @@ Partial Public Class Login
         ' Slots are visited in descending order, so rows are added to the table slot 9 first.
         While cc >= 1
             varchar = "var" & cc
-            wdvar = "op" & cc
-            deptvar = "cl" & cc
+            openingName = "op" & cc
+            closingName = "cl" & cc
 
             phrase = "purch" & cc
-            pbrought = False
+            slotFound = False
             Dim sqlCom As New MySqlCommand
             Dim myConnecte As New MySqlConnection(ConnStr)
             sqlCom.Connection = myConnecte
@@ -84,12 +83,12 @@ Partial Public Class Login
             End If
             Dim currencyReader As MySqlDataReader = sqlCom.ExecuteReader
             Do While currencyReader.Read
-                stref = (currencyReader.Item("currency_symbol")).ToString
+                currencySymbol = (currencyReader.Item("currency_symbol")).ToString
                 ' The home value is read as text and converted to Boolean. "1" or "True" gives
                 ' True and "0" or "False" gives False, but a NULL home gives "" and throws an
                 ' InvalidCastException.
-                cbrought = (currencyReader.Item("home")).ToString
-                pbrought = True
+                isHome = (currencyReader.Item("home")).ToString
+                slotFound = True
             Loop
             myConnecte.Close()
             sqlCom.Dispose()
@@ -98,12 +97,10 @@ Partial Public Class Login
 
 
             ' Nothing is done for a slot whose currency row was not read.
-            If pbrought = False Then
+            If slotFound = False Then
             Else
 
-                xcompx = stref
-
-                ccurrency.Add(New ReportParameter("" + varchar + "", xcompx))
+                ccurrency.Add(New ReportParameter("" + varchar + "", currencySymbol))
                 ' Each pass adds one entry and hands SetParameters the whole list, so earlier
                 ' slots' values are sent again with the new one.
                 Reportdaily.LocalReport.SetParameters(ccurrency)
@@ -111,7 +108,7 @@ Partial Public Class Login
                 ' The home currency balances come from the local till account's CREDITED and
                 ' DEBITED with no descr filter. Other currencies use CREDITEDS and DEBITEDS of the
                 ' foreign account, filtered by the currency symbol.
-                If cbrought = True Then
+                If isHome = True Then
 
                     Dim sqlComma As New MySqlCommand
                     Dim myConnecteb As New MySqlConnection(ConnStr)
@@ -143,12 +140,12 @@ Partial Public Class Login
 
                     ' The balance is debits minus credits. For example, debits of 1500.00 and
                     ' credits of 320.50 give the parameter text "1179.50".
-                    stcap = ddebit - cred
+                    slotBalance = ddebit - cred
                     ' Math.Round on a Decimal rounds halves to even, so 0.125 becomes 0.12 before
                     ' formatting.
-                    stcap = Math.Round(stcap, 2)
-                    Dim rstcap As String = Format(stcap, "0.00")
-                    coldet.Add(New ReportParameter("" + wdvar + "", rstcap))
+                    slotBalance = Math.Round(slotBalance, 2)
+                    Dim openingText As String = Format(slotBalance, "0.00")
+                    coldet.Add(New ReportParameter("" + openingName + "", openingText))
                     Reportdaily.LocalReport.SetParameters(coldet)
 
                     sqlComma.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Local currency @ till' and termid=@termid " + "  and  transaction_date <= @edate"
@@ -165,10 +162,10 @@ Partial Public Class Login
                         ddebit = sqlComma.ExecuteScalar
                     End If
 
-                    stcap = ddebit - cred
-                    stcap = Math.Round(stcap, 2)
-                    Dim gstcap As String = Format(stcap, "0.00")
-                    cnewdet.Add(New ReportParameter("" + deptvar + "", gstcap))
+                    slotBalance = ddebit - cred
+                    slotBalance = Math.Round(slotBalance, 2)
+                    Dim closingText As String = Format(slotBalance, "0.00")
+                    cnewdet.Add(New ReportParameter("" + closingName + "", closingText))
                     Reportdaily.LocalReport.SetParameters(cnewdet)
 
 
@@ -238,7 +235,7 @@ Partial Public Class Login
                     Dim sqlComfc As New MySqlCommand
                     sqlComfc.Connection = myConnectefc
                     sqlComfc.Parameters.AddWithValue("@termid", ctermid.Text)
-                    sqlComfc.Parameters.AddWithValue("@descr", stref)
+                    sqlComfc.Parameters.AddWithValue("@descr", currencySymbol)
                     sqlComfc.Parameters.AddWithValue("@sdate", fstartdate)
                     sqlComfc.Parameters.AddWithValue("@edate", fenddate)
                     If myConnectefc.State = ConnectionState.Closed Then
@@ -259,10 +256,10 @@ Partial Public Class Login
                         ddebit = sqlComfc.ExecuteScalar
                     End If
 
-                    stcap = ddebit - cred
-                    stcap = Math.Round(stcap, 2)
-                    Dim rstcap As String = Format(stcap, "0.00")
-                    coldet.Add(New ReportParameter("" + wdvar + "", rstcap))
+                    slotBalance = ddebit - cred
+                    slotBalance = Math.Round(slotBalance, 2)
+                    Dim openingText As String = Format(slotBalance, "0.00")
+                    coldet.Add(New ReportParameter("" + openingName + "", openingText))
                     Reportdaily.LocalReport.SetParameters(coldet)
 
                     sqlComfc.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' and termid=@termid AND descr=@descr " + " and  transaction_date <= @edate"
@@ -279,10 +276,10 @@ Partial Public Class Login
                         ddebit = sqlComfc.ExecuteScalar
                     End If
 
-                    stcap = ddebit - cred
-                    stcap = Math.Round(stcap, 2)
-                    Dim gstcap As String = Format(stcap, "0.00")
-                    cnewdet.Add(New ReportParameter("" + deptvar + "", gstcap))
+                    slotBalance = ddebit - cred
+                    slotBalance = Math.Round(slotBalance, 2)
+                    Dim closingText As String = Format(slotBalance, "0.00")
+                    cnewdet.Add(New ReportParameter("" + closingName + "", closingText))
                     Reportdaily.LocalReport.SetParameters(cnewdet)
 
 
@@ -298,7 +295,7 @@ Partial Public Class Login
                 Dim sqlComc As New MySqlCommand
                 sqlComc.Connection = myConnectec
                 sqlComc.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComc.Parameters.AddWithValue("@descr", stref)
+                sqlComc.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComc.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComc.Parameters.AddWithValue("@edate", fenddate)
                 ' AND binds tighter than OR, so each OR branch repeats the full terminal,
@@ -330,7 +327,7 @@ Partial Public Class Login
                 Dim sqlComsa As New MySqlCommand
                 sqlComsa.Connection = myConnectesa
                 sqlComsa.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComsa.Parameters.AddWithValue("@descr", stref)
+                sqlComsa.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComsa.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComsa.Parameters.AddWithValue("@edate", fenddate)
                 ' Same shape as the foreign query above, but for the local till account, still
@@ -358,7 +355,7 @@ Partial Public Class Login
                 Dim sqlComs As New MySqlCommand
                 sqlComs.Connection = myConnectes
                 sqlComs.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComs.Parameters.AddWithValue("@descr", stref)
+                sqlComs.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComs.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComs.Parameters.AddWithValue("@edate", fenddate)
                 ' Deposits and transfers out are listed as "Less" rows and take the crediteds
@@ -386,7 +383,7 @@ Partial Public Class Login
                 Dim sqlComz As New MySqlCommand
                 sqlComz.Connection = myConnectesz
                 sqlComz.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComz.Parameters.AddWithValue("@descr", stref)
+                sqlComz.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComz.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComz.Parameters.AddWithValue("@edate", fenddate)
                 ' Only the local till query also includes Pay out rows. Each of its three OR
@@ -412,7 +409,7 @@ Partial Public Class Login
                 Dim sqlComp As New MySqlCommand
                 sqlComp.Connection = myConnectea
                 sqlComp.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComp.Parameters.AddWithValue("@descr", stref)
+                sqlComp.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComp.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComp.Parameters.AddWithValue("@edate", fenddate)
                 ' Purchases with TRANSACTION_TYPE 'transfer' are left out. Only ACTIVE rows count
@@ -444,7 +441,7 @@ Partial Public Class Login
                 Dim sqlComb As New MySqlCommand
                 sqlComb.Connection = myConnectrp
                 sqlComb.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComb.Parameters.AddWithValue("@descr", stref)
+                sqlComb.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComb.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComb.Parameters.AddWithValue("@edate", fenddate)
                 ' Reversed purchases are not filtered on TRANSACTION_TYPE, unlike the active ones
@@ -474,7 +471,7 @@ Partial Public Class Login
                 Dim sqlComa As New MySqlCommand
                 sqlComa.Connection = myConnecteba
                 sqlComa.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlComa.Parameters.AddWithValue("@descr", stref)
+                sqlComa.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlComa.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlComa.Parameters.AddWithValue("@edate", fenddate)
                 ' Sales have no transaction-type filter. Active and reversed rows are read by two
@@ -503,7 +500,7 @@ Partial Public Class Login
                 Dim sqlCombz As New MySqlCommand
                 sqlCombz.Connection = myConnectebz
                 sqlCombz.Parameters.AddWithValue("@termid", ctermid.Text)
-                sqlCombz.Parameters.AddWithValue("@descr", stref)
+                sqlCombz.Parameters.AddWithValue("@descr", currencySymbol)
                 sqlCombz.Parameters.AddWithValue("@sdate", fstartdate)
                 sqlCombz.Parameters.AddWithValue("@edate", fenddate)
                 sqlCombz.CommandText = "SELECT * FROM sales_TRANSACTION_CURRENCY WHERE " + " STATUS = 'Reversed' and termid=@termid AND Tcurrency =@descr and Tdate >=@sdate AND Tdate <= @edate"
