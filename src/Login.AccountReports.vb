@@ -17,19 +17,19 @@ Partial Public Class Login
         Dim myconnection As MySqlConnection
         Dim cmd As MySqlCommand
 
-        Dim dat As String
+        Dim fromDate As String
         ' The picker text must be in dd/MM/yyyy form, or ParseExact throws. It is rewritten as
         ' yyyy-MM-dd for the date comparisons in MySQL.
         Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
         Dim datt As DateTime
 
-        dat = dtt.ToString("yyyy-MM-dd")
+        fromDate = dtt.ToString("yyyy-MM-dd")
 
         datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
-        Dim date9 As String
-        date9 = datt.ToString("yyyy-MM-dd")
+        Dim toDate As String
+        toDate = datt.ToString("yyyy-MM-dd")
 
         myconnection = New MySqlConnection(ConnStr)
         cmd = New MySqlCommand
@@ -44,20 +44,20 @@ Partial Public Class Login
         myconnection.Close()
         myconnection.Dispose()
         Dim dr As DataRow
-        Dim exitcode, credital As String
-        Dim exitcodes, credital21 As String
+        Dim accountName, category As String
+        Dim subcategory As String
         Dim dr2 As DataRow
 
-        Dim debit21, credita21, totcredit21, debita21 As Decimal
+        Dim totalEarlierDebit, totalEarlierCredit, totalPeriodCredit, totalPeriodDebit As Decimal
 
 
         For Each dr In Me.ACCTDST.accts
-            exitcode = dr("name").ToString
-            credital = dr("cat").ToString
-            credital21 = dr("subcat").ToString
+            accountName = dr("name").ToString
+            category = dr("cat").ToString
+            subcategory = dr("subcat").ToString
             ' "Liability" is cut to "Liabilitie" so that adding "s" below gives "Liabilities". The
             ' other categories become "Assets" and "Owners equitys".
-            If credital = "Liability" Then credital = "Liabilitie"
+            If category = "Liability" Then category = "Liabilitie"
             Dim myconnection14 = New MySqlConnection(ConnStr)
             Dim cmd14 As New MySqlCommand
             cmd14.Connection = myconnection14
@@ -68,20 +68,20 @@ Partial Public Class Login
             ' The balance sheet is cumulative, so this query has no start date. It takes every
             ' transaction up to the end date.
             da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name  and  transaction_date <= @edate ", myconnection14)
-            da.SelectCommand.Parameters.AddWithValue("@name", exitcode)
-            da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+            da.SelectCommand.Parameters.AddWithValue("@name", accountName)
+            da.SelectCommand.Parameters.AddWithValue("@edate", toDate)
             da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
 
             ' The table already holds rows of earlier accounts, so only rows of the current
             ' account name are tagged.
             For Each dr2 In tbdst.ACCT_TRANSACTIONS
-                If dr2("ACCOUNT_NAME") = exitcode Then
+                If dr2("ACCOUNT_NAME") = accountName Then
 
                     ' Termid gets the plural category and user gets the subcategory plus "s". A
                     ' subcategory of "Current Liabilities" therefore becomes "Current
                     ' Liabilitiess", the same value the net income rows use below.
-                    dr2("Termid") = credital & "s"
-                    dr2("user") = credital21 & "s"
+                    dr2("Termid") = category & "s"
+                    dr2("user") = subcategory & "s"
 
                 End If
             Next
@@ -106,31 +106,31 @@ Partial Public Class Login
         myconnection.Close()
         myconnection.Dispose()
 
-        Dim dds As DataRow
-        Dim credit2, debit2, totcredit, totdebita As Decimal
+        Dim accountRow As DataRow
+        Dim earlierCredit, earlierDebit, periodCredit, periodDebit As Decimal
 
 
-        For Each dds In Me.ACCTDST.accts
-            credital21 = dds("name").ToString
-            credital = dds("cat").ToString
+        For Each accountRow In Me.ACCTDST.accts
+            accountName = accountRow("name").ToString
+            category = accountRow("cat").ToString
 
-            exitcodes = dds("subcat").ToString
+            subcategory = accountRow("subcat").ToString
 
             Dim myconnection22 = New MySqlConnection(ConnStr)
             Dim cmd22 As New MySqlCommand
             cmd22.Connection = myconnection22
             myconnection22.Open()
 
-            cmd22.Parameters.AddWithValue("@name", credital21)
-            cmd22.Parameters.AddWithValue("@sdate", dat)
-            cmd22.Parameters.AddWithValue("@edate", date9)
+            cmd22.Parameters.AddWithValue("@name", accountName)
+            cmd22.Parameters.AddWithValue("@sdate", fromDate)
+            cmd22.Parameters.AddWithValue("@edate", toDate)
             cmd22.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate  and  transaction_date <= @edate "
             ' SUM returns NULL when no rows match, so NULL is read as 0. ExecuteScalar runs the
             ' query a second time to fetch a non-null value.
             If Convert.IsDBNull(cmd22.ExecuteScalar()) Then
-                totcredit = 0
+                periodCredit = 0
             Else
-                totcredit = cmd22.ExecuteScalar()
+                periodCredit = cmd22.ExecuteScalar()
             End If
             myconnection22.Close()
             cmd22.Dispose()
@@ -140,33 +140,33 @@ Partial Public Class Login
             Dim cmdAA2 As New MySqlCommand
             cmdAA2.Connection = myconnectionAA2
             myconnectionAA2.Open()
-            cmdAA2.Parameters.AddWithValue("@name", credital21)
-            cmdAA2.Parameters.AddWithValue("@sdate", dat)
-            cmdAA2.Parameters.AddWithValue("@edate", date9)
+            cmdAA2.Parameters.AddWithValue("@name", accountName)
+            cmdAA2.Parameters.AddWithValue("@sdate", fromDate)
+            cmdAA2.Parameters.AddWithValue("@edate", toDate)
             ' Credits before the start date. Together with the earlier debits they feed retained
             ' earnings, while the period sums feed net income.
             cmdAA2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate "
 
             If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
-                credit2 = 0
+                earlierCredit = 0
             Else
-                credit2 = cmdAA2.ExecuteScalar()
+                earlierCredit = cmdAA2.ExecuteScalar()
             End If
 
             cmdAA2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate"
 
             If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
-                debit2 = 0
+                earlierDebit = 0
             Else
-                debit2 = cmdAA2.ExecuteScalar()
+                earlierDebit = cmdAA2.ExecuteScalar()
             End If
 
             cmdAA2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate "
 
             If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
-                totdebita = 0
+                periodDebit = 0
             Else
-                totdebita = cmdAA2.ExecuteScalar()
+                periodDebit = cmdAA2.ExecuteScalar()
             End If
 
 
@@ -174,15 +174,15 @@ Partial Public Class Login
             cmdAA2.Dispose()
             myconnectionAA2.Dispose()
 
-            credita21 = credita21 + credit2
-            debit21 = debit21 + debit2
-            totcredit21 = totcredit21 + totcredit
-            debita21 = debita21 + totdebita
+            totalEarlierCredit = totalEarlierCredit + earlierCredit
+            totalEarlierDebit = totalEarlierDebit + earlierDebit
+            totalPeriodCredit = totalPeriodCredit + periodCredit
+            totalPeriodDebit = totalPeriodDebit + periodDebit
 
             For Each dr2 In tbdst.ACCT_TRANSACTIONS
-                If dr2("ACCOUNT_NAME") = credital21 Then
-                    dr2("Termid") = credital & "s"
-                    dr2("user") = exitcodes & "s"
+                If dr2("ACCOUNT_NAME") = accountName Then
+                    dr2("Termid") = category & "s"
+                    dr2("user") = subcategory & "s"
 
 
                 End If
@@ -197,32 +197,32 @@ Partial Public Class Login
         Next
 
 
-        Dim tots, tot2 As Decimal
+        Dim netIncome, retainedEarnings As Decimal
 
         ' Period credits minus period debits, summed over all income and expense accounts. Credits
         ' 5000 and debits 3200 give a net income of 1800, credited. Debits of 6000 instead give
         ' -1000, shown as a net loss of 1000, debited.
-        tots = totcredit21 - debita21
+        netIncome = totalPeriodCredit - totalPeriodDebit
         ' The same difference taken over everything before the start date goes to retained
         ' earnings. Credits 8000 and debits 8500 give -500, shown as 500 debited.
-        tot2 = credita21 - debit21
+        retainedEarnings = totalEarlierCredit - totalEarlierDebit
 
         dsNewRow = tbdst.ACCT_TRANSACTIONS.NewRow()
         Dim nam As String
         Dim nam2 As String
-        If tots < 0 Then
+        If netIncome < 0 Then
             nam = "Net Loss"
 
             ' The sign is flipped so the amount sits as a positive value in the debited column.
-            tots = tots * -1
+            netIncome = netIncome * -1
 
-            dsNewRow.Item("debited") = tots
+            dsNewRow.Item("debited") = netIncome
             dsNewRow.Item("credited") = 0
 
         Else
             nam = "Net income"
 
-            dsNewRow.Item("credited") = tots
+            dsNewRow.Item("credited") = netIncome
             dsNewRow.Item("debited") = 0
         End If
 
@@ -253,17 +253,17 @@ Partial Public Class Login
         dsNewRow.Item("type") = "-"
         dsNewRow.Item("termid") = "Liabilities"
         dsNewRow.Item("user") = "Current Liabilitiess"
-        If tot2 < 0 Then
+        If retainedEarnings < 0 Then
             nam2 = "Retained Earnings "
-            tot2 = tot2 * -1
-            dsNewRow.Item("debited") = tot2
+            retainedEarnings = retainedEarnings * -1
+            dsNewRow.Item("debited") = retainedEarnings
             dsNewRow.Item("credited") = 0
 
         Else
             nam2 = "Retained Earnings "
 
 
-            dsNewRow.Item("credited") = tot2
+            dsNewRow.Item("credited") = retainedEarnings
             dsNewRow.Item("debited") = 0
         End If
         dsNewRow.Item("ACCOUNT_NAME") = nam2
@@ -304,26 +304,26 @@ Partial Public Class Login
         Dim da As MySqlDataAdapter
         Dim myconnection As MySqlConnection
         Dim cmd As MySqlCommand
-        Dim first As String = ""
+        Dim category As String = ""
 
 
         Me.tbdst.ACCT_TRANSACTIONS.Clear()
 
         Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         Dim datt As DateTime
-        Dim dat As String
-        dat = dtt.ToString("yyyy-MM-dd")
+        Dim fromDate As String
+        fromDate = dtt.ToString("yyyy-MM-dd")
         datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim date9 As String
-        date9 = datt.ToString("yyyy-MM-dd")
-        Dim namex As String
-        namex = acct.Text
+        Dim toDate As String
+        toDate = datt.ToString("yyyy-MM-dd")
+        Dim accountName As String
+        accountName = acct.Text
 
         myconnection = New MySqlConnection(ConnStr)
         cmd = New MySqlCommand
         cmd.Connection = myconnection
         cmd.CommandText = "SELECT * FROM accts WHERE  name= @name"
-        cmd.Parameters.AddWithValue("@name", namex)
+        cmd.Parameters.AddWithValue("@name", accountName)
 
 
         If myconnection.State = ConnectionState.Closed Then
@@ -331,10 +331,10 @@ Partial Public Class Login
         End If
         dr = cmd.ExecuteReader()
 
-        ' If several rows match, the last row's category wins. If none matches, first stays empty
+        ' If several rows match, the last row's category wins. If none matches, category stays empty
         ' and no brought-forward row is added.
         While dr.Read()
-            first = dr("cat").ToString
+            category = dr("cat").ToString
         End While
 
         myconnection.Close()
@@ -342,14 +342,14 @@ Partial Public Class Login
         dr.Dispose()
         myconnection.Dispose()
 
-        Dim total1, total3 As Decimal
-        Dim credit, debit, total2 As Decimal
+        Dim creditTotal, broughtForward As Decimal
+        Dim credit, debit, debitTotal As Decimal
         Dim myconnection2 As MySqlConnection
         Dim cmd2 As MySqlCommand
 
         ' Only balance sheet categories carry a brought-forward row. Income and expense statements
         ' show the chosen period alone.
-        If first = "Asset" Or first = "Liability" Or first = "Owners equity" Then
+        If category = "Asset" Or category = "Liability" Or category = "Owners equity" Then
 
             myconnection2 = New MySqlConnection(ConnStr)
             cmd2 = New MySqlCommand
@@ -358,8 +358,8 @@ Partial Public Class Login
                 myconnection2.Open()
             End If
 
-            cmd2.Parameters.AddWithValue("@name", namex)
-            cmd2.Parameters.AddWithValue("@sdate", dat)
+            cmd2.Parameters.AddWithValue("@name", accountName)
+            cmd2.Parameters.AddWithValue("@sdate", fromDate)
             cmd2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE  intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate  "
 
             If Convert.IsDBNull(cmd2.ExecuteScalar()) Then
@@ -381,13 +381,13 @@ Partial Public Class Login
 
             ' Credits minus debits before the start date, written to credited. Credits 1000 and
             ' debits 700 give 300; credits 700 and debits 1000 give -300, its sign kept.
-            total1 = total1 + credit
-            total2 = total2 + debit
-            total3 = total1 - total2
+            creditTotal = creditTotal + credit
+            debitTotal = debitTotal + debit
+            broughtForward = creditTotal - debitTotal
 
             ' The brought-forward row is added before the period's rows are filled into the table.
             dsNewRow = tbdst.ACCT_TRANSACTIONS.NewRow()
-            dsNewRow("ACCOUNT_NAME") = namex
+            dsNewRow("ACCOUNT_NAME") = accountName
             dsNewRow("invoice_no") = "-"
             dsNewRow("descr") = "-"
             dsNewRow("bby") = "Brought forward"
@@ -396,7 +396,7 @@ Partial Public Class Login
             dsNewRow("type") = "-"
             dsNewRow("termid") = "-"
             dsNewRow("user") = "user"
-            dsNewRow("credited") = total3
+            dsNewRow("credited") = broughtForward
             dsNewRow("debited") = 0
             tbdst.ACCT_TRANSACTIONS.Rows.Add(dsNewRow)
 
@@ -406,13 +406,11 @@ Partial Public Class Login
         myconnection = New MySqlConnection(ConnStr)
         cmd = New MySqlCommand
         cmd.Connection = myconnection
-        Dim sqlstr As String
         ' The period's own rows, with both end dates included.
-        sqlstr = "SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate "
-        da = New MySqlDataAdapter(sqlstr, myconnection)
-        da.SelectCommand.Parameters.AddWithValue("@name", namex)
-        da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
-        da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+        da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnection)
+        da.SelectCommand.Parameters.AddWithValue("@name", accountName)
+        da.SelectCommand.Parameters.AddWithValue("@sdate", fromDate)
+        da.SelectCommand.Parameters.AddWithValue("@edate", toDate)
         da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
         myconnection.Close()
         cmd.Dispose()
@@ -420,7 +418,7 @@ Partial Public Class Login
         myconnection.Dispose()
 
         Dim reportparms As New List(Of ReportParameter)()
-        Dim rep As String = namex & " account statement for the period " & Me.sdate.Text & " to " & Me.edate.Text
+        Dim rep As String = accountName & " account statement for the period " & Me.sdate.Text & " to " & Me.edate.Text
         reportparms.Add(New ReportParameter("repname", rep))
         accountViewer1.LocalReport.SetParameters(reportparms)
 
@@ -438,14 +436,14 @@ Partial Public Class Login
         Dim myconnection As MySqlConnection
         Dim command As MySqlCommand
 
-        Dim dat, date9 As String
+        Dim fromDate, toDate As String
 
         Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
         Dim datt As DateTime
-        dat = dtt.ToString("yyyy-MM-dd")
+        fromDate = dtt.ToString("yyyy-MM-dd")
         datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        date9 = datt.ToString("yyyy-MM-dd")
+        toDate = datt.ToString("yyyy-MM-dd")
 
         sletterhd()
         Me.tbdst.ACCT_TRANSACTIONS.Clear()
@@ -465,21 +463,21 @@ Partial Public Class Login
 
 
         Dim dr As DataRow
-        Dim exitcode As String
+        Dim incomeAccount As String
         Dim dr2 As DataRow
 
 
         For Each dr In Me.ACCTDST.accts
-            exitcode = dr("name").ToString
+            incomeAccount = dr("name").ToString
             Dim myconnection14 = New MySqlConnection(ConnStr)
             Dim cmd14 As New MySqlCommand
             cmd14.Connection = myconnection14
             myconnection14.Open()
 
             da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnection14)
-            da.SelectCommand.Parameters.AddWithValue("@name", exitcode)
-            da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
-            da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+            da.SelectCommand.Parameters.AddWithValue("@name", incomeAccount)
+            da.SelectCommand.Parameters.AddWithValue("@sdate", fromDate)
+            da.SelectCommand.Parameters.AddWithValue("@edate", toDate)
             da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
 
             ' visialize in the template
@@ -508,14 +506,14 @@ Partial Public Class Login
         myconnection.Close()
         myconnection.Dispose()
 
-        Dim credital21 As String
-        Dim dr22 As DataRow
+        Dim expenseAccount As String
+        Dim expenseRow As DataRow
         Dim cmdex As MySqlCommand
         Dim myconnectionex As MySqlConnection
 
 
-        For Each dr22 In Me.ACCTDST.accts
-            credital21 = dr22("name").ToString
+        For Each expenseRow In Me.ACCTDST.accts
+            expenseAccount = expenseRow("name").ToString
 
             myconnectionex = New MySqlConnection(ConnStr)
             cmdex = New MySqlCommand
@@ -523,9 +521,9 @@ Partial Public Class Login
             myconnectionex.Open()
 
             da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate ", myconnectionex)
-            da.SelectCommand.Parameters.AddWithValue("@name", credital21)
-            da.SelectCommand.Parameters.AddWithValue("@sdate", dat)
-            da.SelectCommand.Parameters.AddWithValue("@edate", date9)
+            da.SelectCommand.Parameters.AddWithValue("@name", expenseAccount)
+            da.SelectCommand.Parameters.AddWithValue("@sdate", fromDate)
+            da.SelectCommand.Parameters.AddWithValue("@edate", toDate)
             da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
             da.Dispose()
             myconnectionex.Close()
@@ -533,7 +531,7 @@ Partial Public Class Login
             myconnectionex.Dispose()
 
             For Each dr2 In tbdst.ACCT_TRANSACTIONS
-                If dr2("ACCOUNT_NAME") = credital21 Then
+                If dr2("ACCOUNT_NAME") = expenseAccount Then
 
                     dr2("Termid") = " "
                     dr2("user") = "1"
@@ -577,13 +575,13 @@ Partial Public Class Login
         Dim myconnection As MySqlConnection
         Dim command As MySqlCommand
 
-        Dim dat, date9 As String
+        Dim fromDate, toDate As String
         Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
         Dim datt As DateTime
-        dat = dtt.ToString("yyyy-MM-dd")
+        fromDate = dtt.ToString("yyyy-MM-dd")
         datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        date9 = datt.ToString("yyyy-MM-dd")
+        toDate = datt.ToString("yyyy-MM-dd")
 
         sletterhd()
         Me.tbdst.ACCT_TRANSACTIONS.Clear()
@@ -595,7 +593,7 @@ Partial Public Class Login
 
         ' The date strings come from parsed dates, so they contain only digits and dashes in
         ' yyyy-MM-dd form.
-        da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and transaction_date>='" & dat & "'  and  transaction_date <= '" & date9 & "'", myconnection)
+        da = New MySqlDataAdapter("SELECT * FROM ACCT_TRANSACTIONS WHERE intert=0 and transaction_date>='" & fromDate & "'  and  transaction_date <= '" & toDate & "'", myconnection)
         da.Fill(Me.tbdst.ACCT_TRANSACTIONS)
         myconnection.Close()
         command.Dispose()
