@@ -27,17 +27,17 @@ Partial Public Class Login
 
         ' Seeds three zero rows for every non-home currency, one per customer group and dated at
         ' the end date, so each currency appears in parts A, B and C even with no transactions.
-        Dim Databasec As MySqlConnection = New MySqlConnection(ConnStr)
-        Dim Commandc As MySqlCommand = New MySqlCommand
-        Commandc.Connection = Databasec
-        Commandc.CommandText = "SELECT * FROM MCURRENCY WHERE home =0"
-        Databasec.Open()
-        Dim drd As MySqlDataReader = Commandc.ExecuteReader
-        While drd.Read
+        Dim currencyConn As MySqlConnection = New MySqlConnection(ConnStr)
+        Dim currencyCmd As MySqlCommand = New MySqlCommand
+        currencyCmd.Connection = currencyConn
+        currencyCmd.CommandText = "SELECT * FROM MCURRENCY WHERE home =0"
+        currencyConn.Open()
+        Dim currencyReader As MySqlDataReader = currencyCmd.ExecuteReader
+        While currencyReader.Read
             dsNewRow = Pcurrtrans.transp.NewRow()
             dsNewRow("Trans") = "PART A:(VALID FOR TRANSACTION WITH THE PUBLIC OTHER THAN THE BANK AND OTHER BUREAU DE CHANGE )"
             dsNewRow("TDATE") = dto
-            dsNewRow("Pcurrency") = drd("currency_symbol").ToString
+            dsNewRow("Pcurrency") = currencyReader("currency_symbol").ToString
             dsNewRow("ptotalc") = 0
             dsNewRow("pamountc") = 0
             dsNewRow("ptotal") = 0
@@ -48,7 +48,7 @@ Partial Public Class Login
             dsNewRow = Pcurrtrans.transp.NewRow()
             dsNewRow("Trans") = "PART B:(VALID FOR TRANSACTION WITH  BANKS )"
             dsNewRow("TDATE") = dto
-            dsNewRow("Pcurrency") = drd("currency_symbol").ToString
+            dsNewRow("Pcurrency") = currencyReader("currency_symbol").ToString
             dsNewRow("ptotalc") = 0
             dsNewRow("pamountc") = 0
             dsNewRow("ptotal") = 0
@@ -59,7 +59,7 @@ Partial Public Class Login
             dsNewRow = Pcurrtrans.transp.NewRow()
             dsNewRow("Trans") = "PART C:(VALID FOR TRANSACTION WITH  OTHER BUREAU DE CHANGE )"
             dsNewRow("TDATE") = dto
-            dsNewRow("Pcurrency") = drd("currency_symbol").ToString
+            dsNewRow("Pcurrency") = currencyReader("currency_symbol").ToString
             dsNewRow("ptotalc") = 0
             dsNewRow("pamountc") = 0
             dsNewRow("ptotal") = 0
@@ -67,30 +67,30 @@ Partial Public Class Login
             dsNewRow("customer_type") = "Bureau"
             Pcurrtrans.transp.Rows.Add(dsNewRow)
         End While
-        Databasec.Close()
-        Commandc.Dispose()
-        drd.Dispose()
-        Databasec.Dispose()
+        currencyConn.Close()
+        currencyCmd.Dispose()
+        currencyReader.Dispose()
+        currencyConn.Dispose()
 
-        Dim Databasee As MySqlConnection
-        Dim Commande As MySqlCommand
-        Dim Databased As MySqlConnection
-        Dim Commandd As MySqlCommand
+        Dim purchaseConn As MySqlConnection
+        Dim purchaseCmd As MySqlCommand
+        Dim salesConn As MySqlConnection
+        Dim salesCmd As MySqlCommand
         Dim transtype As String
         ' The match is exact. Any other selection skips both queries, so the report shows only the
         ' zero seed rows and repname keeps the prompt text.
         If pslname.Text = "Purchases" Then
             repname = "Purchases Returns for the period " & sdate.Text & " to " & edate.Text
-            Databasee = New MySqlConnection(ConnStr)
-            Commande = New MySqlCommand
-            Commande.Connection = Databasee
-            Commande.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE' and customer_type" _
+            purchaseConn = New MySqlConnection(ConnStr)
+            purchaseCmd = New MySqlCommand
+            purchaseCmd.Connection = purchaseConn
+            purchaseCmd.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE' and customer_type" _
            & " <>'inhouse' and termid=@termid and Tdate >=@dfrom and Tdate <=@dto"
-            Commande.Parameters.AddWithValue("@termid", ctermid.Text)
-            Commande.Parameters.AddWithValue("@dfrom", dfrom)
-            Commande.Parameters.AddWithValue("@dto", dto)
-            Databasee.Open()
-            dr = Commande.ExecuteReader
+            purchaseCmd.Parameters.AddWithValue("@termid", ctermid.Text)
+            purchaseCmd.Parameters.AddWithValue("@dfrom", dfrom)
+            purchaseCmd.Parameters.AddWithValue("@dto", dto)
+            purchaseConn.Open()
+            dr = purchaseCmd.ExecuteReader
             While dr.Read
                 transtype = dr("transaction_type").ToString
                 dsNewRow = Pcurrtrans.transp.NewRow()
@@ -125,26 +125,26 @@ Partial Public Class Login
 
                 Pcurrtrans.transp.Rows.Add(dsNewRow)
             End While
-            Databasee.Close()
-            Commande.Dispose()
+            purchaseConn.Close()
+            purchaseCmd.Dispose()
             dr.Dispose()
-            Databasee.Dispose()
+            purchaseConn.Dispose()
             For Each dsNewRow As DataRow In Pcurrtrans.transp
 
             Next
         End If
         If pslname.Text = "Sales" Then
             repname = "Sales Returns for the period " & sdate.Text & " to " & edate.Text
-            Databased = New MySqlConnection(ConnStr)
-            Commandd = New MySqlCommand
-            Commandd.Connection = Databased
-            Commandd.CommandText = "SELECT * FROM SALES_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE' and customer_type" _
+            salesConn = New MySqlConnection(ConnStr)
+            salesCmd = New MySqlCommand
+            salesCmd.Connection = salesConn
+            salesCmd.CommandText = "SELECT * FROM SALES_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE' and customer_type" _
            & " <>'inhouse' and termid=@termid and Tdate >=@dfrom and Tdate <=@dto"
-            Commandd.Parameters.AddWithValue("@termid", ctermid.Text)
-            Commandd.Parameters.AddWithValue("@dfrom", dfrom)
-            Commandd.Parameters.AddWithValue("@dto", dto)
-            Databased.Open()
-            Dim dr2 As MySqlDataReader = Commandd.ExecuteReader
+            salesCmd.Parameters.AddWithValue("@termid", ctermid.Text)
+            salesCmd.Parameters.AddWithValue("@dfrom", dfrom)
+            salesCmd.Parameters.AddWithValue("@dto", dto)
+            salesConn.Open()
+            Dim dr2 As MySqlDataReader = salesCmd.ExecuteReader
             While dr2.Read
                 transtype = dr2("transaction_type").ToString
                 dsNewRow = Pcurrtrans.transp.NewRow()
@@ -175,18 +175,18 @@ Partial Public Class Login
 
                 Pcurrtrans.transp.Rows.Add(dsNewRow)
             End While
-            Databased.Close()
-            Commandd.Dispose()
+            salesConn.Close()
+            salesCmd.Dispose()
             dr2.Dispose()
-            Databased.Dispose()
+            salesConn.Dispose()
 
         End If
         ' PART D's label takes the selected report name, so it reads "Purchases" or "Sales" to
         ' match the rows.
-        Dim feq As String = "PART D:(A,B,C) Foreign Exchange " & pslname.Text & " ( Local currency equivalent)"
+        Dim partDLabel As String = "PART D:(A,B,C) Foreign Exchange " & pslname.Text & " ( Local currency equivalent)"
         parameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("repname", repname))
         ReportViewer1.LocalReport.SetParameters(parameters)
-        parameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("fxs", feq))
+        parameters.Add(New Microsoft.Reporting.WinForms.ReportParameter("fxs", partDLabel))
         ' By now the list holds both repname and fxs, and this call sets both.
         ReportViewer1.LocalReport.SetParameters(parameters)
         ' Only ReportViewer1 stays visible, so the returns report is the one on screen.
