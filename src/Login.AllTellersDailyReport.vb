@@ -21,40 +21,40 @@ Inherits System.Windows.Forms.Form
         dt1 = DateTime.ParseExact(edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         dd2 = dt1.ToString("yyyy-MM-dd")
 
-        Dim mconn79 As MySqlConnection
+        Dim currencyConn As MySqlConnection
 
-        mconn79 = New MySqlConnection(mysqldb.ConnStr)
+        currencyConn = New MySqlConnection(mysqldb.ConnStr)
 
-        Dim mcmd79 As MySqlCommand
+        Dim currencyCmd As MySqlCommand
 
-        mcmd79 = New MySqlCommand
-        mcmd79.Connection = mconn79
-        If mconn79.State = ConnectionState.Closed Then
-            mconn79.Open()
+        currencyCmd = New MySqlCommand
+        currencyCmd.Connection = currencyConn
+        If currencyConn.State = ConnectionState.Closed Then
+            currencyConn.Open()
 
         End If
-        Dim strRetrieval44 As String
-        strRetrieval44 = "SELECT currency_symbol FROM mcurrency where home =0"
-        Dim DA45 As New MySqlDataAdapter(strRetrieval44, mconn79)
+        Dim currencySql As String
+        currencySql = "SELECT currency_symbol FROM mcurrency where home =0"
+        Dim currencyAdapter As New MySqlDataAdapter(currencySql, currencyConn)
         ' Only currency_symbol comes from the query. The balbf, balcf and movement columns are
         ' written per row by the loop below.
-        DA45.Fill(Pcurrtrans.sdailybf)
-        mconn79.Close()
-        DA45.Dispose()
-        mcmd79.Dispose()
-        mconn79.Dispose()
+        currencyAdapter.Fill(Pcurrtrans.sdailybf)
+        currencyConn.Close()
+        currencyAdapter.Dispose()
+        currencyCmd.Dispose()
+        currencyConn.Dispose()
 
-        Dim XX17 As Decimal 'currency row counter
-        Dim GG150 As Decimal 'credit total
-        Dim DD150 As Decimal 'debit total
+        Dim rowIndex As Decimal 'currency row counter
+        Dim creditTotal As Decimal 'credit total
+        Dim debitTotal As Decimal 'debit total
         Dim bal As Decimal 'value written to the report row
         ' The loop walks the currency rows from last to first, using the Decimal counter through
         ' CInt as the row index.
-        XX17 = Pcurrtrans.sdailybf.Rows.Count
+        rowIndex = Pcurrtrans.sdailybf.Rows.Count
 
-        While XX17 > 0
-            XX17 = XX17 - 1
-            ctcur = Pcurrtrans.sdailybf.Rows(CInt(XX17))("currency_symbol")
+        While rowIndex > 0
+            rowIndex = rowIndex - 1
+            ctcur = Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("currency_symbol")
 
             Dim mconn80 As MySqlConnection
 
@@ -77,40 +77,40 @@ Inherits System.Windows.Forms.Form
             ' SUM returns NULL when no rows match, which comes back as DBNull. That case is mapped
             ' to 0 so the Decimal assignment cannot fail.
             If Convert.IsDBNull(mcmd80.ExecuteScalar()) Then
-                GG150 = 0
+                creditTotal = 0
             Else
-                GG150 = mcmd80.ExecuteScalar
+                creditTotal = mcmd80.ExecuteScalar
             End If
             mcmd80.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid AND descr=@cur and transaction_date < @d1"
 
             If Convert.IsDBNull(mcmd80.ExecuteScalar()) Then
-                DD150 = 0
+                debitTotal = 0
             Else
-                DD150 = mcmd80.ExecuteScalar
+                debitTotal = mcmd80.ExecuteScalar
             End If
 
             ' The balance is debits minus credits over everything dated before the start date, so
             ' it excludes the start day itself. For example, debits 1500.00 and credits 400.00
             ' give an opening balance of 1100.00.
-            bal = DD150 - GG150
+            bal = debitTotal - creditTotal
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("balbf") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("balbf") = bal
 
             'closing balance 
 
             mcmd80.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid AND descr=@cur  and  transaction_date <= @d2"
 
             If Convert.IsDBNull(mcmd80.ExecuteScalar()) Then
-                GG150 = 0
+                creditTotal = 0
             Else
-                GG150 = mcmd80.ExecuteScalar
+                creditTotal = mcmd80.ExecuteScalar
             End If
             mcmd80.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid AND descr=@cur  and  transaction_date <= @d2"
 
             If Convert.IsDBNull(mcmd80.ExecuteScalar()) Then
-                DD150 = 0
+                debitTotal = 0
             Else
-                DD150 = mcmd80.ExecuteScalar
+                debitTotal = mcmd80.ExecuteScalar
             End If
 
 
@@ -119,9 +119,9 @@ Inherits System.Windows.Forms.Form
 
             ' The closing balance uses every row up to and including the end date, so it equals
             ' the opening balance plus the net movement within the range.
-            bal = DD150 - GG150
+            bal = debitTotal - creditTotal
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("balcf") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("balcf") = bal
 
             'transfer in for foregin accounts
 
@@ -150,7 +150,7 @@ Inherits System.Windows.Forms.Form
 
 
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("transferin") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferin") = bal
 
 
             'withdraw for foreign accounts
@@ -165,7 +165,7 @@ Inherits System.Windows.Forms.Form
 
 
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("withdraw") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("withdraw") = bal
 
 
             'foreign account transfer in
@@ -173,15 +173,15 @@ Inherits System.Windows.Forms.Form
             mcmd82.CommandText = "SELECT SUM(DEBITEDs) FROM ACCT_TRANSACTIONS WHERE  type='Transfer in' and ACCOUNT_NAME='Foreign currency' and termid=@termid AND descr =@cur and  transaction_date >= @d1 and  transaction_date <= @d2"
 
             If Convert.IsDBNull(mcmd82.ExecuteScalar()) Then
-                GG150 = 0
+                bal = 0
             Else
-                GG150 = mcmd82.ExecuteScalar
+                bal = mcmd82.ExecuteScalar
             End If
 
             mcmd82.Dispose()
             mconn82.Dispose()
-            GG150 = Math.Round(CDec(GG150), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("transferin") = Pcurrtrans.sdailybf.Rows(CInt(XX17))("transferin") + GG150
+            bal = Math.Round(bal, 2)
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferin") = Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferin") + bal
 
             'interteller out
 
@@ -210,7 +210,7 @@ Inherits System.Windows.Forms.Form
 
 
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("transferout") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferout") = bal
 
             'foreign account deposit
 
@@ -225,7 +225,7 @@ Inherits System.Windows.Forms.Form
             mcmd83.Dispose()
             mconn83.Dispose()
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("deposit") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("deposit") = bal
 
             'transfer out
 
@@ -254,7 +254,7 @@ Inherits System.Windows.Forms.Form
 
 
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("transferout") = Pcurrtrans.sdailybf.Rows(CInt(XX17))("transferout") + bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferout") = Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferout") + bal
 
             'purchases
 
@@ -267,7 +267,7 @@ Inherits System.Windows.Forms.Form
             End If
 
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("purch") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("purch") = bal
 
             'sales
 
@@ -280,7 +280,7 @@ Inherits System.Windows.Forms.Form
             End If
 
             bal = Math.Round(CDec(bal), 2)
-            Pcurrtrans.sdailybf.Rows(CInt(XX17))("sales") = bal
+            Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("sales") = bal
 
 
             mconn81.Close()
@@ -380,18 +380,18 @@ Inherits System.Windows.Forms.Form
             mconn8.Open()
 
         End If
-        Dim myReader92 As MySqlDataReader = mcmd8.ExecuteReader()
+        Dim homeCurrencyReader As MySqlDataReader = mcmd8.ExecuteReader()
 
         ' If several currencies have home = 1, the last one read wins. If none does, ctcur keeps
         ' the symbol from the last pass of the loop (row 0), or "N" when there were no foreign
         ' currencies. Every local-till query using @cur depends on this value.
-        While myReader92.Read
-            ctcur = myReader92("CURRENCY_SYMBOL").ToString()
+        While homeCurrencyReader.Read
+            ctcur = homeCurrencyReader("CURRENCY_SYMBOL").ToString()
 
         End While
         mconn8.Close()
         mcmd8.Dispose()
-        myReader92.Dispose()
+        homeCurrencyReader.Dispose()
         mconn8.Dispose()
         'balance brought forward
         Dim sconn1 As MySqlConnection
@@ -411,24 +411,24 @@ Inherits System.Windows.Forms.Form
         scmd1.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Local currency @ till' and termid=@termid  and transaction_date < @d1"
 
         If Convert.IsDBNull(scmd1.ExecuteScalar()) Then
-            GG150 = 0
+            creditTotal = 0
         Else
-            GG150 = scmd1.ExecuteScalar
+            creditTotal = scmd1.ExecuteScalar
         End If
         scmd1.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Local currency @ till' and termid=@termid  and transaction_date < @d1"
 
         If Convert.IsDBNull(scmd1.ExecuteScalar()) Then
-            ' XX17 no longer counts rows here; it is reused to hold the till's debit total.
-            XX17 = 0
+            ' debitTotal is reused here to hold the till's debit total.
+            debitTotal = 0
         Else
-            XX17 = scmd1.ExecuteScalar
+            debitTotal = scmd1.ExecuteScalar
         End If
 
         Dim bough As Decimal
 
         ' The opening till balance is local debits minus credits before the start date, matching
         ' the rule used for the foreign currencies.
-        bough = XX17 - GG150
+        bough = debitTotal - creditTotal
         bough = Math.Round(CDec(bough), 2)
         ' For example, 1234.5 becomes "1234.50". The decimal separator follows the current
         ' culture.
@@ -480,35 +480,35 @@ Inherits System.Windows.Forms.Form
         mcmd1.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Local currency @ till' and termid=@termid   and  transaction_date <= @d2"
 
         If Convert.IsDBNull(mcmd1.ExecuteScalar()) Then
-            GG150 = 0
+            creditTotal = 0
         Else
-            GG150 = mcmd1.ExecuteScalar
+            creditTotal = mcmd1.ExecuteScalar
         End If
         mcmd1.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Local currency @ till' and termid=@termid   and  transaction_date <= @d2"
 
         If Convert.IsDBNull(mcmd1.ExecuteScalar()) Then
-            XX17 = 0
+            debitTotal = 0
         Else
-            XX17 = mcmd1.ExecuteScalar
+            debitTotal = mcmd1.ExecuteScalar
         End If
 
         ' The closing till balance covers everything up to the end date inclusive.
-        bough = XX17 - GG150
+        bough = debitTotal - creditTotal
         bough = Math.Round(CDec(bough), 2)
         abfo = Format(bough, "0.00")
 
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("balcf", abfo))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
-        Dim Mvariables As Decimal
+        Dim tillTransferIn As Decimal
         'transfer in
 
         mcmd1.CommandText = "SELECT SUM(DEBITEDs) FROM ACCT_TRANSACTIONS WHERE  type='Transfer in'  and  ACCOUNT_NAME='Local currency @ till' and termid=@termid  and descr =@cur and  transaction_date >= @d1 and  transaction_date <= @d2"
 
         If Convert.IsDBNull(mcmd1.ExecuteScalar()) Then
-            Mvariables = 0
+            tillTransferIn = 0
         Else
-            Mvariables = mcmd1.ExecuteScalar
+            tillTransferIn = mcmd1.ExecuteScalar
         End If
 
 
@@ -524,7 +524,7 @@ Inherits System.Windows.Forms.Form
 
 
         ' For example, interteller in 300.00 plus transfer in 120.00 gives ptransin 420.00.
-        bough = bough + Mvariables
+        bough = bough + tillTransferIn
 
         mcmd1.Dispose()
         mconn1.Dispose()
@@ -557,16 +557,16 @@ Inherits System.Windows.Forms.Form
 
         mconn7.Open()
         If Convert.IsDBNull(mcmd7.ExecuteScalar()) Then
-            XX17 = 0
+            bal = 0
         Else
-            XX17 = mcmd7.ExecuteScalar
+            bal = mcmd7.ExecuteScalar
         End If
 
 
-        ' XX17 is reused again, this time for each single movement figure sent to the report.
-        XX17 = Math.Round(CDec(XX17), 2)
+        ' bal is reused again, this time for each single movement figure sent to the report.
+        bal = Math.Round(bal, 2)
 
-        abfo = Format(XX17, "0.00")
+        abfo = Format(bal, "0.00")
 
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("pwith", abfo))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
@@ -576,15 +576,15 @@ Inherits System.Windows.Forms.Form
         mcmd7.CommandText = "SELECT SUM(CREDITEDs) FROM ACCT_TRANSACTIONS WHERE  type='deposit' and ACCOUNT_NAME='Local currency @ till' and termid=@termid AND descr =@cur and  transaction_date >= @d1 and  transaction_date <= @d2"
 
         If Convert.IsDBNull(mcmd7.ExecuteScalar()) Then
-            XX17 = 0
+            bal = 0
         Else
-            XX17 = mcmd7.ExecuteScalar
+            bal = mcmd7.ExecuteScalar
         End If
 
 
-        XX17 = Math.Round(CDec(XX17), 2)
+        bal = Math.Round(bal, 2)
 
-        abfo = Format(XX17, "0.00")
+        abfo = Format(bal, "0.00")
 
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("pdeposit", abfo))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
@@ -594,15 +594,15 @@ Inherits System.Windows.Forms.Form
         mcmd7.CommandText = "SELECT SUM(crediteds) FROM ACCT_TRANSACTIONS WHERE type='Transfer out'  and  ACCOUNT_NAME='Local currency @ till' and termid=@termid  and descr =@cur and  transaction_date >= @d1 and  transaction_date <= @d2"
 
         If Convert.IsDBNull(mcmd7.ExecuteScalar()) Then
-            XX17 = 0
+            bal = 0
         Else
-            XX17 = mcmd7.ExecuteScalar
+            bal = mcmd7.ExecuteScalar
         End If
 
 
-        XX17 = Math.Round(CDec(XX17), 2)
+        bal = Math.Round(bal, 2)
 
-        abfo = Format(XX17, "0.00")
+        abfo = Format(bal, "0.00")
 
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ptransout", abfo))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
@@ -612,13 +612,13 @@ Inherits System.Windows.Forms.Form
         mcmd7.CommandText = "SELECT SUM(qty) FROM PURCHASE_TRANSACTION_CURRENCY WHERE  STATUS ='ACTIVE' and TRANSACTION_TYPE <>'transfer' and termid=@termid  and Tdate >=@d1 and Tdate <=@d2"
 
         If Convert.IsDBNull(mcmd7.ExecuteScalar()) Then
-            XX17 = 0
+            bal = 0
         Else
-            XX17 = mcmd7.ExecuteScalar
+            bal = mcmd7.ExecuteScalar
         End If
 
-        XX17 = Math.Round(CDec(XX17), 2)
-        abfo = Format(XX17, "0.00")
+        bal = Math.Round(bal, 2)
+        abfo = Format(bal, "0.00")
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ppurch", abfo))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
@@ -627,17 +627,17 @@ Inherits System.Windows.Forms.Form
         mcmd7.CommandText = "SELECT SUM(qty) FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'ACTIVE' and termid=@termid  and Tdate >=@d1 AND Tdate <= @d2"
 
         If Convert.IsDBNull(mcmd7.ExecuteScalar()) Then
-            XX17 = 0
+            bal = 0
         Else
-            XX17 = mcmd7.ExecuteScalar
+            bal = mcmd7.ExecuteScalar
         End If
 
         mcmd7.Dispose()
         mconn7.Dispose()
 
-        XX17 = Math.Round(CDec(XX17), 2)
+        bal = Math.Round(bal, 2)
 
-        abfo = Format(XX17, "0.00")
+        abfo = Format(bal, "0.00")
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("psale", abfo))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
         sletterhd()
