@@ -39,8 +39,8 @@ Partial Public Class Login
         'clear ds
         Pcurrtrans.purch.Clear()
         'crate ds rows used to move data to ds
-        Dim tadd, tless As String
-        Dim toto, tclo, grou, repname As String
+        Dim slotVar, balanceText As String
+        Dim openParam, closeParam, purchName, repname As String
         Dim repparasym As New List(Of ReportParameter)()
         Dim repparaALD As New List(Of ReportParameter)()
         Dim repparaPUR As New List(Of ReportParameter)()
@@ -78,10 +78,10 @@ Partial Public Class Login
         ' table.
         Do Until i < 1
             'convert text
-            tadd = "var" & i
-            toto = "op" & i
-            tclo = "cl" & i
-            grou = "purch" & i
+            slotVar = "var" & i
+            openParam = "op" & i
+            closeParam = "cl" & i
+            purchName = "purch" & i
             cerr = False
 
             Dim connn As New MySqlConnection(ConnStr)
@@ -90,7 +90,7 @@ Partial Public Class Login
 
             cmdd.Connection = connn
 
-            cmdd.CommandText = "SELECT * FROM mcurrency WHERE var ='" & tadd & "'"
+            cmdd.CommandText = "SELECT * FROM mcurrency WHERE var ='" & slotVar & "'"
 
             connn.Open()
             drCur = cmdd.ExecuteReader()
@@ -114,7 +114,7 @@ Partial Public Class Login
                 ' Every name passed to SetParameters must exist as a parameter in the daily report
                 ' definition. The lists keep growing, so each call re-sends the values of earlier
                 ' slots too.
-                repparasym.Add(New ReportParameter("" & tadd & "", curr))
+                repparasym.Add(New ReportParameter("" & slotVar & "", curr))
                 Reportdaily.LocalReport.SetParameters(repparasym)
                 If loc = True Then
                     Dim connH As New MySqlConnection(ConnStr)
@@ -150,8 +150,8 @@ Partial Public Class Login
                     DS = Math.Round(DS, 2)
                     ' Rounded to two places and then formatted, so 380.5 shows as 380.50. The
                     ' decimal separator follows the current culture.
-                    tless = Format(DS, "0.00")
-                    repparaALD.Add(New ReportParameter("" & toto & "", tless))
+                    balanceText = Format(DS, "0.00")
+                    repparaALD.Add(New ReportParameter("" & openParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaALD)
 
                     ' Here date() strips the time, so the whole end day counts toward the closing
@@ -175,8 +175,8 @@ Partial Public Class Login
                     connH.Dispose()
                     DS = debite - credite
                     DS = Math.Round(DS, 2)
-                    tless = Format(DS, "0.00")
-                    repparaPUR.Add(New ReportParameter("" & tclo & "", tless))
+                    balanceText = Format(DS, "0.00")
+                    repparaPUR.Add(New ReportParameter("" & closeParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaPUR)
                     Dim connHN As New MySqlConnection(ConnStr)
                     Dim cmdHN As New MySqlCommand
@@ -204,7 +204,7 @@ Partial Public Class Login
 
                         ' A purch column with the slot's var name must exist, or the DataRow
                         ' indexer throws.
-                        dsNewRow("" & tadd & "") = Val(drHN("credited").ToString)
+                        dsNewRow("" & slotVar & "") = Val(drHN("credited").ToString)
 
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
 
@@ -235,7 +235,7 @@ Partial Public Class Login
 
                         dsNewRow("" & DVAR & "") = 0
 
-                        dsNewRow("" & tadd & "") = Val(drHP("debited").ToString)
+                        dsNewRow("" & slotVar & "") = Val(drHP("debited").ToString)
 
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
 
@@ -274,8 +274,8 @@ Partial Public Class Login
 
                     DS = debites - credites
                     DS = Math.Round(DS, 2)
-                    tless = Format(DS, "0.00")
-                    repparaALD.Add(New ReportParameter("" & toto & "", tless))
+                    balanceText = Format(DS, "0.00")
+                    repparaALD.Add(New ReportParameter("" & openParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaALD)
                     cmdF.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@user AND descr=@curr  and  transaction_date <= '" & tdatee & "'"
                     If IsDBNull(cmdF.ExecuteScalar) Then
@@ -295,8 +295,8 @@ Partial Public Class Login
                     connF.Dispose()
                     DS = debites - credites
                     DS = Math.Round(DS, 2)
-                    tless = Format(DS, "0.00")
-                    repparaPUR.Add(New ReportParameter("" & tclo & "", tless))
+                    balanceText = Format(DS, "0.00")
+                    repparaPUR.Add(New ReportParameter("" & closeParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaPUR)
                 End If
                 ' From here on, rows are added for every found slot, whether local or foreign.
@@ -333,7 +333,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = 0
 
-                    dsNewRow("" & tadd & "") = Debiteds
+                    dsNewRow("" & slotVar & "") = Debiteds
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
 
@@ -371,7 +371,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = 0
 
-                    dsNewRow("" & tadd & "") = Val(drn5a("Debiteds").ToString)
+                    dsNewRow("" & slotVar & "") = Val(drn5a("Debiteds").ToString)
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
 
@@ -380,11 +380,11 @@ Partial Public Class Login
                 drn5a.Dispose()
                 cmdnn5a.Dispose()
                 connn5a.Dispose()
-                Dim sss As New MySqlConnection(ConnStr)
+                Dim connsss As New MySqlConnection(ConnStr)
                 Dim cmdsss As New MySqlCommand
                 Dim drsss As MySqlDataReader
 
-                cmdsss.Connection = sss
+                cmdsss.Connection = connsss
                 cmdsss.Parameters.AddWithValue("@termid", ctermid.Text)
                 cmdsss.Parameters.AddWithValue("@user", cteller.Text)
                 cmdsss.Parameters.AddWithValue("@curr", curr)
@@ -392,7 +392,7 @@ Partial Public Class Login
                 ' Deposit, Transfer out and Interteller out are deductions with their amount taken
                 ' from crediteds. Interteller out rows marked interwait are left out.
                 cmdsss.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Deposit' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@user AND descr =@curr and  transaction_date >= '" & tdate & "' and  transaction_date <= '" & tdatee & "' or type='Transfer out' and ACCOUNT_NAME='Foreign currency' and user=@user and termid=@termid AND descr =@curr and  transaction_date >= '" & tdate & "' and  transaction_date <= '" & tdatee & "' or type='Interteller out' and bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and user=@user and termid=@termid AND descr =@curr and  transaction_date >= '" & tdate & "' and  transaction_date <= '" & tdatee & "'"
-                sss.Open()
+                connsss.Open()
                 drsss = cmdsss.ExecuteReader()
 
                 While (drsss.Read())
@@ -406,16 +406,16 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = 0
 
-                    dsNewRow("" & tadd & "") = Val(drsss("crediteds").ToString)
+                    dsNewRow("" & slotVar & "") = Val(drsss("crediteds").ToString)
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
 
                 End While
 
-                sss.Close()
+                connsss.Close()
                 drsss.Dispose()
                 cmdsss.Dispose()
-                sss.Dispose()
+                connsss.Dispose()
 
 
                 'local acount
@@ -446,7 +446,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = 0
 
-                    dsNewRow("" & tadd & "") = Val(drsaq("crediteds").ToString)
+                    dsNewRow("" & slotVar & "") = Val(drsaq("crediteds").ToString)
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
 
@@ -483,7 +483,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = drPc("TOTAL").ToString
 
-                    dsNewRow("" & tadd & "") = drPc("amount").ToString
+                    dsNewRow("" & slotVar & "") = drPc("amount").ToString
 
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
@@ -520,7 +520,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = drHh("TOTAL").ToString
 
-                    dsNewRow("" & tadd & "") = drHh("amount").ToString
+                    dsNewRow("" & slotVar & "") = drHh("amount").ToString
 
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
@@ -557,7 +557,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = drHb("TOTAL").ToString
 
-                    dsNewRow("" & tadd & "") = drHb("amount").ToString
+                    dsNewRow("" & slotVar & "") = drHb("amount").ToString
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
 
@@ -590,7 +590,7 @@ Partial Public Class Login
 
                     dsNewRow("" & DVAR & "") = drHy("TOTAL").ToString
 
-                    dsNewRow("" & tadd & "") = drHy("amount").ToString
+                    dsNewRow("" & slotVar & "") = drHy("amount").ToString
 
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
 
