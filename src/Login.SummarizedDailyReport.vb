@@ -60,13 +60,13 @@ Partial Public Class Login
         adapterRR.Dispose()
         cmdrr.Dispose()
         connrr.Dispose()
-        Dim cctrr As Decimal = Pcurrtrans.sdailybf.Rows.Count
-        ' The rows are walked from last to first using cctrr as the index. An empty currency list
+        Dim currencyRow As Decimal = Pcurrtrans.sdailybf.Rows.Count
+        ' The rows are walked from last to first using currencyRow as the index. An empty currency list
         ' skips the loop, and the report then shows no currency rows.
-        While cctrr > 0
-            cctrr = cctrr - 1
+        While currencyRow > 0
+            currencyRow = currencyRow - 1
 
-            rt = Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("currency_symbol")
+            rt = Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("currency_symbol")
             'retrieve remaining columns
 
             Dim connc As New MySqlConnection(mysqldb.ConnStr)
@@ -78,8 +78,8 @@ Partial Public Class Login
             If connc.State = ConnectionState.Closed Then
                 connc.Open()
             End If
-            Dim crc As Decimal
-            Dim drc As Decimal
+            Dim creditSum As Decimal
+            Dim debitSum As Decimal
             ' The opening balance uses a strict < on the start date, so movements on the start day
             ' count toward the period, not the opening figure. Rows with bBY 'interwait' are left
             ' out of both balances.
@@ -89,49 +89,49 @@ Partial Public Class Login
             ' SUM returns NULL when no rows match, and that is treated as 0. The second
             ' ExecuteScalar runs the query again to read the value.
             If Convert.IsDBNull(cmdc.ExecuteScalar()) Then
-                crc = 0
+                creditSum = 0
             Else
-                crc = cmdc.ExecuteScalar()
+                creditSum = cmdc.ExecuteScalar()
             End If
             cmdc.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller AND descr=@descr and transaction_date < '" & date2 & "'"
 
 
             If Convert.IsDBNull(cmdc.ExecuteScalar()) Then
-                drc = 0
+                debitSum = 0
             Else
-                drc = cmdc.ExecuteScalar()
+                debitSum = cmdc.ExecuteScalar()
             End If
             ' The balance is debits minus credits. For example, debits of 500 and credits of 120
             ' give 380.00.
-            balbfrr = drc - crc
+            balbfrr = debitSum - creditSum
             ' Math.Round defaults to round-half-to-even, so 2.345 becomes 2.34 and 2.355 becomes
             ' 2.36.
             balbfrr = Math.Round(balbfrr, 2)
 
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("balbf") = balbfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("balbf") = balbfrr
             ' The closing balance uses <= on the end date, so it includes every movement up to and
             ' including edate.
             cmdc.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller AND descr=@descr  and  transaction_date <= '" & date3 & "'"
 
 
             If Convert.IsDBNull(cmdc.ExecuteScalar()) Then
-                crc = 0
+                creditSum = 0
             Else
-                crc = cmdc.ExecuteScalar()
+                creditSum = cmdc.ExecuteScalar()
             End If
             cmdc.CommandText = "SELECT SUM(DEBITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller AND descr=@descr  and  transaction_date <= '" & date3 & "'"
 
 
             If Convert.IsDBNull(cmdc.ExecuteScalar()) Then
-                drc = 0
+                debitSum = 0
             Else
-                drc = cmdc.ExecuteScalar()
+                debitSum = cmdc.ExecuteScalar()
             End If
             cmdc.Dispose()
             connc.Dispose()
-            balcfrr = drc - crc
+            balcfrr = debitSum - creditSum
             balcfrr = Math.Round(balcfrr, 2)
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("balcf") = balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("balcf") = balcfrr
 
             Dim conncr As New MySqlConnection(mysqldb.ConnStr)
             Dim cmdcr As New MySqlCommand
@@ -154,7 +154,7 @@ Partial Public Class Login
             End If
             balcfrr = Math.Round(balcfrr, 2)
 
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("withdraw") = balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("withdraw") = balcfrr
             ' The transferin column is the sum of 'Transfer in' and 'Interteller in'. This first
             ' value is held in balcfrr2 because balcfrr is reused for the interteller query.
             cmdcr.CommandText = "SELECT SUM(DEBITEDs) FROM ACCT_TRANSACTIONS WHERE  type='Transfer in' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller AND descr =@descr and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
@@ -177,7 +177,7 @@ Partial Public Class Login
             balcfrr = Math.Round(balcfrr, 2)
 
 
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("transferin") = balcfrr + balcfrr2
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("transferin") = balcfrr + balcfrr2
             cmdcr.Dispose()
             conncr.Dispose()
             Dim connd As New MySqlConnection(mysqldb.ConnStr)
@@ -197,7 +197,7 @@ Partial Public Class Login
             ' transferout is set here with the 'Interteller out' amount. The 'Transfer out' amount
             ' is then added to it further down. The column must hold a number before that += runs,
             ' so this assignment has to come first.
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("transferout") = balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("transferout") = balcfrr
             cmdd.CommandText = "SELECT SUM(CREDITEDs) FROM ACCT_TRANSACTIONS WHERE  type='deposit' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller AND descr =@descr and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
 
             If Convert.IsDBNull(cmdd.ExecuteScalar()) Then
@@ -208,7 +208,7 @@ Partial Public Class Login
             cmdd.Dispose()
             connd.Dispose()
             balcfrr = Math.Round(balcfrr, 2)
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("deposit") = balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("deposit") = balcfrr
             Dim connt As New MySqlConnection(mysqldb.ConnStr)
             Dim cmdt As New MySqlCommand
             cmdt.Connection = connt
@@ -224,7 +224,7 @@ Partial Public Class Login
             End If
             balcfrr = Math.Round(balcfrr, 2)
 
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("transferout") += balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("transferout") += balcfrr
             ' Purchases of type 'transfer' are excluded from the purchase amount, while the sales
             ' sum below has no TRANSACTION_TYPE filter. Only ACTIVE invoices are counted in both.
             cmdt.CommandText = "SELECT SUM(amount) FROM PURCHASE_TRANSACTION_CURRENCY WHERE  STATUS ='ACTIVE' and TRANSACTION_TYPE <>'transfer' and termid=@termid and user=@teller AND Tcurrency =@descr and Tdate >='" & date2 & "' and Tdate <='" & date3 & "'"
@@ -235,7 +235,7 @@ Partial Public Class Login
                 balcfrr = cmdt.ExecuteScalar()
             End If
             balcfrr = Math.Round(balcfrr, 2)
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("purch") = balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("purch") = balcfrr
             cmdt.CommandText = "SELECT SUM(amount) FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'ACTIVE' and termid=@termid and user=@teller AND Tcurrency =@descr and Tdate >='" & date2 & "' AND Tdate <= '" & date3 & "'"
 
             If Convert.IsDBNull(cmdt.ExecuteScalar()) Then
@@ -244,7 +244,7 @@ Partial Public Class Login
                 balcfrr = cmdt.ExecuteScalar()
             End If
             balcfrr = Math.Round(balcfrr, 2)
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(cctrr))("sales") = balcfrr
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("sales") = balcfrr
 
             connt.Close()
             cmdt.Dispose()
@@ -384,8 +384,8 @@ Partial Public Class Login
         Dim conns1 As New MySqlConnection(mysqldb.ConnStr)
         Dim cmds2 As New MySqlCommand
 
-        Dim balbf2 As Decimal
-        Dim balcf2 As Decimal
+        Dim closeCredit As Decimal
+        Dim closeDebit As Decimal
         cmds2.Connection = conns1
         cmds2.Parameters.AddWithValue("@termid", ctermid.Text)
         cmds2.Parameters.AddWithValue("@teller", cteller.Text)
@@ -398,9 +398,9 @@ Partial Public Class Login
         ' rows excluded, just like the opening balance.
         cmds2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Local currency @ till' and termid=@termid and user=@teller  and  transaction_date <= '" & date3 & "'"
         If Convert.IsDBNull(cmds2.ExecuteScalar()) Then
-            balbf2 = 0.0
+            closeCredit = 0.0
         Else
-            balbf2 = cmds2.ExecuteScalar()
+            closeCredit = cmds2.ExecuteScalar()
         End If
 
 
@@ -408,12 +408,12 @@ Partial Public Class Login
         cmds2.CommandText = "SELECT SUM(DEBITED) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Local currency @ till' and termid=@termid and user=@teller  and  transaction_date <= '" & date3 & "'"
 
         If Convert.IsDBNull(cmds2.ExecuteScalar()) Then
-            balcf2 = 0.0
+            closeDebit = 0.0
         Else
-            balcf2 = cmds2.ExecuteScalar()
+            closeDebit = cmds2.ExecuteScalar()
         End If
 
-        balcf = balcf2 - balbf2
+        balcf = closeDebit - closeCredit
         balcf = Math.Round(balcf, 2)
         Dim vcf As String = Format$(balcf, "0.00")
         parameters.Add(New ReportParameter("balcf", vcf))
