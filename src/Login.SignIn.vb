@@ -138,9 +138,9 @@ Partial Public Class Login
         Dim userquery As String = "SELECT * FROM USERPWD"
 
 
-        Dim usertbl = New MySqlDataAdapter(userquery, mycon)
-        usertbl.Fill(User.USERPWD)
-        usertbl.Dispose()
+        Dim userAdapter = New MySqlDataAdapter(userquery, mycon)
+        userAdapter.Fill(User.USERPWD)
+        userAdapter.Dispose()
         mycon.Close()
         mycon.Dispose()
 
@@ -149,27 +149,27 @@ Partial Public Class Login
 
         UsernameTextBox.Visible = False
 
-        Dim mstrm As New System.IO.MemoryStream()
+        Dim photoStream As New System.IO.MemoryStream()
         Dim available As Boolean = False
 
 
         If stusername > " " Then
             Dim cmdread As New MySqlCommand
-            Dim mysysd As New MySqlConnection(ConnStr)
+            Dim userConn As New MySqlConnection(ConnStr)
 
-            cmdread.Connection = mysysd
+            cmdread.Connection = userConn
             cmdread.CommandText = "SELECT * FROM userpwd WHERE user_name = @user_name"
             cmdread.Parameters.AddWithValue("@user_name", stusername)
 
-            mysysd.Open()
-            Dim report As MySqlDataReader = cmdread.ExecuteReader()
-            While report.Read
+            userConn.Open()
+            Dim userReader As MySqlDataReader = cmdread.ExecuteReader()
+            While userReader.Read
 
                 'get the global variable values here
-                stuser = report("user_name").ToString
-                savedpassword.Text = report("user_password").ToString
-                Lprinter.Text = report("printer").ToString
-                userst.Text = report("USER_RIGHT").ToString
+                stuser = userReader("user_name").ToString
+                savedpassword.Text = userReader("user_password").ToString
+                Lprinter.Text = userReader("printer").ToString
+                userst.Text = userReader("USER_RIGHT").ToString
                 available = True
                 UsernameLabel.Visible = True
                 UsernameLabel.Font = New Font("Microsoft Sans Serif", 13.5!, FontStyle.Regular, GraphicsUnit.Point, 0)
@@ -177,19 +177,19 @@ Partial Public Class Login
 
                 UsernameLabel.Text = "Welcome Back " & vbCrLf & stuser & vbCrLf & "Confirm your Password"
                 UsernameTextBox.Text = stuser
-                Foto = CType(report("upicture"), Byte())
+                Foto = CType(userReader("upicture"), Byte())
 
                 For Each B As Byte In Foto
-                    mstrm.WriteByte(B)
+                    photoStream.WriteByte(B)
                 Next
 
 
-                mstrm.Position = 0
-                uPictureBox.BackgroundImage = Image.FromStream(mstrm)
+                photoStream.Position = 0
+                uPictureBox.BackgroundImage = Image.FromStream(photoStream)
 
 
-                mstrm.Position = 0
-                signoutpic.BackgroundImage = Image.FromStream(mstrm)
+                photoStream.Position = 0
+                signoutpic.BackgroundImage = Image.FromStream(photoStream)
 
                 BSTART.MinimizeBox = True
                 BSTART.Visible = False
@@ -199,9 +199,9 @@ Partial Public Class Login
 
             End While
             cmdread.Dispose()
-            mysysd.Close()
-            report.Dispose()
-            mysysd.Dispose()
+            userConn.Close()
+            userReader.Dispose()
+            userConn.Dispose()
 
             If available = False Then
 
@@ -218,19 +218,19 @@ Partial Public Class Login
 
         End If
 
-        Dim txnid As New MySqlConnection(ConnStr)
-        Dim txncmd As New MySqlCommand
+        Dim termConn As New MySqlConnection(ConnStr)
+        Dim termCmd As New MySqlCommand
 
-        txncmd.Connection = txnid
+        termCmd.Connection = termConn
 
-        txncmd.CommandText = "SELECT * FROM invoicecount"
+        termCmd.CommandText = "SELECT * FROM invoicecount"
 
 
-        If txnid.State = ConnectionState.Closed Then
-            txnid.Open()
+        If termConn.State = ConnectionState.Closed Then
+            termConn.Open()
         End If
 
-        Dim dr As MySqlDataReader = txncmd.ExecuteReader
+        Dim dr As MySqlDataReader = termCmd.ExecuteReader
         While dr.Read
             Termid.Text = dr("termid").ToString
 
@@ -238,11 +238,11 @@ Partial Public Class Login
             Exit While
         End While
 
-        txncmd.Dispose()
-        txnid.Close()
+        termCmd.Dispose()
+        termConn.Close()
 
         dr.Dispose()
-        txnid.Dispose()
+        termConn.Dispose()
         ' ctermid lists this terminal and every terminal in the ledger.
         Dim termids As New DataTable
         Dim tda As New MySqlDataAdapter("SELECT termid FROM invoicecount UNION SELECT termid FROM acct_transactions", ConnStr)
