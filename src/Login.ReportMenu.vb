@@ -59,10 +59,10 @@ Partial Public Class Login
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Throws FormatException unless the picker's text is exactly day/month/four-digit year;
         ' the result is reformatted year-first for MySQL.
-        Dim mind As Date = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-        Dim strsdate As String = mind.ToString("yyyy-MM-dd")
-        Dim maxd As Date = Date.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-        Dim stredate As String = maxd.ToString("yyyy-MM-dd")
+        Dim fromDate As Date = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim strsdate As String = fromDate.ToString("yyyy-MM-dd")
+        Dim toDate As Date = Date.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim stredate As String = toDate.ToString("yyyy-MM-dd")
 
         Dim dbConn As New MySqlConnection(ConnStr)
         Dim cmd As New MySqlCommand
@@ -97,8 +97,8 @@ Partial Public Class Login
         Reportdaily.Visible = False
         ' Same exact-format parse as Button1; a picker showing any other format makes this menu
         ' item throw.
-        Dim mind As Date = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-        Dim strsdate As String = mind.ToString("yyyy-MM-dd")
+        Dim fromDate As Date = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim strsdate As String = fromDate.ToString("yyyy-MM-dd")
         Lteller.Text = "Teller Name"
         rtype.Text = "stv"
         ' Teller and terminal are preset to the signed-in user before stockvalue() runs, so it
@@ -262,15 +262,15 @@ Public Module mbstart
     ''' loads the home currency.
     ''' </summary>
     Public Sub mhead()
-        Dim connction As New MySqlConnection(ConnStr)
+        Dim userConn As New MySqlConnection(ConnStr)
         Dim command As MySqlCommand, reader As MySqlDataReader
 
         command = New MySqlCommand
-        command.Connection = connction
+        command.Connection = userConn
         command.CommandText = "SELECT * FROM userpwd WHERE user_name =@uname "
         command.Parameters.AddWithValue("@uname", Login.UsernameTextBox.Text)
-        If connction.State = ConnectionState.Closed Then
-            connction.Open()
+        If userConn.State = ConnectionState.Closed Then
+            userConn.Open()
         End If
 
 
@@ -289,22 +289,22 @@ Public Module mbstart
 
             ' A NULL limit becomes an empty string, and CDec throws InvalidCastException.
             custlims = CDec(reader("CUSTOMERLIMIT").ToString)
-            stuser = CStr(reader("USER").ToString)
-            STADMIN = CStr(reader("user_right").ToString)
-            STPWD = CStr(reader("USER_PASSWORD").ToString)
+            stuser = reader("USER").ToString
+            STADMIN = reader("user_right").ToString
+            STPWD = reader("USER_PASSWORD").ToString
             ' CBool throws on DBNull, so backsys, purch, sale, banking and exchangerate must be
             ' non-NULL.
             stbacksys = CBool(reader("backsys"))
             ' The date text is parsed with the current culture, so the machine's date format must
             ' match the text.
             stsysdate = CDate(reader("sysdate").ToString)
-            srndstyl = CStr(reader("rndstyle").ToString)
-            printpaper = CStr(reader("printerpaper").ToString)
+            srndstyl = reader("rndstyle").ToString
+            printpaper = reader("printerpaper").ToString
             rpurch = CBool(reader("purch"))
             rsale = CBool(reader("sale"))
             rbanking = CBool(reader("banking"))
             rexch = CBool(reader("exchangerate"))
-            stusernames = CStr(reader("user_name").ToString)
+            stusernames = reader("user_name").ToString
             ' Only sofund is tested for NULL; pfund is read in the same branch and must be
             ' non-NULL whenever sofund is.
             If IsDBNull(reader("sofund")) Then
@@ -315,30 +315,30 @@ Public Module mbstart
 
 
         End While
-        connction.Close()
+        userConn.Close()
         reader.Dispose()
-        connction.Dispose()
-        Dim cncn As New MySqlConnection(ConnStr)
-        Dim cd As MySqlCommand, rd As MySqlDataReader
+        userConn.Dispose()
+        Dim currencyConn As New MySqlConnection(ConnStr)
+        Dim currencyCmd As MySqlCommand, currencyReader As MySqlDataReader
 
-        cd = New MySqlCommand
-        cd.Connection = cncn
+        currencyCmd = New MySqlCommand
+        currencyCmd.Connection = currencyConn
         ' If no currency has home = 1, opcur keeps its earlier value. If several do, the last one
         ' read is used.
-        cd.CommandText = "SELECT * FROM MCURRENCY WHERE home =1"
-        If cncn.State = ConnectionState.Closed Then
-            cncn.Open()
+        currencyCmd.CommandText = "SELECT * FROM MCURRENCY WHERE home =1"
+        If currencyConn.State = ConnectionState.Closed Then
+            currencyConn.Open()
         End If
 
 
-        rd = cd.ExecuteReader
-        While rd.Read
-            opcur = CStr(rd("CURRENCY_SYMBOL").ToString)
+        currencyReader = currencyCmd.ExecuteReader
+        While currencyReader.Read
+            opcur = currencyReader("CURRENCY_SYMBOL").ToString
 
         End While
-        cncn.Close()
-        rd.Dispose()
-        cncn.Dispose()
+        currencyConn.Close()
+        currencyReader.Dispose()
+        currencyConn.Dispose()
     End Sub
 
     ''' <summary>
