@@ -6,14 +6,14 @@ Public Class USERPG
     Dim SC As New MySqlCommand
     Dim CMD As New MySqlCommand
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
-        Dim imgs As Byte() = Nothing
-        Dim MS As New System.IO.MemoryStream()
-        Dim fimg As Boolean = False
+        Dim photoBytes As Byte() = Nothing
+        Dim photoStream As New System.IO.MemoryStream()
+        Dim hasPhoto As Boolean = False
         Dim connection1 As MySqlConnection
         Dim command1 As MySqlCommand
         Dim reader1 As MySqlDataReader
         Dim reader As MySqlDataReader
-        Dim d As Decimal
+        Dim userCount As Decimal
         Dim cr As Boolean
         Dim customerlimit As String = String.Empty
         Dim EntryDate1 As Date
@@ -23,12 +23,12 @@ Public Class USERPG
         Dim EntryDate As String = EntryDate1.ToString("yyyy-MM-dd")
 
         If IsNothing(PictureBox.Image) = False Then
-            PictureBox.Image.Save(MS, PictureBox.Image.RawFormat)
-            imgs = MS.ToArray
-            fimg = True
+            PictureBox.Image.Save(photoStream, PictureBox.Image.RawFormat)
+            photoBytes = photoStream.ToArray
+            hasPhoto = True
         Else
-            imgs = Nothing
-            fimg = False
+            photoBytes = Nothing
+            hasPhoto = False
         End If
         If txtmpasskey.Text = cfmpwd.Text Then
         Else
@@ -51,7 +51,7 @@ Public Class USERPG
             Exit Sub
 
         End If
-        d = 0
+        userCount = 0
         cr = False
         connection1 = New MySqlConnection(ConnStr)
         command1 = New MySqlCommand
@@ -74,14 +74,14 @@ Public Class USERPG
         reader1 = command1.ExecuteReader
         Do While reader1.Read
 
-            d = d + 1
+            userCount = userCount + 1
 
         Loop
         connection1.Close()
         reader1.Dispose()
         Dim lim_use As Boolean = False
-        d = d + 1
-        Dim userid As String = "user" & d
+        userCount = userCount + 1
+        Dim userid As String = "user" & userCount
         command1.CommandText = "INSERT INTO USERPWD (USER_ID,USER_PASSWORD,USER_NAME,USER_RIGHT,customerlimit,user,upicture,sale,revt,purch,banking,exchangerate,newacct,newcurrency,backsys,sysdate,printer,printerpaper,rndstyle)VALUES (@USER_ID,@USER_PASSWORD,@USER_NAME,@USER_RIGHT,@customerlimit,@user,@img,@sale,@revt,@purch,@banking,@exch,@newacct,@newcurrency,@backsys,@sysdate,@printer,@rpaper,@rndstyle)"
         command1.Parameters.AddWithValue("@USER_ID", txtuserid.Text)
         command1.Parameters.AddWithValue("@user_password", txtmpasskey.Text)
@@ -89,7 +89,7 @@ Public Class USERPG
         command1.Parameters.AddWithValue("@USER_right", user_right.Text)
         command1.Parameters.AddWithValue("@customerlimit", txtlim.Text)
         command1.Parameters.AddWithValue("@user", userid)
-        command1.Parameters.AddWithValue("@img", imgs)
+        command1.Parameters.AddWithValue("@img", photoBytes)
         command1.Parameters.AddWithValue("@sale", 1)
         command1.Parameters.AddWithValue("@revt", 0)
         command1.Parameters.AddWithValue("@purch", 1)
@@ -165,11 +165,9 @@ Public Class USERPG
         Dim command1 As New MySqlCommand
         command1.Connection = connection1
         Dim mdataAdapter As MySqlDataAdapter
-        Dim sqlstate As String
         Dim msqlstate As String = ""
         connection1.Open()
-        sqlstate = "SELECT * FROM USERPWD"
-        mdataAdapter = New MySqlDataAdapter(sqlstate, connection1)
+        mdataAdapter = New MySqlDataAdapter("SELECT * FROM USERPWD", connection1)
         mdataAdapter.Fill(User.USERPWD)
         connection1.Close()
         connection1.Dispose()
