@@ -10,21 +10,21 @@ Partial Public Class trans
     ''' commission or band fee, VAT and the five-cent rounded payout.
     ''' </summary>
     Private Sub pfcode()
-        Dim pbrate, srate2, rate, discount, marup, ppamount, pfamount, dcamount, flat As Decimal
+        Dim pbrate, srate2, rate, discount, commRate, highestRate, lowestRate, dcamount, flat As Decimal
         Dim Lbrate As Decimal
         Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
-        Dim Dscom As MySqlCommand
-        Dim commerlation As MySqlConnection
-        Dim Dscomreader As MySqlDataReader
-        Dim comm, comm1, Bcomm As Decimal
+        Dim bandCmd As MySqlCommand
+        Dim bandConn As MySqlConnection
+        Dim bandReader As MySqlDataReader
+        Dim roundingDiff, roundedTotal, Bcomm As Decimal
         command.Connection = mysqlconn
         Dim Dsreader As MySqlDataReader
         Dim mysqlconnection As New MySqlConnection(mysqldb.ConnStr)
         Dim sqlcommand As New MySqlCommand
         Dim Brate1, Brate2, Brate3, Brate4, Dlockrnge As Decimal
         Dim Srate1, Srate4, Srate3 As Decimal
-        Dim vat, vat_symbol As Decimal
+        Dim vat, vatPercent As Decimal
 
         sqlcommand.Connection = mysqlconnection
         handcash()
@@ -56,9 +56,9 @@ Partial Public Class trans
             srate2 = Dsreader("srate2").ToString
             Srate3 = Dsreader("srate3").ToString
             Srate4 = Dsreader("srate4").ToString
-            vat_symbol = Dsreader("VAT_PERCENT").ToString
+            vatPercent = Dsreader("VAT_PERCENT").ToString
             Dlockrnge = Dsreader("ratelock").ToString
-            marup = Dsreader("commission").ToString
+            commRate = Dsreader("commission").ToString
             Bcomm = Dsreader("Bcommission").ToString
 
         End While
@@ -117,10 +117,10 @@ Partial Public Class trans
         Else
             rate = Val(pdisc_rate.Text)
             Dlockrnge = Dlockrnge * 0.01
-            ppamount = Val(pbrate) + (Val(pbrate) * Dlockrnge)
-            pfamount = Val(pbrate) - (Val(pbrate) * Dlockrnge)
-            If rate > ppamount Or rate < pfamount Then
-                MsgBox("Check your discount margin " & pfamount & " to " & ppamount)
+            highestRate = Val(pbrate) + (Val(pbrate) * Dlockrnge)
+            lowestRate = Val(pbrate) - (Val(pbrate) * Dlockrnge)
+            If rate > highestRate Or rate < lowestRate Then
+                MsgBox("Check your discount margin " & lowestRate & " to " & highestRate)
                 ' Resetting the text to 0 makes the next block skip, so the list rate stays in
                 ' force.
                 pdisc_rate.Text = 0
@@ -137,43 +137,43 @@ Partial Public Class trans
             End If
         End If
 
-        marup = Bcomm * 0.01
-        vat = vat_symbol * 0.01
+        commRate = Bcomm * 0.01
+        vat = vatPercent * 0.01
         ' With hcav set, the foreign amount times the rate is the net payout, and the gross is
         ' grossed up so that gross minus commission minus VAT equals it. With 2% commission and
         ' 15% VAT the divisor is 0.977, so 977 becomes 1000 - 20 - 3.
         If mbstart.hcav = True Then
             ptotalpaid.Text = Val(pforeign.Text) * rate
-            pamount.Text = Val(ptotalpaid.Text) / (1 - marup - (marup * vat))
-            pcommission.Text = Val(pamount.Text) * marup
+            pamount.Text = Val(ptotalpaid.Text) / (1 - commRate - (commRate * vat))
+            pcommission.Text = Val(pamount.Text) * commRate
             pvat.Text = Val(pcommission.Text) * vat
         Else
             pamount.Text = Val(pforeign.Text) * rate
-            pcommission.Text = Val(pamount.Text) * marup
+            pcommission.Text = Val(pamount.Text) * commRate
             pvat.Text = Val(pcommission.Text) * vat
             ptotalpaid.Text = Math.Round(Val(pamount.Text) - Val(pvat.Text) - Val(pcommission.Text), 2)
 
         End If
-        commerlation = New MySqlConnection(mysqldb.ConnStr)
-        Dscom = New MySqlCommand
-        Dscom.Connection = commerlation
+        bandConn = New MySqlConnection(mysqldb.ConnStr)
+        bandCmd = New MySqlCommand
+        bandCmd.Connection = bandConn
         ' The band lookup runs only when a percentage commission is set. A matching band replaces
         ' that commission with its fixed fee, and if bands overlap the last row read wins. With no
         ' band, the percentage figures stay.
-        If marup > 0 Then
-            Dscom = New MySqlCommand("SELECT * FROM COMSTRUCT WHERE cFROM <= @amt and cTO >= @amt ", commerlation)
-            Dscom.Parameters.AddWithValue("@amt", Val(pamount.Text))
-            If commerlation.State = ConnectionState.Closed Then
-                commerlation.Open()
+        If commRate > 0 Then
+            bandCmd = New MySqlCommand("SELECT * FROM COMSTRUCT WHERE cFROM <= @amt and cTO >= @amt ", bandConn)
+            bandCmd.Parameters.AddWithValue("@amt", Val(pamount.Text))
+            If bandConn.State = ConnectionState.Closed Then
+                bandConn.Open()
             End If
-            Dscomreader = Dscom.ExecuteReader
-            While Dscomreader.Read
-                pcommission.Text = Dscomreader("com").ToString
+            bandReader = bandCmd.ExecuteReader
+            While bandReader.Read
+                pcommission.Text = bandReader("com").ToString
                 pvat.Text = Val(pcommission.Text) * vat
             End While
-            commerlation.Close()
-            Dscomreader.Dispose()
-            commerlation.Dispose()
+            bandConn.Close()
+            bandReader.Dispose()
+            bandConn.Dispose()
         End If
         ' Each part is rounded before the total is rebuilt, so the total equals the displayed
         ' parts. In hcav mode this can move it off the grossed-up payout.
@@ -184,18 +184,18 @@ Partial Public Class trans
         ' Rounds to the nearest 0.05 using banker's rounding. The signed difference goes to
         ' pfigure. For example, 123.47 gives 123.45 and a difference of -0.02. At an exact
         ' midpoint, 0.025 gives 0.00 and 0.075 gives 0.10.
-        comm1 = Math.Round(20 * Val(ptotalpaid.Text), 0) / 20
-        comm = Math.Round(20 * (comm1 - Val(ptotalpaid.Text)), 3) / 20
-        pfigure.Text = comm
+        roundedTotal = Math.Round(20 * Val(ptotalpaid.Text), 0) / 20
+        roundingDiff = Math.Round(20 * (roundedTotal - Val(ptotalpaid.Text)), 3) / 20
+        pfigure.Text = roundingDiff
         ' When rounding went down by at least 0.0061, the payout steps up one 0.05 unit, so the
         ' customer gets the more. For example, 123.47 would round to 123.45 and becomes 123.50.
         If mbstart.srndstyl = "More to customer" Then
-            If comm <= -0.0061 Or comm >= 0.1 Then
-                comm1 = comm1 + 0.05
-                pfigure.Text = comm + 0.05
+            If roundingDiff <= -0.0061 Or roundingDiff >= 0.1 Then
+                roundedTotal = roundedTotal + 0.05
+                pfigure.Text = roundingDiff + 0.05
             End If
         End If
-        prnded.Text = Format((comm1), "0.00")
+        prnded.Text = Format((roundedTotal), "0.00")
         If transaction_type.Text = "cash" And (Val(ptotalpaid.Text) > Val(cash.Text)) Then
             MsgBox("cash at hand less")
             Exit Sub
@@ -309,7 +309,7 @@ Partial Public Class trans
             lrates.Text = "1 " & curcur & "@" & flat & mbstart.opcur
         End If
 
-        Dim discount, farup, nrate, dcamount, ppamount, pfamount As Decimal
+        Dim discount, commRate, vatRate, dcamount, highestRate, lowestRate As Decimal
         discount = 0
         ' The rate-lock band is centred on the stored sale rate. An out-of-range override resets
         ' to 0 and falls back to the list rate.
@@ -318,10 +318,10 @@ Partial Public Class trans
         Else
             discount = Val(sdisc_rate.Text)
             dlockrnge = dlockrnge * 0.01
-            ppamount = Val(rate) + (Val(rate) * dlockrnge)
-            pfamount = Val(rate) - (Val(rate) * dlockrnge)
-            If discount > ppamount Or discount < pfamount Then
-                MsgBox("Check your discount margin " & pfamount & " to " & ppamount)
+            highestRate = Val(rate) + (Val(rate) * dlockrnge)
+            lowestRate = Val(rate) - (Val(rate) * dlockrnge)
+            If discount > highestRate Or discount < lowestRate Then
+                MsgBox("Check your discount margin " & lowestRate & " to " & highestRate)
                 sdisc_rate.Text = 0
                 discount = Lbrate
             End If
@@ -334,44 +334,44 @@ Partial Public Class trans
             End If
         End If
 
-        farup = commision * 0.01
-        nrate = vat * 0.01
+        commRate = commision * 0.01
+        vatRate = vat * 0.01
         ' With hcav set, the entered foreign amount times the rate is the total received, and the
         ' base is backed out of it. With 2% commission and 15% VAT the divisor is 1.023, so 1023
         ' becomes 1000 + 20 + 3.
         If mbstart.hcav = True Then
             stotalreceived.Text = Val(sforeign.Text) * discount
-            samount.Text = Val(stotalreceived.Text) / (1 + farup + (farup * nrate))
-            scommission.Text = Val(samount.Text) * farup
-            svat.Text = Val(scommission.Text) * nrate
+            samount.Text = Val(stotalreceived.Text) / (1 + commRate + (commRate * vatRate))
+            scommission.Text = Val(samount.Text) * commRate
+            svat.Text = Val(scommission.Text) * vatRate
         Else
             ' Commission and VAT are kept to four places here and only rounded to cents below.
             samount.Text = Math.Round(Val(sforeign.Text) * discount, 2)
-            scommission.Text = Math.Round(Val(samount.Text) * farup, 4)
-            svat.Text = Math.Round(Val(scommission.Text) * nrate, 4)
+            scommission.Text = Math.Round(Val(samount.Text) * commRate, 4)
+            svat.Text = Math.Round(Val(scommission.Text) * vatRate, 4)
             stotalreceived.Text = Math.Round(Val(samount.Text) + Val(svat.Text) + Val(scommission.Text), 2)
         End If
-        If farup > 0 Then
-            Dim Dscomreader As MySqlDataReader
-            Dim commerlation As New MySqlConnection(mysqldb.ConnStr)
-            Dim Dscom As New MySqlCommand
-            Dscom.Connection = commerlation
-            Dscom = New MySqlCommand("SELECT * FROM COMSTRUCT WHERE cFROM <= @amt and cTO >= @amt ", commerlation)
-            Dscom.Parameters.AddWithValue("@amt", Val(samount.Text))
-            If commerlation.State = ConnectionState.Closed Then
-                commerlation.Open()
+        If commRate > 0 Then
+            Dim bandReader As MySqlDataReader
+            Dim bandConn As New MySqlConnection(mysqldb.ConnStr)
+            Dim bandCmd As New MySqlCommand
+            bandCmd.Connection = bandConn
+            bandCmd = New MySqlCommand("SELECT * FROM COMSTRUCT WHERE cFROM <= @amt and cTO >= @amt ", bandConn)
+            bandCmd.Parameters.AddWithValue("@amt", Val(samount.Text))
+            If bandConn.State = ConnectionState.Closed Then
+                bandConn.Open()
             End If
-            Dscomreader = Dscom.ExecuteReader
+            bandReader = bandCmd.ExecuteReader
             ' The band fee replaces the percentage commission, and the total is recomputed for
             ' each row read.
-            While Dscomreader.Read
-                scommission.Text = Dscomreader("com").ToString
-                svat.Text = Val(scommission.Text) * nrate
+            While bandReader.Read
+                scommission.Text = bandReader("com").ToString
+                svat.Text = Val(scommission.Text) * vatRate
                 stotalreceived.Text = Math.Round(Val(samount.Text) + Val(svat.Text) + Val(scommission.Text), 2)
             End While
-            commerlation.Close()
-            Dscomreader.Dispose()
-            commerlation.Dispose()
+            bandConn.Close()
+            bandReader.Dispose()
+            bandConn.Dispose()
         End If
 
         samount.Text = Math.Round(Val(samount.Text), 2)
@@ -379,20 +379,20 @@ Partial Public Class trans
         svat.Text = Math.Round(Val(svat.Text), 2)
         stotalreceived.Text = Math.Round(Val(samount.Text) + Val(svat.Text) + Val(scommission.Text), 2)
 
-        Dim comm As Decimal
-        Dim comm1 As Decimal
+        Dim roundingDiff As Decimal
+        Dim roundedTotal As Decimal
         ' The same five-cent rounding as purchases. Under "More to customer", a rounding up of
         ' 0.0061 or more steps the amount received down one 0.05 unit instead.
-        comm1 = Math.Round(20 * Val(stotalreceived.Text), 0) / 20
-        comm = Math.Round(20 * (comm1 - Val(stotalreceived.Text)), 3) / 20
-        sfigure.Text = comm
+        roundedTotal = Math.Round(20 * Val(stotalreceived.Text), 0) / 20
+        roundingDiff = Math.Round(20 * (roundedTotal - Val(stotalreceived.Text)), 3) / 20
+        sfigure.Text = roundingDiff
         If mbstart.srndstyl = "More to customer" Then
-            If comm >= 0.0061 Or comm <= -0.1 Then
-                comm1 = comm1 - 0.05
-                sfigure.Text = comm - 0.05
+            If roundingDiff >= 0.0061 Or roundingDiff <= -0.1 Then
+                roundedTotal = roundedTotal - 0.05
+                sfigure.Text = roundingDiff - 0.05
             End If
         End If
-        srnded.Text = Format((comm1), "0.00")
+        srnded.Text = Format((roundedTotal), "0.00")
         If transaction_type.Text = "cash" And (Val(sforeign.Text) > Val(cash.Text)) Then
             MsgBox("cash at hand less")
             Exit Sub
