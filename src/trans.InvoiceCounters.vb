@@ -362,11 +362,11 @@ Partial Public Class trans
 
             reader2 = command2.ExecuteReader
             While reader2.Read
-                tsrate.Text = CStr(reader2("SRATE1").ToString)
-                tbrate.Text = CStr(reader2("BRATE1").ToString)
-                tscom.Text = CStr(reader2("COMMISSION").ToString)
-                tbcom.Text = CStr(reader2("bCOMMISSION").ToString)
-                tvat.Text = CStr(reader2("VAT_PERCENT").ToString)
+                tsrate.Text = reader2("SRATE1").ToString
+                tbrate.Text = reader2("BRATE1").ToString
+                tscom.Text = reader2("COMMISSION").ToString
+                tbcom.Text = reader2("bCOMMISSION").ToString
+                tvat.Text = reader2("VAT_PERCENT").ToString
                 ' A NULL FORMAT makes CBool throw. With several matching rows, the last one read
                 ' sets every box.
                 formats = CBool(reader2("FORMAT"))
