@@ -9,7 +9,7 @@ Partial Public Class trans
     ''' </summary>
     Private Sub Pprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pprint.Click
         Dim Ckdate As Date = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim [CDATE] As String = Ckdate.ToString("yyyy-MM-dd")
+        Dim invoiceDay As String = Ckdate.ToString("yyyy-MM-dd")
 
         If txtcustid.Text > " " Then
         Else MsgBox("Please Enter the file No.")
@@ -26,7 +26,7 @@ Partial Public Class trans
             MsgBox("Add customer details.") : Exit Sub
         End If
 
-        If (stbacksys = 0) And (stsysdate <> [CDATE]) Then
+        If (stbacksys = 0) And (stsysdate <> invoiceDay) Then
             MsgBox("System date is changed . You  are not allowed transact now . Ask Admin for help or you may try loging out and in again") : Exit Sub
         End If
 
@@ -90,7 +90,7 @@ Partial Public Class trans
         Dim vdate As String
         Dim octime As Date
         Dim sold As Boolean
-        Dim FC As Decimal
+        Dim foreignBal As Decimal
 
         'Parse date selectedDate into proper format Year/Month/dayY
         vdateA = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
@@ -108,13 +108,13 @@ Partial Public Class trans
         If accts1.Text = "Local currency @ till" Then stype = "RECEIPT" Else stype = "chqdp"
         ' Implicit conversion from text, so pforeign must hold a number or this throws before any
         ' insert.
-        FC = pforeign.Text
+        foreignBal = pforeign.Text
 
         ' Only the "Foreign currency" account leaves the purchase unsold with bal equal to the
         ' foreign amount. Any other account stores sold True and bal 0.
         If accts.Text <> "Foreign currency" Then
             sold = True
-            FC = 0
+            foreignBal = 0
         End If
 
         Dim idate As String = CDate(invoicedate.Value.ToShortDateString)
@@ -159,7 +159,7 @@ Partial Public Class trans
         mc.Parameters.AddWithValue("@Custname", txtcustame.Text)
         ' A new purchase row always starts with soldfig 0, whatever the soldfig field holds.
         mc.Parameters.AddWithValue("@soldfig", 0)
-        mc.Parameters.AddWithValue("@bal", FC)
+        mc.Parameters.AddWithValue("@bal", foreignBal)
         ' @ACCT and @ACCT1 fill ACCTCODE and ACCTCODE1. Elsewhere @REMARKS fills tremaks and @BY
         ' fills bBY. The placeholder names differ from the column names.
         mc.Parameters.AddWithValue("@ACCT", accts.Text)
