@@ -20,8 +20,8 @@ Partial Public Class trans
 
             sletterhd()
             fcontact()
-            Dim ss As String = cur.Text
-            Dim tc As String = foreign.Text
+            Dim currencyText As String = cur.Text
+            Dim foreignText As String = foreign.Text
             ' Val reads only the leading number and yields 0 for empty text. An empty or zero
             ' foreign amount makes this division infinite or undefined, and the conversion to
             ' Decimal then throws, so no parameter below is set. Example: 1500 / 100 gives a rate
@@ -29,34 +29,34 @@ Partial Public Class trans
             sr = Val(amount.Text) / Val(foreign.Text)
             ' This builds the rate line in the form "currency   :foreign amount  @ Rate opcur
             ' rate", for example "USD   :100  @ Rate opcur  15".
-            Dim finrpram As String = ss & "   :" & tc & "  @ Rate " & opcur & "  " & sr
+            Dim rateLine As String = currencyText & "   :" & foreignText & "  @ Rate " & opcur & "  " & sr
 
 
             'purchase
-            Dim pifigs, pidname, pidname2, pisdate, prtime, pirecnd, plbal, pfigs, pdname, pdname2, pdate, ptime, rnded, recnd, lbal, fcom, fcom2, pcom, neta As String
+            Dim figureText, pidname, pidname2, pisdate, prtime, pirecnd, plbal, amountText, nameBlock, contactBlock, pdate, ptime, roundedText, totalText, lbal, fcom, fcom2, pcom, neta As String
 
             ' The labels are padded with spaces so their colons line up, and each line is followed
             ' by a blank line. This block fills the "dname" parameter.
-            pdname = "ID/Ppt #       : " & txtcustid.Text & vbCrLf & vbCrLf & "Names          : " & txtcustame.Text & vbCrLf & vbCrLf & "Nationality    : " & cnatinality.Text & vbCrLf & vbCrLf & "....................." & vbCrLf & vbCrLf & "Customer sign                           "
-            pdname2 = "Contact        : " & contacts.Text & vbCrLf & vbCrLf & "Address        : " & caddress.Text & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "...............  " & vbCrLf & vbCrLf & Login.UsernameTextBox.Text & "'s sign"
+            nameBlock = "ID/Ppt #       : " & txtcustid.Text & vbCrLf & vbCrLf & "Names          : " & txtcustame.Text & vbCrLf & vbCrLf & "Nationality    : " & cnatinality.Text & vbCrLf & vbCrLf & "....................." & vbCrLf & vbCrLf & "Customer sign                           "
+            contactBlock = "Contact        : " & contacts.Text & vbCrLf & vbCrLf & "Address        : " & caddress.Text & vbCrLf & vbCrLf & vbCrLf & vbCrLf & "...............  " & vbCrLf & vbCrLf & Login.UsernameTextBox.Text & "'s sign"
             ' Non-numeric text prints as 0.00, and every amount is shown with two decimals.
-            pfigs = Format(Val(amount.Text), "0.00") 'pfigures
-            recnd = Format(Val(total.Text), "0.00")
-            pifigs = Format(Val(figure.Text), "0.00")
-            rnded = Format(Val(rounded.Text), "0.00")
+            amountText = Format(Val(amount.Text), "0.00") 'pfigures
+            totalText = Format(Val(total.Text), "0.00")
+            figureText = Format(Val(figure.Text), "0.00")
+            roundedText = Format(Val(rounded.Text), "0.00")
 
             ' In the hcav layout the rate is worked from the total paid instead of the amount.
             ' Example: 1530 / 100 gives 15.3, and this replaces the rate line built above.
             If hcav = True Then
                 sr = Val(total.Text) / Val(foreign.Text)
-                finrpram = ss & "   :" & tc & "  @ Rate " & opcur & "  " & sr
+                rateLine = currencyText & "   :" & foreignText & "  @ Rate " & opcur & "  " & sr
             End If
 
             'purchase
             Dim parapams2, parapams3, parapams4, parapams20, parapams5, parapams6, parapams7, parapams8, parapams9, parapams14, parapams11, parapams16 As New List(Of Microsoft.Reporting.WinForms.ReportParameter)
             ' Each parameter list is reused, so a later Add sends its earlier entries to the
             ' viewers again together with the new one.
-            parapams3.Add(New Microsoft.Reporting.WinForms.ReportParameter("reamts", pfigs))
+            parapams3.Add(New Microsoft.Reporting.WinForms.ReportParameter("reamts", amountText))
             ReportViewer3.LocalReport.SetParameters(parapams3)
             dubinvoicerpv.LocalReport.SetParameters(parapams3)
             A4hcv.LocalReport.SetParameters(parapams3)
@@ -73,20 +73,20 @@ Partial Public Class trans
             dubinvoicerpv.LocalReport.SetParameters(parapams20)
 
 
-            parapams6.Add(New Microsoft.Reporting.WinForms.ReportParameter("retrecs", recnd))
+            parapams6.Add(New Microsoft.Reporting.WinForms.ReportParameter("retrecs", totalText))
             ReportViewer3.LocalReport.SetParameters(parapams6)
             dubinvoicerpv.LocalReport.SetParameters(parapams6)
             A4hcv.LocalReport.SetParameters(parapams6)
             dubhcv.LocalReport.SetParameters(parapams6)
 
 
-            parapams5.Add(New Microsoft.Reporting.WinForms.ReportParameter("rfigs", pifigs))
+            parapams5.Add(New Microsoft.Reporting.WinForms.ReportParameter("rfigs", figureText))
             ReportViewer3.LocalReport.SetParameters(parapams5)
             dubinvoicerpv.LocalReport.SetParameters(parapams5)
             A4hcv.LocalReport.SetParameters(parapams5)
             dubhcv.LocalReport.SetParameters(parapams5)
 
-            parapams9.Add(New Microsoft.Reporting.WinForms.ReportParameter("rnded", rnded))
+            parapams9.Add(New Microsoft.Reporting.WinForms.ReportParameter("rnded", roundedText))
             ReportViewer3.LocalReport.SetParameters(parapams9)
             dubinvoicerpv.LocalReport.SetParameters(parapams9)
             A4hcv.LocalReport.SetParameters(parapams9)
@@ -116,7 +116,7 @@ Partial Public Class trans
             A4hcv.LocalReport.SetParameters(parapams6)
             dubhcv.LocalReport.SetParameters(parapams6)
 
-            parapams11.Add(New Microsoft.Reporting.WinForms.ReportParameter("dname2", pdname2))
+            parapams11.Add(New Microsoft.Reporting.WinForms.ReportParameter("dname2", contactBlock))
             ReportViewer3.LocalReport.SetParameters(parapams11)
             dubinvoicerpv.LocalReport.SetParameters(parapams11)
             A4hcv.LocalReport.SetParameters(parapams11)
@@ -144,14 +144,14 @@ Partial Public Class trans
             A4hcv.LocalReport.SetParameters(parapams14)
             dubhcv.LocalReport.SetParameters(parapams14)
 
-            parapams2.Add(New Microsoft.Reporting.WinForms.ReportParameter("pfinpar", finrpram))
+            parapams2.Add(New Microsoft.Reporting.WinForms.ReportParameter("pfinpar", rateLine))
             ReportViewer3.LocalReport.SetParameters(parapams2)
             dubinvoicerpv.LocalReport.SetParameters(parapams2)
             A4hcv.LocalReport.SetParameters(parapams2)
             dubhcv.LocalReport.SetParameters(parapams2)
 
             ' parapams11 already holds "dname2", so this call sends both name blocks.
-            parapams11.Add(New Microsoft.Reporting.WinForms.ReportParameter("dname", pdname))
+            parapams11.Add(New Microsoft.Reporting.WinForms.ReportParameter("dname", nameBlock))
             ReportViewer3.LocalReport.SetParameters(parapams11)
             dubinvoicerpv.LocalReport.SetParameters(parapams11)
             A4hcv.LocalReport.SetParameters(parapams11)
