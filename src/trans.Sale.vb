@@ -19,7 +19,7 @@ Partial Public Class trans
         mycon1 = New MySqlConnection(mysqldb.ConnStr)
         Dim mysqlcmd As New MySqlCommand
         Dim mysqlcmd1, mysqlcmd2, mysqlcmd3, mysqlcmd31, mysqlcmd4, mysqlcmd5, mysqlcmd6 As MySqlCommand
-        Dim inv, trancredtype As String
+        Dim saleDate, trancredtype As String
         Dim dval As Date
         ' The same till test decides the Type on the payment ledger line and whether the
         ' home-currency stock is increased further down.
@@ -31,8 +31,8 @@ Partial Public Class trans
         mysqlcmd.Connection = mycon1
         ' Throws FormatException unless the picker text is exactly in dd/MM/yyyy form, and it does
         ' so before anything is written. The date is then stored as yyyy-MM-dd.
-        Dim DateValue As Date = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
-        inv = DateValue.ToString("yyyy-MM-dd")
+        Dim pickedDate As Date = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+        saleDate = pickedDate.ToString("yyyy-MM-dd")
         dval = Now
         BALFW = Val(sforeign.Text)  'getting the balance foward
         ' smark is copied into the remarks after transvalue runs, so every row below carries the
@@ -55,7 +55,7 @@ Partial Public Class trans
         mysqlcmd4 = New MySqlCommand("INSERT INTO SALES_TRANSACTION_currency (STATUS,INVOICE_NO, TDATE,CUSTOMER_TYPE,TRANSACTION_TYPE,ID_NO,SALES_OPTION,tcurrency,QTY,FEE,AMOUNT,VAT_AMOUNT,commission,hideratE,PULA,RNDOFF,TOTAL,TTIME,USER,DISC,REMARKS,CONTACT,custname,ACCTCODE,ACCTCODE1,cos,Termid,upload,pfund,sofund)VALUES (@STATUS,@INVOICE_NO, @TDATE,@CUSTOMER_TYPE,@TRANSACTION_TYPE,@ID_NO,@SALES_OPTION,@tcurrency,@QTY,@fee,@AMOUNT,@VAT_AMOUNT,@commission,@hideratE,@PULA,@RNDOFF,@TOTAL,@TTIME,@USER,@DISC,@REMARKS,@CONTACT,@custname,@ACCT,@ACCT1,@cos,@Termid,@upload,@pfund,@sofund)", mycon4)
         mysqlcmd4.Parameters.AddWithValue("@STATUS", "ACTIVE")
         mysqlcmd4.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-        mysqlcmd4.Parameters.AddWithValue("@TDATE", inv)
+        mysqlcmd4.Parameters.AddWithValue("@TDATE", saleDate)
         mysqlcmd4.Parameters.AddWithValue("@CUSTOMER_TYPE", CUSTOMER_TYPE.Text)
         mysqlcmd4.Parameters.AddWithValue("@TRANSACTION_TYPE", transaction_type.Text)
         mysqlcmd4.Parameters.AddWithValue("@ID_NO", txtcustid.Text)
@@ -97,7 +97,7 @@ Partial Public Class trans
         ' counted as a credit by fhandcash.
         mysqlcmd31 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,CREDITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@CREDITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon34)
         mysqlcmd31.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-        mysqlcmd31.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+        mysqlcmd31.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
         mysqlcmd31.Parameters.AddWithValue("@DESCR", scurrency.Text)
         mysqlcmd31.Parameters.AddWithValue("@CREDITED", stcos)
         mysqlcmd31.Parameters.AddWithValue("@CREDITEDs", sforeign.Text)
@@ -125,7 +125,7 @@ Partial Public Class trans
         ' CREDITED columns, so Sales is credited with the local amount and the foreign quantity.
         mysqlcmd3 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,CREDITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@DEBITED,@DEBITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon3)
         mysqlcmd3.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-        mysqlcmd3.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+        mysqlcmd3.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
         mysqlcmd3.Parameters.AddWithValue("@DESCR", scurrency.Text)
         mysqlcmd3.Parameters.AddWithValue("@DEBITED", samount.Text)
         mysqlcmd3.Parameters.AddWithValue("@DEBITEDs", sforeign.Text)
@@ -154,7 +154,7 @@ Partial Public Class trans
             mysqlcmd5.Connection = mycon5
             mysqlcmd5 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon5)
             mysqlcmd5.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-            mysqlcmd5.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+            mysqlcmd5.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
             ' Commission and VAT lines carry mbstart.opcur as DESCR instead of the sold currency,
             ' and they fill only the local credit column.
             mysqlcmd5.Parameters.AddWithValue("@DESCR", mbstart.opcur)
@@ -181,7 +181,7 @@ Partial Public Class trans
             mysqlcmd6.Connection = mycon6
             mysqlcmd6 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon6)
             mysqlcmd6.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-            mysqlcmd6.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+            mysqlcmd6.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
             mysqlcmd6.Parameters.AddWithValue("@DESCR", mbstart.opcur)
             mysqlcmd6.Parameters.AddWithValue("@CREDITED", svat.Text)
             mysqlcmd6.Parameters.AddWithValue("@ACCOUNT_NAME", "VAT Payable")
@@ -211,7 +211,7 @@ Partial Public Class trans
             mysqlcmd31.Connection = mycon34
             mysqlcmd31 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,credited,crediteds,ACCOUNT_NAME,bBY,BANKING,PR,Type,termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@DEBITED,@DEBITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon34)
             mysqlcmd31.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-            mysqlcmd31.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+            mysqlcmd31.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
             mysqlcmd31.Parameters.AddWithValue("@DESCR", mbstart.opcur)
             mysqlcmd31.Parameters.AddWithValue("@DEBITED", sfigure.Text)
             mysqlcmd31.Parameters.AddWithValue("@DEBITEDs", sfigure.Text)
@@ -239,7 +239,7 @@ Partial Public Class trans
         ' quantity. For the till, this rounded total is what handcash counts as a debit.
         mysqlcmd2 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,DEBITED,DEBITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@CREDITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon2)
         mysqlcmd2.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-        mysqlcmd2.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+        mysqlcmd2.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
         mysqlcmd2.Parameters.AddWithValue("@DESCR", scurrency.Text)
         mysqlcmd2.Parameters.AddWithValue("@CREDITED", srnded.Text)
         mysqlcmd2.Parameters.AddWithValue("@CREDITEDs", sforeign.Text)
@@ -266,7 +266,7 @@ Partial Public Class trans
         ' Cost of Sales is debited with stcos, the same figure credited to accts above.
         mysqlcmd3 = New MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,debited,debiteds,ACCOUNT_NAME,bBY,BANKING,PR,Type,Termid,upload,intert,user,tremaks,pfund,sofund)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@CREDITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@Termid,@upload,@intert,@user,@remarks,@pfund,@sofund)", mycon3)
         mysqlcmd3.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-        mysqlcmd3.Parameters.AddWithValue("@TRANSACTION_DATE", inv)
+        mysqlcmd3.Parameters.AddWithValue("@TRANSACTION_DATE", saleDate)
         mysqlcmd3.Parameters.AddWithValue("@DESCR", scurrency.Text)
         mysqlcmd3.Parameters.AddWithValue("@credited", stcos)
         mysqlcmd3.Parameters.AddWithValue("@crediteds", sforeign.Text)
