@@ -10,14 +10,14 @@ Partial Public Class trans
     Private Sub sprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sprint.Click
 
         Dim conntr As New MySqlConnection(ConnStr)
-        Dim Ckdate As Date
+        Dim pickedDate As Date
 
         Dim compte As New MySqlCommand
         ' Throws FormatException unless the date text is exactly dd/MM/yyyy. The yyyy-MM-dd form
         ' is what stsysdate is compared with.
-        Ckdate = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        pickedDate = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
-        Dim [CDATE] As String = Ckdate.ToString("yyyy-MM-dd")
+        Dim isoDate As String = pickedDate.ToString("yyyy-MM-dd")
 
         ' Empty text fails this comparison, so the sale stops until a file number is entered.
         If txtcustid.Text > " " Then
@@ -41,7 +41,7 @@ Partial Public Class trans
         compte.Connection = conntr
         '`````````````````````````````````````````````
         '            back dating 
-        If (stbacksys = 0) And (stsysdate <> [CDATE]) Then
+        If (stbacksys = 0) And (stsysdate <> isoDate) Then
             ' Reached when back-dating is off (stbacksys 0) and the invoice date is not the system
             ' date.
             MsgBox("System date is changed . You  are not allowed transact now . Ask Admin for help or you may try loging out and in again") : Exit Sub
@@ -59,11 +59,11 @@ Partial Public Class trans
         ' Everything below runs only while the counter is on the newest invoice and the foreign
         ' amount is within cash at hand. Otherwise the click ends with no message.
         If Me.TXTCOUNTER.Text = invoicecount.Text AndAlso Val(sforeign.Text) <= Val(cash.Text) Then
-            Dim pdis As Double
-            pdis = Val(Me.CUSTLIM.Text)
+            Dim publicCashLimit As Double
+            publicCashLimit = Val(Me.CUSTLIM.Text)
             ' Val gives 0 for a blank or non-numeric limit, so a public cash sale of any positive
             ' amount is then refused. With a limit of 5000, a receipt of 6000 is refused.
-            If Val(stotalreceived.Text) > pdis And CUSTOMER_TYPE.Text = "Public" And transaction_type.Text = "cash" Then MsgBox("Transactions above " & pdis & " can not be allowed for public customers") : Exit Sub
+            If Val(stotalreceived.Text) > publicCashLimit And CUSTOMER_TYPE.Text = "Public" And transaction_type.Text = "cash" Then MsgBox("Transactions above " & publicCashLimit & " can not be allowed for public customers") : Exit Sub
 
             ' Non-cash sales need both a receiving and a paying account.
             If transaction_type.Text <> "cash" Then
@@ -80,7 +80,7 @@ Partial Public Class trans
             If Val(sforeign.Text) > Val(cash.Text) Then MsgBox("cash at hand less") : Exit Sub
 
 
-            Dim sttot As Decimal
+            Dim stockTotal As Decimal
             Dim conpur As New MySqlConnection(ConnStr)
             Dim cocom As New MySqlCommand
             cocom.Connection = conpur
@@ -93,9 +93,9 @@ Partial Public Class trans
             If conpur.State = ConnectionState.Closed Then conpur.Open()
 
             If Convert.IsDBNull(cocom.ExecuteScalar) Then
-                sttot = 0.0
+                stockTotal = 0.0
             Else
-                sttot = cocom.ExecuteScalar
+                stockTotal = cocom.ExecuteScalar
             End If
 
             cocom.Dispose()
@@ -103,8 +103,8 @@ Partial Public Class trans
             conpur.Dispose()
 
             ' A stock shortage only warns; the sale still goes ahead.
-            If Val(sforeign.Text) > sttot Then
-                MsgBox(sttot & " Stock not enough for this transaction")
+            If Val(sforeign.Text) > stockTotal Then
+                MsgBox(stockTotal & " Stock not enough for this transaction")
             End If
             If sofund = True Then
                 sofunds = InputBox("Indicate source of funds", "Valderen Accounting  Edition", "")
@@ -143,7 +143,7 @@ Partial Public Class trans
         Dim comspfile As New MySqlCommand
         Dim readspfile As MySqlDataReader
         Dim srate As Decimal
-        Dim spourco As Decimal
+        Dim saleRoundOff As Decimal
         Dim tmptime As Date = Now()
         comspfile = New MySqlCommand("SELECT * FROM SALES_TRANSACTION_currency WHERE INVOICE_NO =@inv ", spconn)
         comspfile.Parameters.AddWithValue("@inv", STINV)
@@ -162,7 +162,7 @@ Partial Public Class trans
             TXpvat = CDec(readspfile("VAT_AMOUNT").ToString)
             TXpcommission = CDec(readspfile("commission").ToString)
             TXptotalpaid = CDec(readspfile("PULA").ToString)
-            spourco = CDec(readspfile("RNDOFF").ToString)
+            saleRoundOff = CDec(readspfile("RNDOFF").ToString)
             TXprnded = CDec(readspfile("TOTAL").ToString)
             tmptime = CDate(readspfile("Ttime").ToString)
             TXusername = readspfile("USER").ToString
@@ -220,7 +220,7 @@ Partial Public Class trans
         accts.Visible = True
 
         accts1.Visible = True
-        sfigure.Text = spourco
+        sfigure.Text = saleRoundOff
         ' Shown again with two decimals after the plain assignment above.
         srnded.Text = Format(TXprnded, "0.00")
     End Sub
@@ -240,8 +240,8 @@ Partial Public Class trans
 
         readpfile = compurfile.ExecuteReader()
 
-        Dim purourco As Decimal
-        Dim PPPPPRATE As Decimal
+        Dim purchaseRoundOff As Decimal
+        Dim purchaseRate As Decimal
         While readpfile.Read
             STFOUND = True
 
@@ -256,7 +256,7 @@ Partial Public Class trans
             TXpcommission = CDec(readpfile("commission").ToString)
             TXptotalpaid = CDec(readpfile("PULA").ToString)
             TXprnded = CDec(readpfile("TOTAL").ToString)
-            purourco = CDec(readpfile("RNDOFF").ToString)
+            purchaseRoundOff = CDec(readpfile("RNDOFF").ToString)
             CTTIME.Text = readpfile("Ttime").ToString
             TXusername = readpfile("USER").ToString
             TXpdisignal = readpfile("DISC").ToString
@@ -278,10 +278,10 @@ Partial Public Class trans
         ' calling, as both paging handlers do.
         If STFOUND = False Then Exit Sub
 
-        PPPPPRATE = TXpamount / TXpforeign
+        purchaseRate = TXpamount / TXpforeign
 
-        PPPPPRATE = Math.Round(PPPPPRATE, 4)
-        Lrate.Text = "1 " & TXpcurrency & "@" & PPPPPRATE & opcur
+        purchaseRate = Math.Round(purchaseRate, 4)
+        Lrate.Text = "1 " & TXpcurrency & "@" & purchaseRate & opcur
         invoicedate.Value = INVDATE
         CUSTOMER_TYPE.Text = CUSTOMERTYPE
         transaction_type.Text = transactiontype
@@ -310,7 +310,7 @@ Partial Public Class trans
         accts1.Text = SACCT1
         accts.Visible = True
         accts1.Visible = True
-        pfigure.Text = purourco
+        pfigure.Text = purchaseRoundOff
         prnded.Text = Format(TXprnded, "0.00")
 
     End Sub
@@ -359,7 +359,7 @@ Partial Public Class trans
             TXTCOUNTER.Text = Val(TXTCOUNTER.Text) + 1
             txtinvoiceno.Text = "P" & Val(TXTCOUNTER.Text)
             STINV = "P" & Val(TXTCOUNTER.Text)
-            Dim zero As String = Val(TXTCOUNTER.Text)
+            Dim nextCounter As String = Val(TXTCOUNTER.Text)
             PURCHFILE()
             ' Goes on forward past missing invoice numbers until one loads or the upper limit is
             ' reached.
@@ -377,7 +377,7 @@ Partial Public Class trans
         cuvar.Connection = cusd
         Call purchsales_Click(Nothing, Nothing)
         Dim counts As Decimal = 0.0
-        Dim stdexists As Boolean = False
+        Dim customerFound As Boolean = False
         Dim cono As New MySqlConnection(ConnStr)
         Dim comno As New MySqlCommand
         Dim acreadno As MySqlDataReader
@@ -407,7 +407,7 @@ Partial Public Class trans
             Me.Label47.Text = acreadno("alstatus").ToString
 
             SAVED.Checked = True
-            stdexists = True
+            customerFound = True
         End While
 
         comno.Dispose()
@@ -420,7 +420,7 @@ Partial Public Class trans
 
         ' An unknown file number clears the details, opens the details tab and skips the duplicate
         ' and expiry checks.
-        If stdexists = False Then
+        If customerFound = False Then
             Me.SAVED.Checked = False
             cid.Text = txtcustid.Text
             csname.Text = "" : cfname.Text = ""
@@ -460,13 +460,13 @@ Partial Public Class trans
             Me.dupsignal.Text = " "
         End If
 
-        Dim Ckdate As Date
-        Ckdate = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim [CDATE] As String = Ckdate.ToString("yyyy-MM-dd")
+        Dim pickedDate As Date
+        pickedDate = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim isoDate As String = pickedDate.ToString("yyyy-MM-dd")
 
         ' This is a plain string comparison, so it orders dates correctly only if
         ' REGISTRATION_DATE is stored as yyyy-MM-dd text.
-        If txtexpdate.Text < [CDATE] Then
+        If txtexpdate.Text < isoDate Then
             signal.Text = "Check ID expiry date"
         Else
             signal.Text = ""
