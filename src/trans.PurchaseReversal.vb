@@ -8,25 +8,25 @@ Partial Public Class trans
     ''' </summary>
     Private Sub ptotalpaid_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ptotalpaid.KeyPress
         If e.KeyChar = Chr(13) Then
-            Dim Currt, invoicexx As String
+            Dim currencySymbol, invoicexx As String
 
-            Dim rbuy, rsell, commission As Decimal
+            Dim cashRate, chequeRate, rateLockPercent As Decimal
             Dim amt As Integer, conv As Long
             Dim conn As MySqlConnection
 
 
             Dim command As MySqlCommand
             Dim reader As MySqlDataReader
-            Dim newbuying, newselling As Decimal
-            Dim readin, reLr, rate, comcal, Bcom, newsellingrate, reUSDsell, reUSDBUY, reLrs, reLric, reLrics As Decimal
-            Currt = pcurrency.Text
+            Dim cashSellRate, chequeSellRate As Decimal
+            Dim readin, branchRate, rate, commissionRate, Bcom, listRate, reUSDsell, bankTransferRate, branchSellRate, bankSellRate, vatPercent As Decimal
+            currencySymbol = pcurrency.Text
 
             conn = New MySqlConnection(ConnStr)
 
             command = New MySqlCommand
             command.Connection = conn
             command.CommandText = "SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL =@symbol "
-            command.Parameters.AddWithValue("@symbol", Currt)
+            command.Parameters.AddWithValue("@symbol", currencySymbol)
             If (conn.State = ConnectionState.Closed) Then
                 conn.Open()
             End If
@@ -37,17 +37,17 @@ Partial Public Class trans
             ' value fails the conversion.
             Do While reader.Read
                 pformat = reader.Item("format").ToString()
-                rbuy = reader.Item("Brate1").ToString()
-                rsell = reader.Item("Brate2").ToString()
-                reLr = reader.Item("Brate3").ToString()
-                reUSDBUY = reader.Item("Brate4").ToString()
-                newbuying = reader.Item("srate1").ToString()
-                newselling = reader.Item("srate2").ToString()
-                reLrs = reader.Item("srate3").ToString()
-                reLric = reader.Item("srate4").ToString()
-                reLrics = reader.Item("VAT_PERCENT").ToString()
-                commission = reader.Item("ratelock").ToString
-                comcal = reader.Item("commission").ToString
+                cashRate = reader.Item("Brate1").ToString()
+                chequeRate = reader.Item("Brate2").ToString()
+                branchRate = reader.Item("Brate3").ToString()
+                bankTransferRate = reader.Item("Brate4").ToString()
+                cashSellRate = reader.Item("srate1").ToString()
+                chequeSellRate = reader.Item("srate2").ToString()
+                branchSellRate = reader.Item("srate3").ToString()
+                bankSellRate = reader.Item("srate4").ToString()
+                vatPercent = reader.Item("VAT_PERCENT").ToString()
+                rateLockPercent = reader.Item("ratelock").ToString
+                commissionRate = reader.Item("commission").ToString
                 Bcom = reader.Item("Bcommission").ToString
 
             Loop
@@ -62,49 +62,49 @@ Partial Public Class trans
                 ' Cheque uses Brate2, Direct Bank Transfer uses Brate4 and Branch Transfer uses
                 ' Brate3. Any other type text is treated as cash and uses Brate1.
                 If transaction_type.Text = "Cheque" Then
-                    newsellingrate = 1 / rsell
-                    ' Only the label shows the 4-place rounding. newsellingrate keeps full
+                    listRate = 1 / chequeRate
+                    ' Only the label shows the 4-place rounding. listRate keeps full
                     ' precision for the margin and amount below.
-                    rate = Math.Round(newsellingrate, 4)
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
                 ElseIf transaction_type.Text = "Direct Bank Transfer" Then
-                    newsellingrate = 1 / reUSDBUY
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = 1 / bankTransferRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
 
                 ElseIf transaction_type.Text = "Branch Transfer" Then
-                    newsellingrate = 1 / reLr
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = 1 / branchRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
 
                 Else 'cash'
-                    newsellingrate = 1 / rbuy
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = 1 / cashRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
                 End If
             Else
                 If transaction_type.Text = "Cheque" Then
-                    newsellingrate = rsell
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = chequeRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
                 ElseIf transaction_type.Text = "Direct Bank Transfer" Then
-                    newsellingrate = reUSDBUY
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = bankTransferRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
 
                 ElseIf transaction_type.Text = "Branch Transfer" Then
-                    newsellingrate = reLr
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = branchRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
 
                 Else 'cash'
-                    newsellingrate = rbuy
-                    rate = Math.Round(newsellingrate, 4)
+                    listRate = cashRate
+                    rate = Math.Round(listRate, 4)
                     Lrate.Text = "1 " & curcur & "@" & (rate) & " " & opcur
                 End If
             End If
 
-            Dim USsell, USbuy, uprice, changes As Decimal
+            Dim upperRate, lowerRate, uprice, marginShare As Decimal
             uprice = 0.0
 
 
@@ -112,22 +112,22 @@ Partial Public Class trans
             Else
                 ' A blank rate field gives Val 0, so the base rate applies.
                 If Val(pdisc_rate.Text) = 0 Then
-                    uprice = newsellingrate
+                    uprice = listRate
                 Else
                     ' ratelock is a percentage band around the base rate. For example, rate 1.25
                     ' with ratelock 2 allows 1.225 to 1.275.
-                    changes = commission * 0.01
-                    USsell = Val(newsellingrate) + Val(newsellingrate) * changes
-                    USbuy = Val(newsellingrate) - Val(newsellingrate) * changes
+                    marginShare = rateLockPercent * 0.01
+                    upperRate = Val(listRate) + Val(listRate) * marginShare
+                    lowerRate = Val(listRate) - Val(listRate) * marginShare
 
                     uprice = Val(pdisc_rate.Text) 'price entered'
 
 
                     ' An entered rate outside the band is cleared, and the base rate is used.
-                    If (uprice > USsell) Or (uprice < USbuy) Then
-                        MsgBox("Check your discount margin " & " " & USbuy & " to " & USsell)
+                    If (uprice > upperRate) Or (uprice < lowerRate) Then
+                        MsgBox("Check your discount margin " & " " & lowerRate & " to " & upperRate)
                         pdisc_rate.Text = 0
-                        uprice = newsellingrate
+                        uprice = listRate
                     End If
                 End If
 
@@ -315,13 +315,13 @@ Partial Public Class trans
 
         soldfig = 0
         stbal = 0
-        Dim INV, vuservuser54, INVU As String
+        Dim INV, purchaseUser, foundInvoice As String
         Dim conCO As MySqlConnection
         Dim commandCO As MySqlCommand
 
         INV = txtinvoiceno.Text
-        Dim BALFW, SUMBAL As Decimal
-        Dim vvalue As Double
+        Dim shortfall, SUMBAL As Decimal
+        Dim lotAmount As Double
         conCO = New MySqlConnection(ConnStr)
         commandCO = New MySqlCommand
         commandCO.Connection = conCO
@@ -346,8 +346,8 @@ Partial Public Class trans
 
         Dim readerpuv As MySqlDataReader
         Dim commandpuv As MySqlCommand
-        vuservuser54 = ""
-        INVU = 212
+        purchaseUser = ""
+        foundInvoice = 212
         Dim connpuv As New MySqlConnection(ConnStr)
         Dim commandpuv1 As New MySqlCommand
 
@@ -365,11 +365,11 @@ Partial Public Class trans
 
         ' Only the first row for the invoice is used.
         Do While readerpuv.Read
-            INVU = readerpuv.Item("INVOICE_NO").ToString
+            foundInvoice = readerpuv.Item("INVOICE_NO").ToString
             soldfig = readerpuv.Item("soldfig")
-            vvalue = readerpuv.Item("amount")
+            lotAmount = readerpuv.Item("amount")
             stbal = readerpuv.Item("bal")
-            vuservuser54 = readerpuv.Item("user")
+            purchaseUser = readerpuv.Item("user")
 
             Exit Do
         Loop
@@ -384,22 +384,22 @@ Partial Public Class trans
             revright = "Administrator"
         End If
         ' Only an administrator or the user who entered the purchase may reverse it.
-        If (revright = "Administrator") Or (vuservuser54 = stusernames) Then
+        If (revright = "Administrator") Or (purchaseUser = stusernames) Then
 
         Else
-            MsgBox("This is not your transaction ask for assistance from '" & vuservuser54 & "'")
+            MsgBox("This is not your transaction ask for assistance from '" & purchaseUser & "'")
             Exit Sub
         End If
         ' This is the shortfall shown to the user. For example, if 500 of this lot was sold and
         ' other lots hold 300, at least 200 more must be bought.
-        BALFW = soldfig - SUMBAL
+        shortfall = soldfig - SUMBAL
         ' If nothing from this lot was sold, no sale needs revaluing.
         If soldfig >= 1 Then
             If SUMBAL >= soldfig Then
                 Me.BALFW = soldfig
                 transvalue()
             Else
-                MsgBox("This transaction " & INVU & "  " & soldfig & " of " & vvalue & " has been used to value a sale please make purchase of not less than " & BALFW & " and try again")
+                MsgBox("This transaction " & foundInvoice & "  " & soldfig & " of " & lotAmount & " has been used to value a sale please make purchase of not less than " & shortfall & " and try again")
                 Exit Sub
             End If
         End If
