@@ -27,7 +27,7 @@ Partial Public Class trans
             While reader.Read
                 ' The column text must convert to Boolean ("True", "False" or a number, where "1"
                 ' is True). Any other text throws InvalidCastException.
-                pformat = CStr(reader("format").ToString)
+                pformat = reader("format").ToString
                 dbuyrate = CDec(reader("Brate1").ToString)
                 ubuyrate = CDec(reader("Brate2").ToString)
                 nbuyrate = CDec(reader("Brate3").ToString)
@@ -163,7 +163,7 @@ Partial Public Class trans
         Dim newdate As String = dDate.ToString("yyyy-MM-dd")
 
         conn = New MySqlConnection(ConnStr)
-        Dim fee, soldfee, cos As Decimal, com As New MySqlCommand
+        Dim soldAmount, soldfee, cos As Decimal, com As New MySqlCommand
         Dim login_user As String = ""
 
         conn1 = New MySqlConnection(ConnStr)
@@ -176,14 +176,14 @@ Partial Public Class trans
         End If
 
         dr = com2.ExecuteReader
-        ' When several rows share the invoice, the last row read supplies cos, fee and user.
+        ' When several rows share the invoice, the last row read supplies cos, soldAmount and user.
         While dr.Read
             cos = CDec(dr("cos").ToString)
-            fee = CDec(dr("AMOUNT").ToString)
+            soldAmount = CDec(dr("AMOUNT").ToString)
             ' Unit cost of the original sale: with cos 1250 and AMOUNT 100, soldfee is 12.5. With
             ' no matching row, both values are 0 and this throws DivideByZeroException before
             ' anything is written.
-            soldfee = cos / fee
+            soldfee = cos / soldAmount
             login_user = (dr("user").ToString)
 
 
@@ -267,7 +267,7 @@ Partial Public Class trans
         com3.Parameters.AddWithValue("@tcurrency", scurrency.Text)
         com3.Parameters.AddWithValue("@QTY", cos)
         com3.Parameters.AddWithValue("@fee", soldfee)
-        com3.Parameters.AddWithValue("@AMOUNT", fee)
+        com3.Parameters.AddWithValue("@AMOUNT", soldAmount)
         com3.Parameters.AddWithValue("@VAT_AMOUNT", 0)
         com3.Parameters.AddWithValue("@commission", 0)
         com3.Parameters.AddWithValue("@hideratE", soldfee)
@@ -281,7 +281,7 @@ Partial Public Class trans
         com3.Parameters.AddWithValue("@CONTACT", "000")
         com3.Parameters.AddWithValue("@Custname", "sale reversed")
         com3.Parameters.AddWithValue("@soldfig", 0)
-        com3.Parameters.AddWithValue("@bal", fee)
+        com3.Parameters.AddWithValue("@bal", soldAmount)
         com3.Parameters.AddWithValue("@ACCT", accts.Text)
         com3.Parameters.AddWithValue("@ACCT1", accts1.Text)
         com3.Parameters.AddWithValue("@Termid", Login.Termid.Text)
@@ -368,17 +368,17 @@ Partial Public Class trans
 
         ' SAVED is set by the lookup above, so only a file number already on file is updated.
         If SAVED.Checked = True Then
-            Dim cid3 As String = cid.Text
+            Dim newFileNo As String = cid.Text
             ' With idedit ticked, the row is found by the old id (cid) and its FILE_NO is changed
             ' to cid2. A blank new id stops the save.
             If idedit.Checked Then
-                cid3 = cid2.Text
+                newFileNo = cid2.Text
                 If cid2.Text = "" Then
                     MsgBox("Enter new id")
                     Exit Sub
 
                 End If
-                txtcustid.Text = cid3
+                txtcustid.Text = newFileNo
 
 
             End If
@@ -403,11 +403,11 @@ Partial Public Class trans
                                      ",alstatus =@alstatus" &
                                      " WHERE FILE_NO=@oldfileno", conn2)
             com2.Parameters.AddWithValue("@regdate", newdate)
-            com2.Parameters.AddWithValue("@fileno", cid3)
+            com2.Parameters.AddWithValue("@fileno", newFileNo)
             com2.Parameters.AddWithValue("@surname", csname.Text)
             com2.Parameters.AddWithValue("@firstname", cfname.Text)
             com2.Parameters.AddWithValue("@customertype", ccustomertype.Text)
-            com2.Parameters.AddWithValue("@customername", CStr(custname))
+            com2.Parameters.AddWithValue("@customername", custname)
             com2.Parameters.AddWithValue("@postaladdress", caddress.Text)
             com2.Parameters.AddWithValue("@cell", ccell.Text)
             com2.Parameters.AddWithValue("@telephonework", ctel.Text)
@@ -421,7 +421,7 @@ Partial Public Class trans
             'this section will update the current customer
             com2.ExecuteNonQuery()
             ' The row now has the new id, which the boxes below and the next save use.
-            cid.Text = cid3
+            cid.Text = newFileNo
             conn2.Close()
             conn2.Dispose()
 
