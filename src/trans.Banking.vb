@@ -233,8 +233,8 @@ Partial Public Class trans
         mcmd.Connection = mconnection
 
         Dim Mydatareader As MySqlDataReader
-        Dim rm, hm As Boolean
-        Dim drpt, www As Decimal
+        Dim rateInverted, isHomeCurrency As Boolean
+        Dim buyRate, shownRate As Decimal
         bbank()
         mcmd.CommandText = "SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL =@symbol"
         mcmd.Parameters.AddWithValue("@symbol", curcur)
@@ -247,9 +247,9 @@ Partial Public Class trans
         ' currency, the rate stays 0 and the currency counts as foreign.
         While Mydatareader.Read
             ' The rate text is converted under the current culture.
-            drpt = (Mydatareader("BRATE1").ToString())
-            rm = CBool(Mydatareader("format"))
-            hm = CBool(Mydatareader("home"))
+            buyRate = (Mydatareader("BRATE1").ToString())
+            rateInverted = CBool(Mydatareader("format"))
+            isHomeCurrency = CBool(Mydatareader("home"))
 
             Exit While
         End While
@@ -258,18 +258,18 @@ Partial Public Class trans
         mconnection.Dispose()
         ' When format is set, the stored rate is inverted. Example: 0.08 becomes 12.5. A stored 0
         ' with format set throws DivideByZeroException.
-        If rm = True Then
-            drpt = 1 / drpt
-            www = Math.Round(drpt, 4)
+        If rateInverted = True Then
+            buyRate = 1 / buyRate
+            shownRate = Math.Round(buyRate, 4)
 
         Else
-            www = Math.Round(drpt, 4)
+            shownRate = Math.Round(buyRate, 4)
 
         End If
-        brate.Text = www
+        brate.Text = shownRate
         ' The home currency rate can never be edited. A foreign rate can be edited only for
         ' Withdraw and Transfer in, the two types that write the purchase row with that rate.
-        If hm Then
+        If isHomeCurrency Then
             brate.Enabled = False
         Else
             If btype.Text = "Withdraw" Or btype.Text = "Transfer in" Then
@@ -573,11 +573,11 @@ Partial Public Class trans
         GC.Collect()
         sletterhd()
 
-        Dim dname, finnapalr As String
+        Dim dname, amountCaption As String
         ' Example: "Deposit by" plus the user name, two line breaks, then the signature line.
         dname = btype.Text & " by " & Login.UsernameTextBox.Text & vbCrLf & vbCrLf & "Sign : ............."
         ' Example: "EUR : 250", the amount in the selected currency's units.
-        finnapalr = bcurrency.Text & " : " & bamount.Text
+        amountCaption = bcurrency.Text & " : " & bamount.Text
         Dim aparameters As New List(Of ReportParameter)
         Dim cparameters As New List(Of ReportParameter)
         Dim dparameters As New List(Of ReportParameter)
@@ -590,7 +590,7 @@ Partial Public Class trans
 
         ptimeparameters.Add(New ReportParameter("ptime", CTTIME.Value))
         ReportViewer2.LocalReport.SetParameters(ptimeparameters)
-        cparameters.Add(New ReportParameter("pfinpar", finnapalr))
+        cparameters.Add(New ReportParameter("pfinpar", amountCaption))
         ReportViewer2.LocalReport.SetParameters(cparameters)
         dparameters.Add(New ReportParameter("dname", dname))
         ReportViewer2.LocalReport.SetParameters(dparameters)
