@@ -81,26 +81,26 @@ Partial Public Class trans
 
 
             Dim stockTotal As Decimal
-            Dim conpur As New MySqlConnection(ConnStr)
-            Dim cocom As New MySqlCommand
-            cocom.Connection = conpur
+            Dim stockConn As New MySqlConnection(ConnStr)
+            Dim stockCmd As New MySqlCommand
+            stockCmd.Connection = stockConn
 
             ' Stock is the sum of positive balances on active purchase lots in curcur. SUM gives
             ' NULL when no lot matches, which is taken as zero.
-            cocom = New MySqlCommand("SELECT sum(bal) FROM PURCHASE_TRANSACTION_currency  WHERE  bal>0 and STATUS ='ACTIVE' and TCURRENCY =@cur", conpur)
-            cocom.Parameters.AddWithValue("@cur", curcur)
+            stockCmd = New MySqlCommand("SELECT sum(bal) FROM PURCHASE_TRANSACTION_currency  WHERE  bal>0 and STATUS ='ACTIVE' and TCURRENCY =@cur", stockConn)
+            stockCmd.Parameters.AddWithValue("@cur", curcur)
 
-            If conpur.State = ConnectionState.Closed Then conpur.Open()
+            If stockConn.State = ConnectionState.Closed Then stockConn.Open()
 
-            If Convert.IsDBNull(cocom.ExecuteScalar) Then
+            If Convert.IsDBNull(stockCmd.ExecuteScalar) Then
                 stockTotal = 0.0
             Else
-                stockTotal = cocom.ExecuteScalar
+                stockTotal = stockCmd.ExecuteScalar
             End If
 
-            cocom.Dispose()
-            conpur.Close()
-            conpur.Dispose()
+            stockCmd.Dispose()
+            stockConn.Close()
+            stockConn.Dispose()
 
             ' A stock shortage only warns; the sale still goes ahead.
             If Val(sforeign.Text) > stockTotal Then
@@ -435,23 +435,23 @@ Partial Public Class trans
 
         End If
 
-        Dim cnoco As New MySqlConnection(ConnStr)
-        Dim cmnoco As New MySqlCommand
-        Dim arnoco As MySqlDataReader
+        Dim nameCountConn As New MySqlConnection(ConnStr)
+        Dim nameCountCmd As New MySqlCommand
+        Dim nameCountReader As MySqlDataReader
         ' Duplicates are counted by CUSTOMER_NAME equal to first names and surname joined by one
         ' space. A count of 3 shows "3 ... records found".
-        cmnoco = New MySqlCommand("SELECT count(CUSTOMER_NAME) FROM CUSTOMER_DETAIL WHERE CUSTOMER_NAME =@custname ", cnoco)
-        cmnoco.Parameters.AddWithValue("@custname", STCUSTNAME)
-        If cnoco.State = ConnectionState.Closed Then cnoco.Open()
-        arnoco = cmnoco.ExecuteReader()
-        While arnoco.Read
-            counts = arnoco(0)
+        nameCountCmd = New MySqlCommand("SELECT count(CUSTOMER_NAME) FROM CUSTOMER_DETAIL WHERE CUSTOMER_NAME =@custname ", nameCountConn)
+        nameCountCmd.Parameters.AddWithValue("@custname", STCUSTNAME)
+        If nameCountConn.State = ConnectionState.Closed Then nameCountConn.Open()
+        nameCountReader = nameCountCmd.ExecuteReader()
+        While nameCountReader.Read
+            counts = nameCountReader(0)
         End While
 
-        cmnoco.Dispose()
-        cnoco.Close()
-        arnoco.Dispose()
-        cnoco.Dispose()
+        nameCountCmd.Dispose()
+        nameCountConn.Close()
+        nameCountReader.Dispose()
+        nameCountConn.Dispose()
 
 
         If counts > 1 Then
