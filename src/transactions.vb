@@ -4,17 +4,17 @@ Partial Public Class trans
     Private Sub save_Click(sender As Object, e As EventArgs) Handles save.Click
         Dim con As New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr),
         conx, conc As MySql.Data.MySqlClient.MySqlConnection,
-        home, home2, home3, home4, cbtns_home, irate1, irate2, irate3 As Object, dbtns_home, ratelock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, hformat As String, formatt, curformat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, homef As Boolean
+        storedBuy3, storedSell1, storedSell3, storedBuy1, storedBuy4, storedSell2, storedBuy2, storedSell4 As Object, enteredSell, enteredLock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, hformat As String, formatt, curformat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, currencyFound As Boolean
         cmd1.Connection = con
-        Dim conv, cbtns_rate As Decimal
+        Dim varNumber, enteredBuy As Decimal
         ' The text is converted to Decimal implicitly, so text that is empty or not numeric is
         ' turned back here, before any database work.
         If Not IsNumeric(tsrate.Text) Or Not IsNumeric(tbrate.Text) Or Not IsNumeric(Me.ratelock.Text) Then MsgBox("Enter the rates and the rate lock as numbers") : Exit Sub
-        dbtns_home = tsrate.Text
-        cbtns_rate = tbrate.Text
-        ratelock = Me.ratelock.Text
+        enteredSell = tsrate.Text
+        enteredBuy = tbrate.Text
+        enteredLock = Me.ratelock.Text
         hformat = trformats.Text
-        homef = False
+        currencyFound = False
         ' This message blocks until it is dismissed, and nothing has been saved yet at this point.
         MsgBox(hformat, MsgBoxStyle.Information, "Bforex Accounting edition")
 
@@ -28,31 +28,31 @@ Partial Public Class trans
         End If
         ' These zero defaults remain when the symbol has no row. They are only written back on the
         ' update path, which runs only when a row was found.
-        home3 = 0
-        home = 0
-        home2 = 0
-        home4 = 0
-        irate1 = 0
-        irate2 = 0
-        irate3 = 0
-        cbtns_home = 0
+        storedSell3 = 0
+        storedBuy3 = 0
+        storedSell1 = 0
+        storedBuy1 = 0
+        storedSell2 = 0
+        storedBuy2 = 0
+        storedSell4 = 0
+        storedBuy4 = 0
         datareader = cmdx.ExecuteReader
-        ' Only the first row for the symbol is read. homef records whether the currency already
+        ' Only the first row for the symbol is read. currencyFound records whether the currency already
         ' exists and picks insert or update below.
         While datareader.Read
             ' Values are kept as strings in Object variables. The division at 82 converts them at
             ' run time.
-            home3 = datareader.Item("SRATE3").ToString
-            home = datareader.Item("BRATE3").ToString
-            home2 = datareader.Item("SRATE1").ToString
-            home4 = datareader.Item("BRATE1").ToString
-            irate1 = datareader.Item("SRATE2").ToString
-            irate2 = datareader.Item("BRATE2").ToString
-            irate3 = datareader.Item("SRATE4").ToString
-            cbtns_home = datareader.Item("BRATE4").ToString
+            storedSell3 = datareader.Item("SRATE3").ToString
+            storedBuy3 = datareader.Item("BRATE3").ToString
+            storedSell1 = datareader.Item("SRATE1").ToString
+            storedBuy1 = datareader.Item("BRATE1").ToString
+            storedSell2 = datareader.Item("SRATE2").ToString
+            storedBuy2 = datareader.Item("BRATE2").ToString
+            storedSell4 = datareader.Item("SRATE4").ToString
+            storedBuy4 = datareader.Item("BRATE4").ToString
             ' If no row was found, curformat stays False.
             curformat = datareader.Item("FORMAT")
-            homef = True
+            currencyFound = True
             Exit While
         End While
         conx.Close()
@@ -75,14 +75,14 @@ Partial Public Class trans
             ' Stored rates are held in the other format, so each is inverted to match the format
             ' chosen now. For example, 0.8 becomes 1.25. All eight slots are inverted because the
             ' update statements below write every slot back, not just the edited one.
-            home2 = 1 / home2
-            home4 = 1 / home4
-            irate1 = 1 / irate1
-            irate2 = 1 / irate2
-            home3 = 1 / home3
-            home = 1 / home
-            irate3 = 1 / irate3
-            cbtns_home = 1 / cbtns_home
+            storedSell1 = 1 / storedSell1
+            storedBuy1 = 1 / storedBuy1
+            storedSell2 = 1 / storedSell2
+            storedBuy2 = 1 / storedBuy2
+            storedSell3 = 1 / storedSell3
+            storedBuy3 = 1 / storedBuy3
+            storedSell4 = 1 / storedSell4
+            storedBuy4 = 1 / storedBuy4
         End If
 
         '''''''''' end of reverse to  camparision pricinciple
@@ -100,8 +100,8 @@ Partial Public Class trans
         conc.Dispose()
         delc.Dispose()
         ' This is the insert path for a symbol with no MCURRENCY row.
-        If homef = False Then
-            conv = 0
+        If currencyFound = False Then
+            varNumber = 0
             Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
             Dim cmdv As New MySql.Data.MySqlClient.MySqlCommand, datareaderx As MySql.Data.MySqlClient.MySqlDataReader, vars As New List(Of String)
             cmdv.Connection = connx
@@ -119,14 +119,14 @@ Partial Public Class trans
             cmdv.Dispose()
             ' The new row's VAR is the lowest label no currency holds. For example, with var1,
             ' var2 and var4 held the new one gets "var3".
-            conv = conv + 1
-            Do While vars.Contains("var" & conv) : conv = conv + 1 : Loop
-            Dim cross_var As String = "var" & conv, home_format As Boolean = False
+            varNumber = varNumber + 1
+            Do While vars.Contains("var" & varNumber) : varNumber = varNumber + 1 : Loop
+            Dim cross_var As String = "var" & varNumber, isHome As Boolean = False
 
             ' Only the exact text "Local currency" marks a newly inserted row as home. As on the
             ' update path, HOME is cleared on the other rows and the accounts tagged 'Home' or in
             ' mbstart.opcur move to it.
-            If tctype.Text = "Local currency" Then home_format = True Else home_format = False
+            If tctype.Text = "Local currency" Then isHome = True Else isHome = False
 
             ' A new currency gets the single entered sell rate in all four SRATE slots and the buy
             ' rate in all four BRATE slots. It starts with code '0000', zero stock, and the symbol
@@ -142,16 +142,16 @@ Partial Public Class trans
             cmdz.Parameters.AddWithValue("@commission", tscom.Text)
             cmdz.Parameters.AddWithValue("@bcommission", tbcom.Text)
             cmdz.Parameters.AddWithValue("@vat", tvat.Text)
-            cmdz.Parameters.AddWithValue("@srate", dbtns_home)
-            cmdz.Parameters.AddWithValue("@brate", cbtns_rate)
+            cmdz.Parameters.AddWithValue("@srate", enteredSell)
+            cmdz.Parameters.AddWithValue("@brate", enteredBuy)
             cmdz.Parameters.AddWithValue("@format", formatt)
-            cmdz.Parameters.AddWithValue("@home", home_format)
-            cmdz.Parameters.AddWithValue("@ratelock", ratelock)
+            cmdz.Parameters.AddWithValue("@home", isHome)
+            cmdz.Parameters.AddWithValue("@ratelock", enteredLock)
             If conz.State = ConnectionState.Closed Then
                 conz.Open()
             End If
             cmdz.ExecuteNonQuery()
-            If home_format Then
+            If isHome Then
                 cmdz = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET HOME =0 WHERE CURRENCY_SYMBOL<>@cur", conz)
                 cmdz.Parameters.AddWithValue("@cur", tecur.Text)
                 cmdz.ExecuteNonQuery()
@@ -170,7 +170,7 @@ Partial Public Class trans
 
         ' This is the update path for an existing symbol. Choosing "Local currency" makes it the
         ' home currency; anything else saves its rates.
-        If homef = True Then
+        If currencyFound = True Then
             If tctype.Text = "Local currency" Then
                 Dim connz = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                 Dim cmdz As New MySql.Data.MySqlClient.MySqlCommand
@@ -230,7 +230,7 @@ Partial Public Class trans
             Else
                 ' If either entered rate equals exactly 1, nothing is changed on this path,
                 ' including the account move below.
-                If dbtns_home = 1 Or cbtns_rate = 1 Then
+                If enteredSell = 1 Or enteredBuy = 1 Then
                 Else
                     Dim connx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
                     Dim cmdo As New MySql.Data.MySqlClient.MySqlCommand
@@ -256,14 +256,14 @@ Partial Public Class trans
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE1 =@srate1," & " BRATE1 =@brate1," & " BRATE2 =@brate2," & " SRATE2 =@srate2," & " BRATE3 =@brate3," & " SRATE3 =@srate3," & " BRATE4 =@brate4," & " SRATE4 =@srate4," & " COMMISSION =@commission," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
-                        cmdr.Parameters.AddWithValue("@srate1", dbtns_home)
-                        cmdr.Parameters.AddWithValue("@brate1", cbtns_rate)
-                        cmdr.Parameters.AddWithValue("@brate2", irate2)
-                        cmdr.Parameters.AddWithValue("@srate2", irate1)
-                        cmdr.Parameters.AddWithValue("@brate3", home)
-                        cmdr.Parameters.AddWithValue("@srate3", home3)
-                        cmdr.Parameters.AddWithValue("@brate4", cbtns_home)
-                        cmdr.Parameters.AddWithValue("@srate4", irate3)
+                        cmdr.Parameters.AddWithValue("@srate1", enteredSell)
+                        cmdr.Parameters.AddWithValue("@brate1", enteredBuy)
+                        cmdr.Parameters.AddWithValue("@brate2", storedBuy2)
+                        cmdr.Parameters.AddWithValue("@srate2", storedSell2)
+                        cmdr.Parameters.AddWithValue("@brate3", storedBuy3)
+                        cmdr.Parameters.AddWithValue("@srate3", storedSell3)
+                        cmdr.Parameters.AddWithValue("@brate4", storedBuy4)
+                        cmdr.Parameters.AddWithValue("@srate4", storedSell4)
                         cmdr.Parameters.AddWithValue("@commission", tscom.Text)
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
@@ -286,15 +286,15 @@ Partial Public Class trans
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE2 =@srate2," & " COMMISSION =@commission," & " BRATE2 =@brate2," & " BRATE1 =@brate1," & " SRATE1 =@srate1," & " BRATE3 =@brate3," & " SRATE3 =@srate3," & " BRATE4 =@brate4," & " SRATE4 =@srate4," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
-                        cmdr.Parameters.AddWithValue("@srate2", dbtns_home)
+                        cmdr.Parameters.AddWithValue("@srate2", enteredSell)
                         cmdr.Parameters.AddWithValue("@commission", tscom.Text)
-                        cmdr.Parameters.AddWithValue("@brate2", cbtns_rate)
-                        cmdr.Parameters.AddWithValue("@brate1", home4)
-                        cmdr.Parameters.AddWithValue("@srate1", home2)
-                        cmdr.Parameters.AddWithValue("@brate3", home)
-                        cmdr.Parameters.AddWithValue("@srate3", home3)
-                        cmdr.Parameters.AddWithValue("@brate4", cbtns_home)
-                        cmdr.Parameters.AddWithValue("@srate4", irate3)
+                        cmdr.Parameters.AddWithValue("@brate2", enteredBuy)
+                        cmdr.Parameters.AddWithValue("@brate1", storedBuy1)
+                        cmdr.Parameters.AddWithValue("@srate1", storedSell1)
+                        cmdr.Parameters.AddWithValue("@brate3", storedBuy3)
+                        cmdr.Parameters.AddWithValue("@srate3", storedSell3)
+                        cmdr.Parameters.AddWithValue("@brate4", storedBuy4)
+                        cmdr.Parameters.AddWithValue("@srate4", storedSell4)
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
@@ -313,15 +313,15 @@ Partial Public Class trans
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE3 =@srate3," & " COMMISSION =@commission," & " BRATE3 =@brate3," & " BRATE2 =@brate2," & " SRATE2 =@srate2," & " BRATE1 =@brate1," & " SRATE1 =@srate1," & " BRATE4 =@brate4," & " SRATE4 =@srate4," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
-                        cmdr.Parameters.AddWithValue("@srate3", dbtns_home)
+                        cmdr.Parameters.AddWithValue("@srate3", enteredSell)
                         cmdr.Parameters.AddWithValue("@commission", tscom.Text)
-                        cmdr.Parameters.AddWithValue("@brate3", cbtns_rate)
-                        cmdr.Parameters.AddWithValue("@brate2", irate2)
-                        cmdr.Parameters.AddWithValue("@srate2", irate1)
-                        cmdr.Parameters.AddWithValue("@brate1", home4)
-                        cmdr.Parameters.AddWithValue("@srate1", home2)
-                        cmdr.Parameters.AddWithValue("@brate4", cbtns_home)
-                        cmdr.Parameters.AddWithValue("@srate4", irate3)
+                        cmdr.Parameters.AddWithValue("@brate3", enteredBuy)
+                        cmdr.Parameters.AddWithValue("@brate2", storedBuy2)
+                        cmdr.Parameters.AddWithValue("@srate2", storedSell2)
+                        cmdr.Parameters.AddWithValue("@brate1", storedBuy1)
+                        cmdr.Parameters.AddWithValue("@srate1", storedSell1)
+                        cmdr.Parameters.AddWithValue("@brate4", storedBuy4)
+                        cmdr.Parameters.AddWithValue("@srate4", storedSell4)
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
@@ -340,15 +340,15 @@ Partial Public Class trans
                         Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand
                         cmdr.Connection = connr
                         cmdr = New MySql.Data.MySqlClient.MySqlCommand("UPDATE MCURRENCY SET SRATE4 =@srate4," & " COMMISSION =@commission," & " BRATE4 =@brate4," & " BRATE2 =@brate2," & " SRATE2 =@srate2," & " BRATE3 =@brate3," & " SRATE3 =@srate3," & " BRATE1 =@brate1," & " SRATE1 =@srate1," & " BCOMMISSION =@bcommission," & " vat_percent =@vat," & " ratelock =@ratelock," & " Format =@format," & " HOME =0" & " WHERE CURRENCY_SYMBOL=@cur", connr)
-                        cmdr.Parameters.AddWithValue("@srate4", dbtns_home)
+                        cmdr.Parameters.AddWithValue("@srate4", enteredSell)
                         cmdr.Parameters.AddWithValue("@commission", tscom.Text)
-                        cmdr.Parameters.AddWithValue("@brate4", cbtns_rate)
-                        cmdr.Parameters.AddWithValue("@brate2", irate2)
-                        cmdr.Parameters.AddWithValue("@srate2", irate1)
-                        cmdr.Parameters.AddWithValue("@brate3", home)
-                        cmdr.Parameters.AddWithValue("@srate3", home3)
-                        cmdr.Parameters.AddWithValue("@brate1", home4)
-                        cmdr.Parameters.AddWithValue("@srate1", home2)
+                        cmdr.Parameters.AddWithValue("@brate4", enteredBuy)
+                        cmdr.Parameters.AddWithValue("@brate2", storedBuy2)
+                        cmdr.Parameters.AddWithValue("@srate2", storedSell2)
+                        cmdr.Parameters.AddWithValue("@brate3", storedBuy3)
+                        cmdr.Parameters.AddWithValue("@srate3", storedSell3)
+                        cmdr.Parameters.AddWithValue("@brate1", storedBuy1)
+                        cmdr.Parameters.AddWithValue("@srate1", storedSell1)
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
