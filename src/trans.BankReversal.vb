@@ -44,9 +44,9 @@ Partial Public Class trans
         Dim dbconn As New MySqlConnection(mysqldb.ConnStr), dbconn3 As MySqlConnection
         Dim dbcomm As New MySqlCommand, dbcomm3 As MySqlCommand
         ' invoicedate.Text must be exactly dd/MM/yyyy or ParseExact throws before anything is
-        ' written. disd is the same date as yyyy-MM-dd.
-        Dim date32 As DateTime = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim disd As String = date32.ToString("yyyy-MM-dd")
+        ' written. sqlDate is the same date as yyyy-MM-dd.
+        Dim pickedDate As DateTime = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim sqlDate As String = pickedDate.ToString("yyyy-MM-dd")
         curcur = bcurrency.Text
         ' status3 is the only guard against reversing twice here. It is set only at the end, after
         ' every write has run.
@@ -60,7 +60,7 @@ Partial Public Class trans
         dbcomm2.Connection = dbconn2
 
         ' When stbacksys is 0, the invoice date must equal stsysdate or nothing is reversed.
-        If mbstart.stbacksys = 0 And mbstart.stsysdate <> CType(disd, Date) Then
+        If mbstart.stbacksys = 0 And mbstart.stsysdate <> CType(sqlDate, Date) Then
             MsgBox("System date is changed . You  are not allowed transact now . Ask Admin for help or you may try loging out and in again")
         Else
 
@@ -72,8 +72,8 @@ Partial Public Class trans
                 Exit Sub
             End If
 
-            Dim dbconnx As MySqlConnection, dbcommx As MySqlCommand, dbreadx As MySqlDataReader, invnx As String, opcl As Decimal
-            Dim dbconny As MySqlConnection, dbcommy As MySqlCommand, invny As String
+            Dim dbconnx As MySqlConnection, dbcommx As MySqlCommand, dbreadx As MySqlDataReader, rowInvoice As String, otherActiveBal As Decimal
+            Dim dbconny As MySqlConnection, dbcommy As MySqlCommand, thisInvoice As String
             If mbstart.opcur <> bcurrency.Text Then
 
                 ' These types go through srevac, which adds a new ACTIVE purchase-currency row for
@@ -90,7 +90,7 @@ Partial Public Class trans
 
                     soldfig = 0
                     stbal = 0
-                    invny = txtinvoiceno.Text
+                    thisInvoice = txtinvoiceno.Text
                     dbconny = New MySqlConnection(mysqldb.ConnStr)
                     dbcommy = New MySqlCommand
                     dbcommy.Connection = dbconny
@@ -98,29 +98,29 @@ Partial Public Class trans
                     ' SUM over no matching rows gives NULL, which is read as 0. The second
                     ' ExecuteScalar runs the query again.
                     dbcommy = New MySqlCommand("SELECT sum(bal) FROM PURCHASE_TRANSACTION_currency  WHERE INVOICE_NO <>@inv and STATUS ='ACTIVE' and TCURRENCY =@cur", dbconny)
-                    dbcommy.Parameters.AddWithValue("@inv", invny)
+                    dbcommy.Parameters.AddWithValue("@inv", thisInvoice)
                     dbcommy.Parameters.AddWithValue("@cur", curcur)
 
                     If dbconny.State = ConnectionState.Closed Then dbconny.Open()
 
                     If IsDBNull(dbcommy.ExecuteScalar) Then
-                        opcl = 0
+                        otherActiveBal = 0
                     Else
-                        opcl = dbcommy.ExecuteScalar
+                        otherActiveBal = dbcommy.ExecuteScalar
                     End If
 
                     dbcommy.Dispose()
                     dbconny.Close()
                     dbconny.Dispose()
 
-                    invnx = 212
+                    rowInvoice = 212
 
                     dbconnx = New MySqlConnection(mysqldb.ConnStr)
                     dbcommx = New MySqlCommand
                     soldfig = 0
                     dbcommx.Connection = dbconnx
                     dbcommx = New MySqlCommand("SELECT * FROM PURCHASE_TRANSACTION_currency  WHERE INVOICE_NO=@inv", dbconnx)
-                    dbcommx.Parameters.AddWithValue("@inv", invny)
+                    dbcommx.Parameters.AddWithValue("@inv", thisInvoice)
                     If dbconnx.State = ConnectionState.Closed Then dbconnx.Open()
                     dbreadx = dbcommx.ExecuteReader
 
@@ -129,7 +129,7 @@ Partial Public Class trans
                     While dbreadx.Read
 
 
-                        invnx = dbreadx.Item("INVOICE_NO").ToString
+                        rowInvoice = dbreadx.Item("INVOICE_NO").ToString
 
                         soldfig = dbreadx.Item("soldfig")
                         stbal = dbreadx.Item("bal")
@@ -140,20 +140,20 @@ Partial Public Class trans
                     dbreadx.Dispose()
                     dbconnx.Dispose()
 
-                    Dim tamnt As Decimal
+                    Dim fullQty As Decimal
 
                     ' soldfig plus bal is the row's full quantity. With soldfig 300 and bal 200
                     ' the message reads "300 of 500".
-                    tamnt = soldfig + stbal
-                    ' A soldfig below 1 skips the cover check. With opcl 250 and soldfig 300 the
+                    fullQty = soldfig + stbal
+                    ' A soldfig below 1 skips the cover check. With otherActiveBal 250 and soldfig 300 the
                     ' reversal is refused.
                     If soldfig >= 1 Then
-                        If opcl >= soldfig Then
+                        If otherActiveBal >= soldfig Then
                             BALFW = soldfig
                             transvalue()
                         Else
 
-                            MsgBox("This transaction  NO " & invnx & "  " & soldfig & " of " & tamnt & " has been used to value a sale please make purchase of not less than " & soldfig & " and try again")
+                            MsgBox("This transaction  NO " & rowInvoice & "  " & soldfig & " of " & fullQty & " has been used to value a sale please make purchase of not less than " & soldfig & " and try again")
                             ' Leaving here writes nothing, so status3 stays as it was.
                             Exit Sub
                         End If
@@ -256,12 +256,12 @@ Partial Public Class trans
         curcur = bcurrency.Text
         Dim dbconn As MySqlConnection, dbconn2 As MySqlConnection, dbconn20 As MySqlConnection
         Dim dbcomm As MySqlCommand, dbcomm2 As MySqlCommand, dbcomm20 As MySqlCommand
-        Dim dbread As MySqlDataReader, disdd As String
-        Dim date32 As DateTime = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        disdd = date32.ToString("yyyy-MM-dd")
+        Dim dbread As MySqlDataReader, sqlDate As String
+        Dim pickedDate As DateTime = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        sqlDate = pickedDate.ToString("yyyy-MM-dd")
 
         dbconn = New MySqlConnection(mysqldb.ConnStr)
-        Dim sql, dram, unit As Decimal
+        Dim foreignAmount, cashAmount, unit As Decimal
         dbcomm = New MySqlCommand
         dbconn2 = New MySqlConnection(mysqldb.ConnStr)
         dbcomm2 = New MySqlCommand
@@ -279,15 +279,15 @@ Partial Public Class trans
 
 
             dbread = dbcomm2.ExecuteReader
-            ' With several matching rows the last one wins. With none, dram, sql and unit stay 0.
+            ' With several matching rows the last one wins. With none, cashAmount, foreignAmount and unit stay 0.
             While dbread.Read
                 ' A DBNull column becomes an empty string, and converting that to Decimal throws
                 ' InvalidCastException.
-                dram = dbread.Item("DEBITED").ToString
-                sql = dbread.Item("DEBITEDs").ToString
+                cashAmount = dbread.Item("DEBITED").ToString
+                foreignAmount = dbread.Item("DEBITEDs").ToString
                 ' Decimal division throws DivideByZeroException when DEBITEDs is 0. Example:
                 ' DEBITED 1000 and DEBITEDs 80 give unit 12.5.
-                unit = dram / sql
+                unit = cashAmount / foreignAmount
             End While
         End With
         dbcomm2.Dispose()
@@ -304,21 +304,21 @@ Partial Public Class trans
         dbcomm20.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
         dbcomm20.Parameters.AddWithValue("@sold", False)
         ' TDATE is the invoice date, not the current date.
-        dbcomm20.Parameters.AddWithValue("@TDATE", disdd)
+        dbcomm20.Parameters.AddWithValue("@TDATE", sqlDate)
         dbcomm20.Parameters.AddWithValue("@CUSTOMER_TYPE", "inhouse")
         dbcomm20.Parameters.AddWithValue("@TRANSACTION_TYPE", "transfer")
         dbcomm20.Parameters.AddWithValue("@ID_NO", "in0000")
         dbcomm20.Parameters.AddWithValue("@SALES_OPTION", True)
         dbcomm20.Parameters.AddWithValue("@tcurrency", bcurrency.Text)
-        dbcomm20.Parameters.AddWithValue("@QTY", dram)
+        dbcomm20.Parameters.AddWithValue("@QTY", cashAmount)
         dbcomm20.Parameters.AddWithValue("@fee", unit)
-        dbcomm20.Parameters.AddWithValue("@AMOUNT", sql)
+        dbcomm20.Parameters.AddWithValue("@AMOUNT", foreignAmount)
         dbcomm20.Parameters.AddWithValue("@VAT_AMOUNT", 0)
         dbcomm20.Parameters.AddWithValue("@commission", 0)
         dbcomm20.Parameters.AddWithValue("@hideratE", unit)
-        dbcomm20.Parameters.AddWithValue("@PULA", dram)
+        dbcomm20.Parameters.AddWithValue("@PULA", cashAmount)
         dbcomm20.Parameters.AddWithValue("@RNDOFF", 0)
-        dbcomm20.Parameters.AddWithValue("@TOTAL", dram)
+        dbcomm20.Parameters.AddWithValue("@TOTAL", cashAmount)
         dbcomm20.Parameters.AddWithValue("@Ttime", CTTIME.Value)
         dbcomm20.Parameters.AddWithValue("@USER", Login.UsernameTextBox.Text)
         dbcomm20.Parameters.AddWithValue("@DISC", "")
@@ -326,7 +326,7 @@ Partial Public Class trans
         dbcomm20.Parameters.AddWithValue("@CONTACT", "000")
         dbcomm20.Parameters.AddWithValue("@Custname", "Outward reversal")
         dbcomm20.Parameters.AddWithValue("@soldfig", 0)
-        dbcomm20.Parameters.AddWithValue("@bal", sql)
+        dbcomm20.Parameters.AddWithValue("@bal", foreignAmount)
         dbcomm20.Parameters.AddWithValue("@ACCT", bfrom.Text)
         dbcomm20.Parameters.AddWithValue("@ACCT1", bto.Text)
         dbcomm20.Parameters.AddWithValue("@Termid", Login.Termid.Text)
