@@ -119,23 +119,23 @@ gg:
         Dim TXpaccount As String = ""
         Dim TXInvoicedate As DateTime
         Dim invtype As String = ""
-        Dim cash1 As Decimal : cash1 = 0
+        Dim cashValue As Decimal : cashValue = 0
         Dim bcon As New MySqlConnection(ConnStr)
         Dim bcmd As New MySqlCommand
         bcmd.Connection = bcon
         Dim constr As New MySqlConnection(ConnStr)
         Dim sqlcom As New MySqlCommand
         Dim conn As New MySqlConnection(ConnStr)
-        Dim BBB As New MySqlCommand
+        Dim debitCmd As New MySqlCommand
 
-        Dim RREMARKS As String
+        Dim transferRemarks As String
         Dim sqlDReader1 As MySqlDataReader
-        RREMARKS = ""
-        BBB.Connection = conn
-        BBB = New MySqlCommand("SELECT * FROM ACCT_TRANSACTIONS WHERE INVOICE_NO =@inv AND BANKING='DEBIT'", conn)
-        BBB.Parameters.AddWithValue("@inv", txtinvoiceno.Text)
+        transferRemarks = ""
+        debitCmd.Connection = conn
+        debitCmd = New MySqlCommand("SELECT * FROM ACCT_TRANSACTIONS WHERE INVOICE_NO =@inv AND BANKING='DEBIT'", conn)
+        debitCmd.Parameters.AddWithValue("@inv", txtinvoiceno.Text)
         If conn.State = ConnectionState.Closed Then conn.Open()
-        sqlDReader1 = BBB.ExecuteReader
+        sqlDReader1 = debitCmd.ExecuteReader
         Do While sqlDReader1.Read
             STFOUND = True
             STINV = sqlDReader1("INVOICE_NO").ToString
@@ -144,11 +144,11 @@ gg:
             ' DEBITEDs holds the amount in the transfer currency and DEBITED the cash value; their
             ' ratio gives the rate.
             TXpamount = sqlDReader1("DEBITEDs").ToString
-            cash1 = sqlDReader1("DEBITED").ToString
+            cashValue = sqlDReader1("DEBITED").ToString
             TXaccountname = sqlDReader1("ACCOUNT_NAME").ToString
             TXpaccount = sqlDReader1("PR").ToString
             invtype = sqlDReader1("TYPE").ToString
-            RREMARKS = sqlDReader1("tremaks").ToString
+            transferRemarks = sqlDReader1("tremaks").ToString
             status3.Text = "Active Transaction"
             ' Only the first matching DEBIT row is used.
             Exit Do
@@ -173,11 +173,11 @@ gg:
                 TXInvoicedate = sqlDReader("TRANSACTION_DATE").ToString
                 TXpcurrency = sqlDReader("DESCR").ToString
                 TXpamount = sqlDReader("DEBITEDs").ToString
-                cash1 = sqlDReader("DEBITED").ToString
+                cashValue = sqlDReader("DEBITED").ToString
                 TXaccountname = sqlDReader("ACCOUNT_NAME").ToString
                 TXpaccount = sqlDReader("PR").ToString
                 invtype = sqlDReader("TYPE").ToString
-                RREMARKS = sqlDReader("tremaks").ToString
+                transferRemarks = sqlDReader("tremaks").ToString
                 status3.Text = "Reversed"
                 Exit Do
             Loop
@@ -194,12 +194,12 @@ gg:
             bfrom.Text = TXpaccount
             bto.Text = TXaccountname
             btype.Text = invtype
-            bremarks.Text = RREMARKS
+            bremarks.Text = transferRemarks
             lfrom.Text = invtype & " " & bcurrency.Text & " from"
         End If
         ' A zero in either value shows a rate of 1 instead of dividing by zero. Otherwise, for
         ' example, 3700 / 1000 gives 3.7.
-        If cash1 = Nothing Or TXpamount = Nothing Then brate.Text = 1 Else brate.Text = cash1 / TXpamount
+        If cashValue = Nothing Or TXpamount = Nothing Then brate.Text = 1 Else brate.Text = cashValue / TXpamount
         dpreview()
 
     End Sub
