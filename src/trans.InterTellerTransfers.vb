@@ -14,13 +14,13 @@ Partial Public Class trans
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader
         Dim exists As Boolean
         exists = False
-        Dim sr1, br1, com, bcom, vat, klock
+        Dim sr1, br1, com, bcom, vat, rateLockPct
         sr1 = 0
         br1 = 0
         com = 0
         bcom = 0
         vat = 0
-        klock = 0
+        rateLockPct = 0
         Dim format As Boolean
 
         ' Each payment type reads its own rate pair. Cash uses SRATE1/BRATE1, Cheque uses 2, Non
@@ -43,7 +43,7 @@ Partial Public Class trans
                 com = banklist.Item("COMMISSION").ToString
                 bcom = banklist.Item("bCOMMISSION").ToString
                 vat = banklist.Item("VAT_PERCENT").ToString
-                klock = banklist.Item("ratelock").ToString
+                rateLockPct = banklist.Item("ratelock").ToString
                 format = banklist.Item("FORMAT")
                 exists = True
             End While
@@ -70,7 +70,7 @@ Partial Public Class trans
                 com = banklist.Item("COMMISSION").ToString
                 bcom = banklist.Item("bCOMMISSION").ToString
                 vat = banklist.Item("VAT_PERCENT").ToString
-                klock = banklist.Item("ratelock").ToString
+                rateLockPct = banklist.Item("ratelock").ToString
                 format = banklist.Item("FORMAT")
                 exists = True
 
@@ -101,7 +101,7 @@ Partial Public Class trans
                 com = banklist1.Item("COMMISSION").ToString
                 bcom = banklist1.Item("bCOMMISSION").ToString
                 vat = banklist1.Item("VAT_PERCENT").ToString
-                klock = banklist1.Item("ratelock").ToString
+                rateLockPct = banklist1.Item("ratelock").ToString
                 format = banklist1.Item("FORMAT")
                 exists = True
             End While
@@ -119,7 +119,7 @@ Partial Public Class trans
                 com = banklist2.Item("COMMISSION").ToString
                 bcom = banklist2.Item("bCOMMISSION").ToString
                 vat = banklist2.Item("VAT_PERCENT").ToString
-                klock = banklist2.Item("ratelock").ToString
+                rateLockPct = banklist2.Item("ratelock").ToString
                 format = banklist2.Item("FORMAT")
                 exists = True
             End While
@@ -139,7 +139,7 @@ Partial Public Class trans
             tscom.Text = com
             tbcom.Text = bcom
             tvat.Text = vat
-            ratelock.Text = klock
+            ratelock.Text = rateLockPct
         Else
             trformats.Text = "Forex stock to Local currency"
             tsrate.Text = sr1
@@ -147,7 +147,7 @@ Partial Public Class trans
             tscom.Text = com
             tbcom.Text = bcom
             tvat.Text = vat
-            ratelock.Text = klock
+            ratelock.Text = rateLockPct
         End If
         ' No matching currency row, or a payment type outside the four, leaves neutral values:
         ' both rates 1, and commissions, VAT and ratelock 0. These overwrite whatever the format
@@ -323,8 +323,8 @@ Partial Public Class trans
 
         ' The date is parsed before the empty-field checks and outside any Try, so text not in
         ' dd/MM/yyyy form throws here.
-        Dim dateS1 As Date = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-        Dim trans As String = dateS1.ToString("yyyy-MM-dd")
+        Dim pickedDate As Date = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim sqlDate As String = pickedDate.ToString("yyyy-MM-dd")
 
         Dim conn3 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
         Dim com1 As New MySql.Data.MySqlClient.MySqlCommand
@@ -368,7 +368,7 @@ Partial Public Class trans
         com.Connection = conn1
         com = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,CREDITED,CREDITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,termid,upload,intert,user,tremaks)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@CREDITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@termid,@upload,@intert,@user,@tremaks)", conn1)
         com.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-        com.Parameters.AddWithValue("@TRANSACTION_DATE", trans)
+        com.Parameters.AddWithValue("@TRANSACTION_DATE", sqlDate)
         com.Parameters.AddWithValue("@DESCR", tcurrency.Text)
         ' The same amount goes to both CREDITED and CREDITEDs.
         com.Parameters.AddWithValue("@CREDITED", tamount.Text)
@@ -481,8 +481,8 @@ Partial Public Class trans
             ireceive.Enabled = False
 
             ' invoicedate.Text must be exactly dd/MM/yyyy, and the database gets yyyy-MM-dd.
-            Dim dateS1 As Date = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-            Dim trans As String = dateS1.ToString("yyyy-MM-dd")
+            Dim pickedDate As Date = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+            Dim sqlDate As String = pickedDate.ToString("yyyy-MM-dd")
 
             Dim conn1 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
 
@@ -520,7 +520,7 @@ Partial Public Class trans
             ' DEBITEDs, so this row is the debit side of the same amount.
             com = New MySql.Data.MySqlClient.MySqlCommand("INSERT INTO ACCT_TRANSACTIONS (INVOICE_NO,TRANSACTION_DATE,DESCR,DEBITED,DEBITEDs,ACCOUNT_NAME,bBY,BANKING,PR,Type,termid,upload,intert,user,tremaks)VALUES (@INVOICE_NO, @TRANSACTION_DATE,@DESCR,@CREDITED,@CREDITEDs,@ACCOUNT_NAME,@BY,@BANKING,@PR,@Type,@termid,@upload,@intert,@user,@tremaks)", conn1)
             com.Parameters.AddWithValue("@INVOICE_NO", txtinvoiceno.Text)
-            com.Parameters.AddWithValue("@TRANSACTION_DATE", trans)
+            com.Parameters.AddWithValue("@TRANSACTION_DATE", sqlDate)
             com.Parameters.AddWithValue("@DESCR", tcurrency.Text)
             com.Parameters.AddWithValue("@CREDITED", tamount.Text)
             com.Parameters.AddWithValue("@CREDITEDs", tamount.Text)
@@ -659,12 +659,12 @@ Partial Public Class trans
             End If
             reader2 = command2.ExecuteReader
             While reader2.Read
-                Dim sim As String = reader2.Item("INVOICE_NO").ToString
+                Dim outInvoice As String = reader2.Item("INVOICE_NO").ToString
                 ' The out row and its "Interteller in" row share INVOICE_NO, so a count of 1 means
                 ' the transfer was marked received but no in row was written. The out row is set
                 ' back to 'interwait' so that it is offered again.
                 command3 = New MySql.Data.MySqlClient.MySqlCommand("SELECT count(pr) FROM ACCT_TRANSACTIONS WHERE  INVOICE_NO=@invoice ", conn1)
-                command3.Parameters.AddWithValue("@invoice", sim)
+                command3.Parameters.AddWithValue("@invoice", outInvoice)
                 If conn1.State = ConnectionState.Closed Then
                     conn1.Open()
                 End If
@@ -672,11 +672,11 @@ Partial Public Class trans
                 reader = command3.ExecuteReader
 
                 While reader.Read
-                    Dim cc As Integer = reader(0)
-                    If cc = 1 Then
+                    Dim rowCount As Integer = reader(0)
+                    If rowCount = 1 Then
                         command1.Connection = conn
                         command1 = New MySql.Data.MySqlClient.MySqlCommand("UPDATE ACCT_TRANSACTIONS SET bby = 'interwait' WHERE INVOICE_NO=@invoice", conn)
-                        command1.Parameters.AddWithValue("@invoice", sim)
+                        command1.Parameters.AddWithValue("@invoice", outInvoice)
                         If conn.State = ConnectionState.Closed Then
                             conn.Open()
                         End If
