@@ -64,19 +64,19 @@ Public Class cstruct
 
 
         ''' re-ENTER NEW RECORDS
-        Dim rw() As DataGridViewRow
-        Dim sq As Integer
+        Dim bandRows() As DataGridViewRow
+        Dim rowIndex As Integer
 
         ' The grid's rows but its new row; rows deleted in the grid are gone from it.
-        rw = CstructureDataGridView.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToArray()
-        sq = rw.Count
+        bandRows = CstructureDataGridView.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).ToArray()
+        rowIndex = bandRows.Count
         ' Rows go in last first; loading sorts by cfrom anyway.
-        While sq > 0
-            sq -= 1
+        While rowIndex > 0
+            rowIndex -= 1
             cmd.CommandText = " INSERT INTO comstruct (cfrom,cto, com) VALUES (@cfrom,@cto,@com)"
-            cmd.Parameters.AddWithValue("@cfrom", rw(sq).Cells(0).Value)
-            cmd.Parameters.AddWithValue("@cto", rw(sq).Cells(1).Value)
-            cmd.Parameters.AddWithValue("@com", rw(sq).Cells(2).Value)
+            cmd.Parameters.AddWithValue("@cfrom", bandRows(rowIndex).Cells(0).Value)
+            cmd.Parameters.AddWithValue("@cto", bandRows(rowIndex).Cells(1).Value)
+            cmd.Parameters.AddWithValue("@com", bandRows(rowIndex).Cells(2).Value)
             Try
                 cmd.ExecuteNonQuery()
             Catch
