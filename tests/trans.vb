@@ -59,7 +59,7 @@ Public Class transjobs
 
     ''' <summary>
     ''' A cash purchase from the till into "Foreign currency", its rows written as CPROCESS
-    ''' (trans.5.vb) writes them, with no commission and no rounding; FEE holds the rate paid.
+    ''' (trans.Purchase.vb) writes them, with no commission and no rounding; FEE holds the rate paid.
     ''' </summary>
     Public Shared Sub purchase(ByVal inv As String, ByVal cur As String, ByVal foreign As Decimal, ByVal rate As Decimal)
         Dim local = foreign * rate, day = Today.ToString("yyyy-MM-dd")
