@@ -25,7 +25,7 @@ Partial Public Class Login
         Dim slotFound As Boolean = False
         Dim isHome As Boolean = False
         Dim slotNo As Decimal = 9
-        Dim possymc As String = "non"
+        Dim currencySymbol As String = "non"
 
         sletterhd()
         Dim slotBalance As Decimal = 0
@@ -65,7 +65,7 @@ Partial Public Class Login
         s1.Dispose()
         constr.Dispose()
 
-        Dim purchvar As String
+        Dim varName As String
         Dim openingName As String
         Dim ParamList1 = New List(Of ReportParameter)()
         pcash = New List(Of ReportParameter)()
@@ -81,7 +81,7 @@ Partial Public Class Login
         ' report definition must declare all of them for slots 1 to 9.
         While (slotNo) >= (1)
 
-            purchvar = "var" & slotNo
+            varName = "var" & slotNo
             openingName = "op" & slotNo
             closingName = "cl" & slotNo
             pcashvar = "purch" & slotNo
@@ -91,13 +91,13 @@ Partial Public Class Login
             spcurr = New MySqlCommand()
             spcurr.Connection = constrpcurr
             spcurr.CommandText = "SELECT * FROM mcurrency WHERE var = @var "
-            spcurr.Parameters.AddWithValue("@var", purchvar)
+            spcurr.Parameters.AddWithValue("@var", varName)
             If (constrpcurr.State = ConnectionState.Closed) Then
                 constrpcurr.Open()
             End If
             Dim currencyReader As MySqlDataReader = spcurr.ExecuteReader()
             While currencyReader.Read()
-                possymc = currencyReader("currency_symbol").ToString()
+                currencySymbol = currencyReader("currency_symbol").ToString()
                 ' This relies on VB's implicit string-to-Boolean conversion. "True", "False" and
                 ' numeric text convert, and any other text throws InvalidCastException.
                 isHome = currencyReader("home").ToString()
@@ -223,7 +223,7 @@ Partial Public Class Login
                         dsNewRow("" & DVAR & "") = 0
                         ' Val returns 0 for a NULL amount, since the reader's ToString gives no
                         ' digits. The row is still listed.
-                        dsNewRow("" & purchvar & "") = Val(chqdpReader("credited").ToString())
+                        dsNewRow("" & varName & "") = Val(chqdpReader("credited").ToString())
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
                     End While
 
@@ -248,7 +248,7 @@ Partial Public Class Login
                         dsNewRow("INVOICENO") = chqwReader("INVOICE_NO").ToString()
                         dsNewRow("custname") = chqwReader("pr").ToString()
                         dsNewRow("" & DVAR & "") = 0
-                        dsNewRow("" & purchvar & "") = Val(chqwReader("debited").ToString())
+                        dsNewRow("" & varName & "") = Val(chqwReader("debited").ToString())
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
                     End While
 
@@ -268,9 +268,9 @@ Partial Public Class Login
                         constr2pc.Open()
                     End If
                     ' descr holds the currency symbol for foreign currency rows, which is why
-                    ' possymc is passed as @sym.
+                    ' currencySymbol is passed as @sym.
                     s2c.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date < @sdate"
-                    s2c.Parameters.AddWithValue("@sym", possymc)
+                    s2c.Parameters.AddWithValue("@sym", currencySymbol)
                     s2c.Parameters.AddWithValue("@sdate", sdate1)
                     If (Convert.IsDBNull(s2c.ExecuteScalar())) Then
                         foreignCredit = 0
@@ -308,7 +308,7 @@ Partial Public Class Login
                         constr2pc2.Open()
                     End If
                     s2c2.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME='Foreign currency' AND descr= @sym and transaction_date <= @edate"
-                    s2c2.Parameters.AddWithValue("@sym", possymc)
+                    s2c2.Parameters.AddWithValue("@sym", currencySymbol)
                     s2c2.Parameters.AddWithValue("@edate", edate1)
                     If (Convert.IsDBNull(s2c2.ExecuteScalar())) Then
                         foreignCredit = 0
@@ -339,7 +339,7 @@ Partial Public Class Login
 
                 End If
                 ' varN carries the currency symbol for this slot.
-                ParamList1.Add(New ReportParameter("" & purchvar & "", possymc))
+                ParamList1.Add(New ReportParameter("" & varName & "", currencySymbol))
                 Reportdaily.LocalReport.SetParameters(ParamList1)
 
                 Dim contr3 As New MySqlConnection(mysqldb.ConnStr)
@@ -348,7 +348,7 @@ Partial Public Class Login
                 ' AND binds tighter than OR in MySQL, so each OR branch repeats every filter. A
                 ' new condition must be added to both branches, or the other branch ignores it.
                 sopt3.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Withdraw' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer in' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
-                sopt3.Parameters.AddWithValue("@sym", possymc)
+                sopt3.Parameters.AddWithValue("@sym", currencySymbol)
                 sopt3.Parameters.AddWithValue("@sdate", sdate1)
                 sopt3.Parameters.AddWithValue("@edate", edate1)
                 If (contr3.State = ConnectionState.Closed) Then
@@ -365,7 +365,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Add " & foreignWithdrawReader("type").ToString()
                     dsNewRow("INVOICENO") = foreignWithdrawReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(foreignWithdrawReader("Debiteds").ToString())
+                    dsNewRow("" & varName & "") = Val(foreignWithdrawReader("Debiteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
@@ -381,7 +381,7 @@ Partial Public Class Login
                 ' up withdrawals and transfers in that were booked against the local till under
                 ' this currency's symbol.
                 sopt33.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Withdraw' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer in' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
-                sopt33.Parameters.AddWithValue("@sym", possymc)
+                sopt33.Parameters.AddWithValue("@sym", currencySymbol)
                 sopt33.Parameters.AddWithValue("@sdate", sdate1)
                 sopt33.Parameters.AddWithValue("@edate", edate1)
                 If (contr33.State = ConnectionState.Closed) Then
@@ -395,7 +395,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Add " & localWithdrawReader("type").ToString()
                     dsNewRow("INVOICENO") = localWithdrawReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(localWithdrawReader("Debiteds").ToString())
+                    dsNewRow("" & varName & "") = Val(localWithdrawReader("Debiteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
@@ -408,7 +408,7 @@ Partial Public Class Login
                 Dim sopt33d As New MySqlCommand()
                 sopt33d.Connection = contr33d
                 sopt33d.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Deposit' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer out' and ACCOUNT_NAME='Foreign currency'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
-                sopt33d.Parameters.AddWithValue("@sym", possymc)
+                sopt33d.Parameters.AddWithValue("@sym", currencySymbol)
                 sopt33d.Parameters.AddWithValue("@sdate", sdate1)
                 sopt33d.Parameters.AddWithValue("@edate", edate1)
                 If (contr33d.State = ConnectionState.Closed) Then
@@ -422,7 +422,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Less " & foreignDepositReader("type").ToString()
                     dsNewRow("INVOICENO") = foreignDepositReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(foreignDepositReader("crediteds").ToString())
+                    dsNewRow("" & varName & "") = Val(foreignDepositReader("crediteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
@@ -436,7 +436,7 @@ Partial Public Class Login
                 ' Three fully filtered OR branches. Pay out is taken only from the local till,
                 ' never from the foreign currency account.
                 sopt33dh.CommandText = "SELECT * FROM ACCT_TRANSACTIONS WHERE  type='Deposit' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Transfer out' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate or type='Pay out' and ACCOUNT_NAME='Local currency @ till'  AND descr = @sym and  transaction_date >= @sdate and  transaction_date <= @edate"
-                sopt33dh.Parameters.AddWithValue("@sym", possymc)
+                sopt33dh.Parameters.AddWithValue("@sym", currencySymbol)
                 sopt33dh.Parameters.AddWithValue("@sdate", sdate1)
                 sopt33dh.Parameters.AddWithValue("@edate", edate1)
                 If (contr33dh.State = ConnectionState.Closed) Then
@@ -450,7 +450,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Less " & localDepositReader("type").ToString()
                     dsNewRow("INVOICENO") = localDepositReader("INVOICE_NO").ToString()
                     dsNewRow("" & DVAR & "") = 0
-                    dsNewRow("" & purchvar & "") = Val(localDepositReader("crediteds").ToString())
+                    dsNewRow("" & varName & "") = Val(localDepositReader("crediteds").ToString())
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
@@ -464,30 +464,30 @@ Partial Public Class Login
                 ' date(Tdate) drops the time part, so purchases at any time on the end date fall
                 ' inside the range. Rows with TRANSACTION_TYPE 'transfer' are left out.
                 spurch.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE  STATUS ='ACTIVE' and TRANSACTION_TYPE <>'transfer' AND Tcurrency = @sym and date(Tdate) >= @sdate and date(Tdate) <= @edate"
-                spurch.Parameters.AddWithValue("@sym", possymc)
+                spurch.Parameters.AddWithValue("@sym", currencySymbol)
                 spurch.Parameters.AddWithValue("@sdate", sdate1)
                 spurch.Parameters.AddWithValue("@edate", edate1)
                 If (contra1.State = ConnectionState.Closed) Then
                     contra1.Open()
                 End If
-                Dim dr112 As MySqlDataReader = spurch.ExecuteReader()
-                While dr112.Read()
+                Dim purchaseReader As MySqlDataReader = spurch.ExecuteReader()
+                While purchaseReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = dr112("TDATE").ToString()
+                    dsNewRow("TDATE") = purchaseReader("TDATE").ToString()
                     dsNewRow("Trans") = "Add Purchases"
-                    dsNewRow("INVOICENO") = dr112("INVOICE_NO").ToString()
-                    dsNewRow("custname") = dr112("custname").ToString()
+                    dsNewRow("INVOICENO") = purchaseReader("INVOICE_NO").ToString()
+                    dsNewRow("custname") = purchaseReader("custname").ToString()
                     ' TOTAL goes in the home-currency column and amount goes in this slot's
                     ' currency column.
-                    dsNewRow("" & DVAR & "") = dr112("TOTAL").ToString()
-                    dsNewRow("" & purchvar & "") = dr112("amount").ToString()
+                    dsNewRow("" & DVAR & "") = purchaseReader("TOTAL").ToString()
+                    dsNewRow("" & varName & "") = purchaseReader("amount").ToString()
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contra1.Close()
                 spurch.Dispose()
-                dr112.Dispose()
+                purchaseReader.Dispose()
                 contra1.Dispose()
 
                 Dim contra12 As New MySqlConnection(mysqldb.ConnStr)
@@ -496,28 +496,28 @@ Partial Public Class Login
                 ' Reversed purchases are matched only by STATUS, symbol and date, with no
                 ' TRANSACTION_TYPE filter.
                 spurch2.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE  STATUS ='Reversed' AND Tcurrency = @sym and Tdate >= @sdate and Tdate <= @edate"
-                spurch2.Parameters.AddWithValue("@sym", possymc)
+                spurch2.Parameters.AddWithValue("@sym", currencySymbol)
                 spurch2.Parameters.AddWithValue("@sdate", sdate1)
                 spurch2.Parameters.AddWithValue("@edate", edate1)
                 If (contra12.State = ConnectionState.Closed) Then
                     contra12.Open()
                 End If
-                Dim dr1122 As MySqlDataReader = spurch2.ExecuteReader()
-                While dr1122.Read()
+                Dim reversedPurchaseReader As MySqlDataReader = spurch2.ExecuteReader()
+                While reversedPurchaseReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = dr1122("TDATE").ToString()
+                    dsNewRow("TDATE") = reversedPurchaseReader("TDATE").ToString()
                     dsNewRow("Trans") = "Reversed Purchases"
-                    dsNewRow("INVOICENO") = dr1122("INVOICE_NO").ToString()
-                    dsNewRow("custname") = dr1122("custname").ToString()
-                    dsNewRow("" & DVAR & "") = dr1122("TOTAL").ToString()
-                    dsNewRow("" & purchvar & "") = dr1122("amount").ToString()
+                    dsNewRow("INVOICENO") = reversedPurchaseReader("INVOICE_NO").ToString()
+                    dsNewRow("custname") = reversedPurchaseReader("custname").ToString()
+                    dsNewRow("" & DVAR & "") = reversedPurchaseReader("TOTAL").ToString()
+                    dsNewRow("" & varName & "") = reversedPurchaseReader("amount").ToString()
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contra12.Close()
                 spurch2.Dispose()
-                dr1122.Dispose()
+                reversedPurchaseReader.Dispose()
                 contra12.Dispose()
                 Dim contra0 As New MySqlConnection(mysqldb.ConnStr)
                 Dim ssusal As New MySqlCommand()
@@ -525,55 +525,55 @@ Partial Public Class Login
                 ' Active sales fill the same two columns as purchases, with TOTAL in the
                 ' home-currency column and amount in this slot's column.
                 ssusal.CommandText = "SELECT * FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'ACTIVE' AND Tcurrency = @sym and Tdate >= @sdate AND Tdate <= @edate"
-                ssusal.Parameters.AddWithValue("@sym", possymc)
+                ssusal.Parameters.AddWithValue("@sym", currencySymbol)
                 ssusal.Parameters.AddWithValue("@sdate", sdate1)
                 ssusal.Parameters.AddWithValue("@edate", edate1)
                 If (contra0.State = ConnectionState.Closed) Then
                     contra0.Open()
                 End If
-                Dim drd As MySqlDataReader = ssusal.ExecuteReader()
-                While drd.Read()
+                Dim salesReader As MySqlDataReader = ssusal.ExecuteReader()
+                While salesReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = drd("TDATE").ToString()
+                    dsNewRow("TDATE") = salesReader("TDATE").ToString()
                     dsNewRow("Trans") = "Less sales"
-                    dsNewRow("INVOICENO") = drd("INVOICE_NO").ToString()
-                    dsNewRow("custname") = drd("custname").ToString()
-                    dsNewRow("" & DVAR & "") = drd("TOTAL").ToString()
-                    dsNewRow("" & purchvar & "") = drd("amount").ToString()
+                    dsNewRow("INVOICENO") = salesReader("INVOICE_NO").ToString()
+                    dsNewRow("custname") = salesReader("custname").ToString()
+                    dsNewRow("" & DVAR & "") = salesReader("TOTAL").ToString()
+                    dsNewRow("" & varName & "") = salesReader("amount").ToString()
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contra0.Close()
                 ssusal.Dispose()
-                drd.Dispose()
+                salesReader.Dispose()
                 contra0.Dispose()
                 Dim contra02 As New MySqlConnection(mysqldb.ConnStr)
                 Dim ssusal2 As New MySqlCommand()
                 ssusal2.Connection = contra02
                 ssusal2.CommandText = "SELECT * FROM sales_TRANSACTION_CURRENCY WHERE  STATUS = 'Reversed' AND Tcurrency = @sym and Tdate >= @sdate AND Tdate <= @edate"
-                ssusal2.Parameters.AddWithValue("@sym", possymc)
+                ssusal2.Parameters.AddWithValue("@sym", currencySymbol)
                 ssusal2.Parameters.AddWithValue("@sdate", sdate1)
                 ssusal2.Parameters.AddWithValue("@edate", edate1)
                 If (contra02.State = ConnectionState.Closed) Then
                     contra02.Open()
                 End If
-                Dim drd2 As MySqlDataReader = ssusal2.ExecuteReader()
-                While drd2.Read()
+                Dim reversedSalesReader As MySqlDataReader = ssusal2.ExecuteReader()
+                While reversedSalesReader.Read()
 
                     dsNewRow = Pcurrtrans.purch.NewRow()
-                    dsNewRow("TDATE") = drd2("TDATE").ToString()
+                    dsNewRow("TDATE") = reversedSalesReader("TDATE").ToString()
                     dsNewRow("Trans") = "Reversed sales"
-                    dsNewRow("INVOICENO") = drd2("INVOICE_NO").ToString()
-                    dsNewRow("custname") = drd2("custname").ToString()
-                    dsNewRow("" & DVAR & "") = drd2("TOTAL").ToString()
-                    dsNewRow("" & purchvar & "") = drd2("amount").ToString()
+                    dsNewRow("INVOICENO") = reversedSalesReader("INVOICE_NO").ToString()
+                    dsNewRow("custname") = reversedSalesReader("custname").ToString()
+                    dsNewRow("" & DVAR & "") = reversedSalesReader("TOTAL").ToString()
+                    dsNewRow("" & varName & "") = reversedSalesReader("amount").ToString()
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 End While
 
                 contra02.Close()
                 ssusal2.Dispose()
-                drd2.Dispose()
+                reversedSalesReader.Dispose()
                 contra02.Dispose()
 
 
