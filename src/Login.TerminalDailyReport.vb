@@ -36,7 +36,7 @@ Partial Public Class Login
 
         Dim closingName As String
         Dim openingName As String
-        Dim varchar As String
+        Dim varName As String
 
         Dim ccurrency As New List(Of ReportParameter)()
         Dim coldet As New List(Of ReportParameter)()
@@ -67,7 +67,7 @@ Partial Public Class Login
 
         ' Slots are visited in descending order, so rows are added to the table slot 9 first.
         While cc >= 1
-            varchar = "var" & cc
+            varName = "var" & cc
             openingName = "op" & cc
             closingName = "cl" & cc
 
@@ -76,7 +76,7 @@ Partial Public Class Login
             Dim sqlCom As New MySqlCommand
             Dim myConnecte As New MySqlConnection(ConnStr)
             sqlCom.Connection = myConnecte
-            sqlCom.Parameters.AddWithValue("@var", varchar)
+            sqlCom.Parameters.AddWithValue("@var", varName)
             sqlCom.CommandText = "SELECT * FROM mcurrency WHERE var =@var "
             If myConnecte.State = ConnectionState.Closed Then
                 myConnecte.Open()
@@ -100,7 +100,7 @@ Partial Public Class Login
             If slotFound = False Then
             Else
 
-                ccurrency.Add(New ReportParameter("" + varchar + "", currencySymbol))
+                ccurrency.Add(New ReportParameter("" + varName + "", currencySymbol))
                 ' Each pass adds one entry and hands SetParameters the whole list, so earlier
                 ' slots' values are sent again with the new one.
                 Reportdaily.LocalReport.SetParameters(ccurrency)
@@ -195,7 +195,7 @@ Partial Public Class Login
                         dsNewRow("" + DVAR + "") = 0
                         ' Val reads the leading number and stops at the first character it cannot
                         ' parse. An empty value gives 0.
-                        dsNewRow("" + varchar + "") = Val((chqdpReader.Item("credited")).ToString)
+                        dsNewRow("" + varName + "") = Val((chqdpReader.Item("credited")).ToString)
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
                     Loop
                     myConnected.Close()
@@ -221,7 +221,7 @@ Partial Public Class Login
                         dsNewRow("" + DVAR + "") = 0
                         ' Non-cash received rows take the debited column, while issued rows take
                         ' credited.
-                        dsNewRow("" + varchar + "") = Val((chqwReader.Item("debited")).ToString)
+                        dsNewRow("" + varName + "") = Val((chqwReader.Item("debited")).ToString)
                         Pcurrtrans.purch.Rows.Add(dsNewRow)
                     Loop
                     myConnectex.Close()
@@ -314,7 +314,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Add " + ((foreignWithdrawReader.Item("type")).ToString)
                     dsNewRow("INVOICENO") = CType((foreignWithdrawReader.Item("INVOICE_NO")).ToString, String)
                     dsNewRow("" + DVAR + "") = 0
-                    dsNewRow("" + varchar + "") = Val((foreignWithdrawReader.Item("Debiteds")).ToString)
+                    dsNewRow("" + varName + "") = Val((foreignWithdrawReader.Item("Debiteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectec.Close()
@@ -343,7 +343,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Add " + ((localWithdrawReader.Item("type")).ToString)
                     dsNewRow("INVOICENO") = CType((localWithdrawReader.Item("INVOICE_NO")).ToString, String)
                     dsNewRow("" + DVAR + "") = 0
-                    dsNewRow("" + varchar + "") = Val((localWithdrawReader.Item("Debiteds")).ToString)
+                    dsNewRow("" + varName + "") = Val((localWithdrawReader.Item("Debiteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectesa.Close()
@@ -371,7 +371,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Less " + ((foreignDepositReader.Item("type")).ToString)
                     dsNewRow("INVOICENO") = CType((foreignDepositReader.Item("INVOICE_NO")).ToString, String)
                     dsNewRow("" + DVAR + "") = 0
-                    dsNewRow("" + varchar + "") = Val((foreignDepositReader.Item("crediteds")).ToString)
+                    dsNewRow("" + varName + "") = Val((foreignDepositReader.Item("crediteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectes.Close()
@@ -397,7 +397,7 @@ Partial Public Class Login
                     dsNewRow("Trans") = "Less " + ((localDepositReader.Item("type")).ToString)
                     dsNewRow("INVOICENO") = CType((localDepositReader.Item("INVOICE_NO")).ToString, String)
                     dsNewRow("" + DVAR + "") = 0
-                    dsNewRow("" + varchar + "") = Val((localDepositReader.Item("crediteds")).ToString)
+                    dsNewRow("" + varName + "") = Val((localDepositReader.Item("crediteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectesz.Close()
@@ -428,7 +428,7 @@ Partial Public Class Login
                     ' TOTAL goes into the home-currency column and amount into this slot's
                     ' currency column.
                     dsNewRow("" + DVAR + "") = CType((purchaseReader.Item("TOTAL")).ToString, String)
-                    dsNewRow("" + varchar + "") = CType((purchaseReader.Item("amount")).ToString, String)
+                    dsNewRow("" + varName + "") = (purchaseReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectea.Close()
@@ -458,7 +458,7 @@ Partial Public Class Login
                     dsNewRow("INVOICENO") = (reversedPurchaseReader.Item("INVOICE_NO")).ToString
                     dsNewRow("custname") = CType((reversedPurchaseReader.Item("custname")).ToString, String)
                     dsNewRow("" + DVAR + "") = CType((reversedPurchaseReader.Item("TOTAL")).ToString, String)
-                    dsNewRow("" + varchar + "") = CType((reversedPurchaseReader.Item("amount")).ToString, String)
+                    dsNewRow("" + varName + "") = (reversedPurchaseReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectrp.Close()
@@ -488,7 +488,7 @@ Partial Public Class Login
                     dsNewRow("INVOICENO") = (salesReader.Item("INVOICE_NO")).ToString
                     dsNewRow("custname") = CType((salesReader.Item("custname")).ToString, String)
                     dsNewRow("" + DVAR + "") = CType((salesReader.Item("TOTAL")).ToString, String)
-                    dsNewRow("" + varchar + "") = CType((salesReader.Item("amount")).ToString, String)
+                    dsNewRow("" + varName + "") = (salesReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnecteba.Close()
@@ -515,7 +515,7 @@ Partial Public Class Login
                     dsNewRow("INVOICENO") = (reversedSalesReader.Item("INVOICE_NO")).ToString
                     dsNewRow("custname") = CType((reversedSalesReader.Item("custname")).ToString, String)
                     dsNewRow("" + DVAR + "") = CType((reversedSalesReader.Item("TOTAL")).ToString, String)
-                    dsNewRow("" + varchar + "") = CType((reversedSalesReader.Item("amount")).ToString, String)
+                    dsNewRow("" + varName + "") = (reversedSalesReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
                 myConnectebz.Close()
