@@ -12,12 +12,12 @@ Partial Public Class Login
     Private Sub mreturns()
         ' ParseExact throws FormatException unless the picker text is exactly dd/MM/yyyy, whatever
         ' the machine culture.
-        Dim sda As Date = DateTime.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
-        Dim eda As Date = DateTime.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim startDay As Date = DateTime.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
+        Dim endDay As Date = DateTime.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture)
         ' The yyyy-MM-dd strings are what the queries compare Tdate against, so both ends of the
         ' range are inclusive whole days.
-        Dim dfrom As String = sda.ToString("yyyy-MM-dd")
-        Dim dto As String = eda.ToString("yyyy-MM-dd")
+        Dim dfrom As String = startDay.ToString("yyyy-MM-dd")
+        Dim dto As String = endDay.ToString("yyyy-MM-dd")
         sletterhd()
         Dim parameters As List(Of Microsoft.Reporting.WinForms.ReportParameter)
         parameters = New List(Of Microsoft.Reporting.WinForms.ReportParameter)()
@@ -205,16 +205,16 @@ Partial Public Class Login
     ''' no date filter, so it covers every active purchase.
     ''' </summary>
     Private Sub unsoldstock()
-        Dim Databasee As MySqlConnection = New MySqlConnection(ConnStr)
-        Dim Commande As MySqlCommand = New MySqlCommand
-        Commande.Connection = Databasee
+        Dim unsoldConn As MySqlConnection = New MySqlConnection(ConnStr)
+        Dim unsoldCmd As MySqlCommand = New MySqlCommand
+        unsoldCmd.Connection = unsoldConn
         ' Cleared first so each run shows only the current stock.
         Pcurrtrans.unsold.Clear()
-        Commande.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE' and bal" _
+        unsoldCmd.CommandText = "SELECT * FROM PURCHASE_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE' and bal" _
             & " >0.1 and termid=@termid"
-        Commande.Parameters.AddWithValue("@termid", ctermid.Text)
-        Databasee.Open()
-        dr = Commande.ExecuteReader
+        unsoldCmd.Parameters.AddWithValue("@termid", ctermid.Text)
+        unsoldConn.Open()
+        dr = unsoldCmd.ExecuteReader
         While dr.Read
             Dim pdate As Date = Date.Parse(dr("TDATE").ToString)
 
@@ -238,10 +238,10 @@ Partial Public Class Login
 
             Pcurrtrans.unsold.Rows.Add(dsNewRow)
         End While
-        Databasee.Close()
-        Commande.Dispose()
+        unsoldConn.Close()
+        unsoldCmd.Dispose()
         dr.Dispose()
-        Databasee.Dispose()
+        unsoldConn.Dispose()
 
         accountViewer1.Visible = False
         tbViewer1.Visible = False
@@ -264,16 +264,16 @@ Partial Public Class Login
         Pcurrtrans.unsold.Clear()
         Dim dfrom As String = Date.ParseExact(sdate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")
         Dim dto As String = Date.ParseExact(edate.Text, "dd/MM/yyyy", CultureInfo.InvariantCulture).ToString("yyyy-MM-dd")
-        Dim Databasee As MySqlConnection = New MySqlConnection(ConnStr)
-        Dim Commande As MySqlCommand = New MySqlCommand
-        Commande.Connection = Databasee
-        Commande.CommandText = "SELECT * FROM " & If(pslname.Text = "Sales", "SALES", "PURCHASE") & "_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE'" _
+        Dim listConn As MySqlConnection = New MySqlConnection(ConnStr)
+        Dim listCmd As MySqlCommand = New MySqlCommand
+        listCmd.Connection = listConn
+        listCmd.CommandText = "SELECT * FROM " & If(pslname.Text = "Sales", "SALES", "PURCHASE") & "_TRANSACTION_CURRENCY WHERE STATUS ='ACTIVE'" _
             & " and termid=@termid and Tdate >=@dfrom and Tdate <=@dto"
-        Commande.Parameters.AddWithValue("@termid", ctermid.Text)
-        Commande.Parameters.AddWithValue("@dfrom", dfrom)
-        Commande.Parameters.AddWithValue("@dto", dto)
-        Databasee.Open()
-        dr = Commande.ExecuteReader
+        listCmd.Parameters.AddWithValue("@termid", ctermid.Text)
+        listCmd.Parameters.AddWithValue("@dfrom", dfrom)
+        listCmd.Parameters.AddWithValue("@dto", dto)
+        listConn.Open()
+        dr = listCmd.ExecuteReader
         While dr.Read
             dsNewRow = Pcurrtrans.unsold.NewRow
             dsNewRow("TDATE") = dr("TDATE").ToString
@@ -288,10 +288,10 @@ Partial Public Class Login
             dsNewRow("pequiv") = dr("qty")
             Pcurrtrans.unsold.Rows.Add(dsNewRow)
         End While
-        Databasee.Close()
-        Commande.Dispose()
+        listConn.Close()
+        listCmd.Dispose()
         dr.Dispose()
-        Databasee.Dispose()
+        listConn.Dispose()
 
         pslistReportViewer.Visible = True
         pslistReportViewer.RefreshReport()
