@@ -20,16 +20,16 @@ Partial Public Class Login
         Dim fromDate As String
         ' The picker text must be in dd/MM/yyyy form, or ParseExact throws. It is rewritten as
         ' yyyy-MM-dd for the date comparisons in MySQL.
-        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim startDay As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
-        Dim datt As DateTime
+        Dim endDay As DateTime
 
-        fromDate = dtt.ToString("yyyy-MM-dd")
+        fromDate = startDay.ToString("yyyy-MM-dd")
 
-        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        endDay = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
         Dim toDate As String
-        toDate = datt.ToString("yyyy-MM-dd")
+        toDate = endDay.ToString("yyyy-MM-dd")
 
         myconnection = New MySqlConnection(ConnStr)
         cmd = New MySqlCommand
@@ -116,63 +116,63 @@ Partial Public Class Login
 
             subcategory = accountRow("subcat").ToString
 
-            Dim myconnection22 = New MySqlConnection(ConnStr)
-            Dim cmd22 As New MySqlCommand
-            cmd22.Connection = myconnection22
-            myconnection22.Open()
+            Dim periodCreditConn = New MySqlConnection(ConnStr)
+            Dim periodCreditCmd As New MySqlCommand
+            periodCreditCmd.Connection = periodCreditConn
+            periodCreditConn.Open()
 
-            cmd22.Parameters.AddWithValue("@name", accountName)
-            cmd22.Parameters.AddWithValue("@sdate", fromDate)
-            cmd22.Parameters.AddWithValue("@edate", toDate)
-            cmd22.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate  and  transaction_date <= @edate "
+            periodCreditCmd.Parameters.AddWithValue("@name", accountName)
+            periodCreditCmd.Parameters.AddWithValue("@sdate", fromDate)
+            periodCreditCmd.Parameters.AddWithValue("@edate", toDate)
+            periodCreditCmd.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate  and  transaction_date <= @edate "
             ' SUM returns NULL when no rows match, so NULL is read as 0. ExecuteScalar runs the
             ' query a second time to fetch a non-null value.
-            If Convert.IsDBNull(cmd22.ExecuteScalar()) Then
+            If Convert.IsDBNull(periodCreditCmd.ExecuteScalar()) Then
                 periodCredit = 0
             Else
-                periodCredit = cmd22.ExecuteScalar()
+                periodCredit = periodCreditCmd.ExecuteScalar()
             End If
-            myconnection22.Close()
-            cmd22.Dispose()
-            myconnection22.Dispose()
+            periodCreditConn.Close()
+            periodCreditCmd.Dispose()
+            periodCreditConn.Dispose()
 
-            Dim myconnectionAA2 = New MySqlConnection(ConnStr)
-            Dim cmdAA2 As New MySqlCommand
-            cmdAA2.Connection = myconnectionAA2
-            myconnectionAA2.Open()
-            cmdAA2.Parameters.AddWithValue("@name", accountName)
-            cmdAA2.Parameters.AddWithValue("@sdate", fromDate)
-            cmdAA2.Parameters.AddWithValue("@edate", toDate)
+            Dim sumsConn = New MySqlConnection(ConnStr)
+            Dim sumsCmd As New MySqlCommand
+            sumsCmd.Connection = sumsConn
+            sumsConn.Open()
+            sumsCmd.Parameters.AddWithValue("@name", accountName)
+            sumsCmd.Parameters.AddWithValue("@sdate", fromDate)
+            sumsCmd.Parameters.AddWithValue("@edate", toDate)
             ' Credits before the start date. Together with the earlier debits they feed retained
             ' earnings, while the period sums feed net income.
-            cmdAA2.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate "
+            sumsCmd.CommandText = "SELECT SUM(CREDITED) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate "
 
-            If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
+            If Convert.IsDBNull(sumsCmd.ExecuteScalar()) Then
                 earlierCredit = 0
             Else
-                earlierCredit = cmdAA2.ExecuteScalar()
+                earlierCredit = sumsCmd.ExecuteScalar()
             End If
 
-            cmdAA2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate"
+            sumsCmd.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date<@sdate"
 
-            If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
+            If Convert.IsDBNull(sumsCmd.ExecuteScalar()) Then
                 earlierDebit = 0
             Else
-                earlierDebit = cmdAA2.ExecuteScalar()
+                earlierDebit = sumsCmd.ExecuteScalar()
             End If
 
-            cmdAA2.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate "
+            sumsCmd.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE intert=0 and ACCOUNT_NAME=@name and transaction_date>=@sdate and  transaction_date <= @edate "
 
-            If Convert.IsDBNull(cmdAA2.ExecuteScalar()) Then
+            If Convert.IsDBNull(sumsCmd.ExecuteScalar()) Then
                 periodDebit = 0
             Else
-                periodDebit = cmdAA2.ExecuteScalar()
+                periodDebit = sumsCmd.ExecuteScalar()
             End If
 
 
-            myconnectionAA2.Close()
-            cmdAA2.Dispose()
-            myconnectionAA2.Dispose()
+            sumsConn.Close()
+            sumsCmd.Dispose()
+            sumsConn.Dispose()
 
             totalEarlierCredit = totalEarlierCredit + earlierCredit
             totalEarlierDebit = totalEarlierDebit + earlierDebit
@@ -309,13 +309,13 @@ Partial Public Class Login
 
         Me.tbdst.ACCT_TRANSACTIONS.Clear()
 
-        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim datt As DateTime
+        Dim startDay As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim endDay As DateTime
         Dim fromDate As String
-        fromDate = dtt.ToString("yyyy-MM-dd")
-        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        fromDate = startDay.ToString("yyyy-MM-dd")
+        endDay = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         Dim toDate As String
-        toDate = datt.ToString("yyyy-MM-dd")
+        toDate = endDay.ToString("yyyy-MM-dd")
         Dim accountName As String
         accountName = acct.Text
 
@@ -438,12 +438,12 @@ Partial Public Class Login
 
         Dim fromDate, toDate As String
 
-        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim startDay As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
-        Dim datt As DateTime
-        fromDate = dtt.ToString("yyyy-MM-dd")
-        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        toDate = datt.ToString("yyyy-MM-dd")
+        Dim endDay As DateTime
+        fromDate = startDay.ToString("yyyy-MM-dd")
+        endDay = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        toDate = endDay.ToString("yyyy-MM-dd")
 
         sletterhd()
         Me.tbdst.ACCT_TRANSACTIONS.Clear()
@@ -576,12 +576,12 @@ Partial Public Class Login
         Dim command As MySqlCommand
 
         Dim fromDate, toDate As String
-        Dim dtt As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim startDay As DateTime = DateTime.ParseExact(Me.sdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
 
-        Dim datt As DateTime
-        fromDate = dtt.ToString("yyyy-MM-dd")
-        datt = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        toDate = datt.ToString("yyyy-MM-dd")
+        Dim endDay As DateTime
+        fromDate = startDay.ToString("yyyy-MM-dd")
+        endDay = DateTime.ParseExact(Me.edate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        toDate = endDay.ToString("yyyy-MM-dd")
 
         sletterhd()
         Me.tbdst.ACCT_TRANSACTIONS.Clear()
