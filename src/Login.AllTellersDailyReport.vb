@@ -3,7 +3,7 @@ Partial Public Class Login
 Inherits System.Windows.Forms.Form
     Private Sub alldaily()
 
-        Dim abfo As String
+        Dim valueText As String
         Dim vbfrep As String
         Dim ctcur As String = "N"
         ' Fill adds to any rows already in the table, so clearing it first stops a second run from
@@ -93,7 +93,7 @@ Inherits System.Windows.Forms.Form
             ' it excludes the start day itself. For example, debits 1500.00 and credits 400.00
             ' give an opening balance of 1100.00.
             bal = debitTotal - creditTotal
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("balbf") = bal
 
             'closing balance 
@@ -120,7 +120,7 @@ Inherits System.Windows.Forms.Form
             ' The closing balance uses every row up to and including the end date, so it equals
             ' the opening balance plus the net movement within the range.
             bal = debitTotal - creditTotal
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("balcf") = bal
 
             'transfer in for foregin accounts
@@ -149,7 +149,7 @@ Inherits System.Windows.Forms.Form
             End If
 
 
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferin") = bal
 
 
@@ -164,7 +164,7 @@ Inherits System.Windows.Forms.Form
             End If
 
 
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("withdraw") = bal
 
 
@@ -209,7 +209,7 @@ Inherits System.Windows.Forms.Form
             End If
 
 
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferout") = bal
 
             'foreign account deposit
@@ -224,7 +224,7 @@ Inherits System.Windows.Forms.Form
 
             mcmd83.Dispose()
             mconn83.Dispose()
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("deposit") = bal
 
             'transfer out
@@ -253,7 +253,7 @@ Inherits System.Windows.Forms.Form
             End If
 
 
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferout") = Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("transferout") + bal
 
             'purchases
@@ -266,7 +266,7 @@ Inherits System.Windows.Forms.Form
                 bal = mcmd81.ExecuteScalar
             End If
 
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("purch") = bal
 
             'sales
@@ -279,7 +279,7 @@ Inherits System.Windows.Forms.Form
                 bal = mcmd81.ExecuteScalar
             End If
 
-            bal = Math.Round(CDec(bal), 2)
+            bal = Math.Round(bal, 2)
             Pcurrtrans.sdailybf.Rows(CInt(rowIndex))("sales") = bal
 
 
@@ -424,15 +424,15 @@ Inherits System.Windows.Forms.Form
             debitTotal = scmd1.ExecuteScalar
         End If
 
-        Dim bough As Decimal
+        Dim tillAmount As Decimal
 
         ' The opening till balance is local debits minus credits before the start date, matching
         ' the rule used for the foreign currencies.
-        bough = debitTotal - creditTotal
-        bough = Math.Round(CDec(bough), 2)
+        tillAmount = debitTotal - creditTotal
+        tillAmount = Math.Round(tillAmount, 2)
         ' For example, 1234.5 becomes "1234.50". The decimal separator follows the current
         ' culture.
-        abfo = Format(bough, "0.00")
+        valueText = Format(tillAmount, "0.00")
 
         sconn1.Close()
         scmd1.Dispose()
@@ -454,7 +454,7 @@ Inherits System.Windows.Forms.Form
         ' all the parameters gathered so far. Each name must be defined in the report.
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("popcur", vrep))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("balbf", abfo))
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("balbf", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
         BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("preps", psup))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
@@ -493,11 +493,11 @@ Inherits System.Windows.Forms.Form
         End If
 
         ' The closing till balance covers everything up to the end date inclusive.
-        bough = debitTotal - creditTotal
-        bough = Math.Round(CDec(bough), 2)
-        abfo = Format(bough, "0.00")
+        tillAmount = debitTotal - creditTotal
+        tillAmount = Math.Round(tillAmount, 2)
+        valueText = Format(tillAmount, "0.00")
 
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("balcf", abfo))
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("balcf", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
         Dim tillTransferIn As Decimal
@@ -517,23 +517,23 @@ Inherits System.Windows.Forms.Form
         mcmd1.CommandText = "SELECT SUM(DEBITEDs) FROM ACCT_TRANSACTIONS WHERE  type='interteller in'  and  ACCOUNT_NAME='Local currency @ till' and termid=@termid  and descr =@cur and  transaction_date >= @d1 and  transaction_date <= @d2"
 
         If Convert.IsDBNull(mcmd1.ExecuteScalar()) Then
-            bough = 0
+            tillAmount = 0
         Else
-            bough = mcmd1.ExecuteScalar
+            tillAmount = mcmd1.ExecuteScalar
         End If
 
 
         ' For example, interteller in 300.00 plus transfer in 120.00 gives ptransin 420.00.
-        bough = bough + tillTransferIn
+        tillAmount = tillAmount + tillTransferIn
 
         mcmd1.Dispose()
         mconn1.Dispose()
 
 
-        bough = Math.Round(CDec(bough), 2)
-        abfo = Format(bough, "0.00")
+        tillAmount = Math.Round(tillAmount, 2)
+        valueText = Format(tillAmount, "0.00")
 
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ptransin", abfo))
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ptransin", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
 
@@ -566,9 +566,9 @@ Inherits System.Windows.Forms.Form
         ' bal is reused again, this time for each single movement figure sent to the report.
         bal = Math.Round(bal, 2)
 
-        abfo = Format(bal, "0.00")
+        valueText = Format(bal, "0.00")
 
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("pwith", abfo))
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("pwith", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
         'deposit
 
@@ -584,9 +584,9 @@ Inherits System.Windows.Forms.Form
 
         bal = Math.Round(bal, 2)
 
-        abfo = Format(bal, "0.00")
+        valueText = Format(bal, "0.00")
 
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("pdeposit", abfo))
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("pdeposit", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
         'transfer out
@@ -602,9 +602,9 @@ Inherits System.Windows.Forms.Form
 
         bal = Math.Round(bal, 2)
 
-        abfo = Format(bal, "0.00")
+        valueText = Format(bal, "0.00")
 
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ptransout", abfo))
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ptransout", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
         'purchases
@@ -618,8 +618,8 @@ Inherits System.Windows.Forms.Form
         End If
 
         bal = Math.Round(bal, 2)
-        abfo = Format(bal, "0.00")
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ppurch", abfo))
+        valueText = Format(bal, "0.00")
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("ppurch", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
 
         'sales
@@ -637,8 +637,8 @@ Inherits System.Windows.Forms.Form
 
         bal = Math.Round(bal, 2)
 
-        abfo = Format(bal, "0.00")
-        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("psale", abfo))
+        valueText = Format(bal, "0.00")
+        BMparams.Add(New Microsoft.Reporting.WinForms.ReportParameter("psale", valueText))
         smdailyrviewer.LocalReport.SetParameters(BMparams)
         sletterhd()
         ' Only the summary viewer is left visible, so this report replaces whichever report was
