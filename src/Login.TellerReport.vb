@@ -15,7 +15,7 @@ Partial Public Class Login
     ''' </summary>
     Private Sub tellerdailcode()
 
-        Dim cerr As Boolean = False
+        Dim slotFound As Boolean = False
 
         ' Counts down from 9 to 1. A whole Decimal prints without decimals, so the names built
         ' below come out as var9, op9, cl9 and so on.
@@ -23,7 +23,7 @@ Partial Public Class Login
         Dim curr As String = "non"
         sletterhd()
         Dim loc As Boolean = False
-        Dim DS As Decimal = 0
+        Dim slotBalance As Decimal = 0
         'date
         Dim td As Date
         Dim tdate As String
@@ -82,7 +82,7 @@ Partial Public Class Login
             openParam = "op" & i
             closeParam = "cl" & i
             purchName = "purch" & i
-            cerr = False
+            slotFound = False
 
             Dim connn As New MySqlConnection(ConnStr)
             Dim cmdd As New MySqlCommand
@@ -102,7 +102,7 @@ Partial Public Class Login
                 loc = drCur("home").ToString
 
                 ' Only a slot with a matching mcurrency row gets parameters and detail rows below.
-                cerr = True
+                slotFound = True
 
             End While
             connn.Close()
@@ -110,7 +110,7 @@ Partial Public Class Login
             drCur.Dispose()
             connn.Dispose()
 
-            If cerr = True Then
+            If slotFound = True Then
                 ' Every name passed to SetParameters must exist as a parameter in the daily report
                 ' definition. The lists keep growing, so each call re-sends the values of earlier
                 ' slots too.
@@ -146,11 +146,11 @@ Partial Public Class Login
 
                     ' The till balance is debits minus credits. For example, 500.00 debited and
                     ' 120.00 credited gives an opening of 380.00.
-                    DS = debite - credite
-                    DS = Math.Round(DS, 2)
+                    slotBalance = debite - credite
+                    slotBalance = Math.Round(slotBalance, 2)
                     ' Rounded to two places and then formatted, so 380.5 shows as 380.50. The
                     ' decimal separator follows the current culture.
-                    balanceText = Format(DS, "0.00")
+                    balanceText = Format(slotBalance, "0.00")
                     repparaALD.Add(New ReportParameter("" & openParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaALD)
 
@@ -173,9 +173,9 @@ Partial Public Class Login
                     connH.Close()
                     cmdH.Dispose()
                     connH.Dispose()
-                    DS = debite - credite
-                    DS = Math.Round(DS, 2)
-                    balanceText = Format(DS, "0.00")
+                    slotBalance = debite - credite
+                    slotBalance = Math.Round(slotBalance, 2)
+                    balanceText = Format(slotBalance, "0.00")
                     repparaPUR.Add(New ReportParameter("" & closeParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaPUR)
                     Dim connHN As New MySqlConnection(ConnStr)
@@ -272,9 +272,9 @@ Partial Public Class Login
 
                     End If
 
-                    DS = debites - credites
-                    DS = Math.Round(DS, 2)
-                    balanceText = Format(DS, "0.00")
+                    slotBalance = debites - credites
+                    slotBalance = Math.Round(slotBalance, 2)
+                    balanceText = Format(slotBalance, "0.00")
                     repparaALD.Add(New ReportParameter("" & openParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaALD)
                     cmdF.CommandText = "SELECT SUM(CREDITEDS) FROM ACCT_TRANSACTIONS WHERE bBY<> 'interwait' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@user AND descr=@curr  and  transaction_date <= '" & tdatee & "'"
@@ -293,9 +293,9 @@ Partial Public Class Login
                     End If
                     cmdF.Dispose()
                     connF.Dispose()
-                    DS = debites - credites
-                    DS = Math.Round(DS, 2)
-                    balanceText = Format(DS, "0.00")
+                    slotBalance = debites - credites
+                    slotBalance = Math.Round(slotBalance, 2)
+                    balanceText = Format(slotBalance, "0.00")
                     repparaPUR.Add(New ReportParameter("" & closeParam & "", balanceText))
                     Reportdaily.LocalReport.SetParameters(repparaPUR)
                 End If
