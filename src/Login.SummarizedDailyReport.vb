@@ -156,16 +156,16 @@ Partial Public Class Login
 
             Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("withdraw") = balcfrr
             ' The transferin column is the sum of 'Transfer in' and 'Interteller in'. This first
-            ' value is held in balcfrr2 because balcfrr is reused for the interteller query.
+            ' value is held in transferInSum because balcfrr is reused for the interteller query.
             cmdcr.CommandText = "SELECT SUM(DEBITEDs) FROM ACCT_TRANSACTIONS WHERE  type='Transfer in' and ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller AND descr =@descr and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
 
-            Dim balcfrr2 As Decimal
+            Dim transferInSum As Decimal
             If Convert.IsDBNull(cmdcr.ExecuteScalar()) Then
-                balcfrr2 = 0
+                transferInSum = 0
             Else
-                balcfrr2 = cmdcr.ExecuteScalar()
+                transferInSum = cmdcr.ExecuteScalar()
             End If
-            balcfrr2 = Math.Round(balcfrr2, 2)
+            transferInSum = Math.Round(transferInSum, 2)
             cmdcr.CommandText = "SELECT SUM(DEBITEDs) FROM ACCT_TRANSACTIONS WHERE  type='Interteller in'  and  ACCOUNT_NAME='Foreign currency' and termid=@termid and user=@teller and descr =@descr and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
 
 
@@ -177,7 +177,7 @@ Partial Public Class Login
             balcfrr = Math.Round(balcfrr, 2)
 
 
-            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("transferin") = balcfrr + balcfrr2
+            Pcurrtrans.sdailybf.Rows(Convert.ToInt32(currencyRow))("transferin") = balcfrr + transferInSum
             cmdcr.Dispose()
             conncr.Dispose()
             Dim connd As New MySqlConnection(mysqldb.ConnStr)
@@ -440,8 +440,8 @@ Partial Public Class Login
         cmds2.Dispose()
         conns1.Dispose()
         ptransin = Math.Round(ptransin, 2)
-        Dim pcbfi As String = Format$(ptransin, "0.00")
-        parameters.Add(New ReportParameter("ptransin", pcbfi))
+        Dim vptransin As String = Format$(ptransin, "0.00")
+        parameters.Add(New ReportParameter("ptransin", vptransin))
         Me.smdailyrviewer.LocalReport.SetParameters(parameters)
         '====================rereteiving cheque desposit==========
 
@@ -455,14 +455,14 @@ Partial Public Class Login
         ' currency filter. Unlike the till movements, they sum the Credited column.
         cmdq3.CommandText = "SELECT SUM(Credited) FROM ACCT_TRANSACTIONS WHERE  type='chqdp'  and termid=@termid and user=@teller  and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
         connq3.Open()
-        Dim balcfcq As Decimal
+        Dim chequeDepositSum As Decimal
         If Convert.IsDBNull(cmdq3.ExecuteScalar()) Then
-            balcfcq = 0.0
+            chequeDepositSum = 0.0
         Else
-            balcfcq = cmdq3.ExecuteScalar()
+            chequeDepositSum = cmdq3.ExecuteScalar()
         End If
-        balcfcq = Math.Round(balcfcq, 2)
-        Dim chqdepo As String = Format$(balcfcq, "0.00")
+        chequeDepositSum = Math.Round(chequeDepositSum, 2)
+        Dim chqdepo As String = Format$(chequeDepositSum, "0.00")
         parameters.Add(New ReportParameter("chqdeposit", chqdepo))
         connq3.Dispose()
         cmdq3.Dispose()
@@ -505,14 +505,14 @@ Partial Public Class Login
         ' Cheque withdrawals ('chqw') are likewise not limited to an account or currency, and they
         ' are summed from the debited column.
         cmdq.CommandText = "SELECT SUM(debited) FROM ACCT_TRANSACTIONS WHERE  type='chqw'  and termid=@termid and user=@teller  and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
-        Dim balcfcqWith As Decimal
+        Dim chequeWithdrawSum As Decimal
         If Convert.IsDBNull(cmdq.ExecuteScalar()) Then
-            balcfcqWith = 0.0
+            chequeWithdrawSum = 0.0
         Else
-            balcfcqWith = cmdq.ExecuteScalar()
+            chequeWithdrawSum = cmdq.ExecuteScalar()
         End If
-        balcfcqWith = Math.Round(balcfcqWith, 2)
-        Dim chqwith As String = Format$(balcfcqWith, "0.00")
+        chequeWithdrawSum = Math.Round(chequeWithdrawSum, 2)
+        Dim chqwith As String = Format$(chequeWithdrawSum, "0.00")
         parameters.Add(New ReportParameter("chqwith", chqwith))
         Me.smdailyrviewer.LocalReport.SetParameters(parameters)
         cmdq.CommandText = "SELECT SUM(crediteds) FROM ACCT_TRANSACTIONS WHERE type='Transfer out'  and  ACCOUNT_NAME='Local currency @ till' and termid=@termid and user=@teller and descr =@descr and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
@@ -531,8 +531,8 @@ Partial Public Class Login
         ' The report's ptransout figure is 'Transfer out' plus 'Interteller out'.
         ptransout3 = ptransout3 + ptransout
         ptransout3 = Math.Round(ptransout3, 2)
-        Dim pcbfo As String = Format$(ptransout3, "0.00")
-        parameters.Add(New ReportParameter("ptransout", pcbfo))
+        Dim vptransout As String = Format$(ptransout3, "0.00")
+        parameters.Add(New ReportParameter("ptransout", vptransout))
         Me.smdailyrviewer.LocalReport.SetParameters(parameters)
         cmdq.CommandText = "SELECT SUM(crediteds) FROM ACCT_TRANSACTIONS WHERE type='Pay out'  and  ACCOUNT_NAME='Local currency @ till' and termid=@termid and user=@teller and descr =@descr and  transaction_date >= '" & date2 & "' and  transaction_date <= '" & date3 & "'"
 
