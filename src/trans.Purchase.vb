@@ -8,8 +8,8 @@ Partial Public Class trans
     ''' receipt, the purchase twin of sprint_Click.
     ''' </summary>
     Private Sub Pprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pprint.Click
-        Dim Ckdate As Date = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
-        Dim invoiceDay As String = Ckdate.ToString("yyyy-MM-dd")
+        Dim pickedDate As Date = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        Dim invoiceDay As String = pickedDate.ToString("yyyy-MM-dd")
 
         If txtcustid.Text > " " Then
         Else MsgBox("Please Enter the file No.")
@@ -86,18 +86,18 @@ Partial Public Class trans
 
         Dim cmd As New MySqlCommand
         Dim adminuser As String
-        Dim vdateA As Date
+        Dim parsedDate As Date
         Dim vdate As String
         Dim octime As Date
         Dim sold As Boolean
         Dim foreignBal As Decimal
 
         'Parse date selectedDate into proper format Year/Month/dayY
-        vdateA = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        parsedDate = Date.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         ' vdate is the yyyy-MM-dd text written to TDATE and TRANSACTION_DATE. The ParseExact above
         ' throws unless invoicedate reads exactly dd/MM/yyyy, and since that comes before any
         ' write, a bad date saves nothing.
-        vdate = (vdateA).ToString("yyyy-MM-dd")
+        vdate = (parsedDate).ToString("yyyy-MM-dd")
         cmd.Connection = conn
 
         octime = Now
