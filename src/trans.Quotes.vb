@@ -10,7 +10,7 @@ Partial Public Class trans
     ''' commission or band fee, VAT and the five-cent rounded payout.
     ''' </summary>
     Private Sub pfcode()
-        Dim pbrate, srate2, rate, discount, commRate, highestRate, lowestRate, dcamount, flat As Decimal
+        Dim pbrate, srate2, rate, discount, commRate, highestRate, lowestRate, dcamount, shownRate As Decimal
         Dim Lbrate As Decimal
         Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
@@ -30,10 +30,10 @@ Partial Public Class trans
         handcash()
         curcur = pcurrency.Text
         Dim consql As New MySqlConnection(mysqldb.ConnStr)
-        Dim dssql As New MySqlCommand
-        dssql.Connection = consql
-        dssql.CommandText = "SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL = @cur "
-        dssql.Parameters.AddWithValue("@cur", curcur)
+        Dim currencyCmd As New MySqlCommand
+        currencyCmd.Connection = consql
+        currencyCmd.CommandText = "SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL = @cur "
+        currencyCmd.Parameters.AddWithValue("@cur", curcur)
         If consql.State = ConnectionState.Closed Then
             consql.Open()
         End If
@@ -42,7 +42,7 @@ Partial Public Class trans
         ' wins when several do. A NULL column reads as an empty string, and its conversion to
         ' Decimal throws.
         pformat = False
-        Dsreader = dssql.ExecuteReader
+        Dsreader = currencyCmd.ExecuteReader
         While Dsreader.Read
 
 
@@ -72,41 +72,41 @@ Partial Public Class trans
             If transaction_type.Text = "Cheque" Then
                 Lbrate = 1 / Brate2
                 pbrate = Brate2
-                flat = Math.Round(Brate2, 4)
+                shownRate = Math.Round(Brate2, 4)
             ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
                 Lbrate = 1 / Brate4
                 pbrate = Brate4
-                flat = Math.Round(Brate4, 4)
+                shownRate = Math.Round(Brate4, 4)
             ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
                 Lbrate = 1 / Brate3
                 pbrate = Brate3
-                flat = Math.Round(Brate3, 4)
+                shownRate = Math.Round(Brate3, 4)
             Else
                 Lbrate = 1 / Brate1
                 pbrate = Brate1
-                flat = Math.Round(Brate1, 4)
+                shownRate = Math.Round(Brate1, 4)
             End If
-            Lrate.Text = "1 " & mbstart.opcur & "@" & flat & " " & curcur
+            Lrate.Text = "1 " & mbstart.opcur & "@" & shownRate & " " & curcur
         Else
             If transaction_type.Text = "Cheque" Then
                 Lbrate = Brate2
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 pbrate = Brate2
             ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
                 Lbrate = Brate4
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 pbrate = Brate4
             ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
                 Lbrate = Brate3
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 pbrate = Brate3
             Else
                 Lbrate = Brate1
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 pbrate = Brate1
             End If
 
-            Lrate.Text = "1 " & curcur & "@" & flat & mbstart.opcur
+            Lrate.Text = "1 " & curcur & "@" & shownRate & mbstart.opcur
         End If
 
         ' The override is checked against the stored rate, before any inversion. For example,
@@ -226,7 +226,7 @@ Partial Public Class trans
     ''' amount rather than taken off.
     ''' </summary>
     Private Sub salescode()
-        Dim marup, srate2, srate4, srate3, flat, commision As Decimal
+        Dim marup, srate2, srate4, srate3, shownRate, commision As Decimal
         Dim Lbrate, rate As Decimal
         Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim Dscommand As New MySqlCommand
@@ -273,64 +273,64 @@ Partial Public Class trans
             If transaction_type.Text = "Cheque" Then
                 Lbrate = 1 / srate2
                 rate = srate2
-                flat = Math.Round(srate2, 4)
+                shownRate = Math.Round(srate2, 4)
             ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
                 Lbrate = 1 / srate4
                 rate = srate4
-                flat = Math.Round(srate4, 4)
+                shownRate = Math.Round(srate4, 4)
             ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
                 Lbrate = 1 / srate3
                 rate = srate3
-                flat = Math.Round(srate3, 4)
+                shownRate = Math.Round(srate3, 4)
             Else
                 Lbrate = 1 / srate1
                 rate = srate1
-                flat = Math.Round(srate1, 4)
+                shownRate = Math.Round(srate1, 4)
             End If
-            lrates.Text = "1 " & mbstart.opcur & "@" & flat & " " & curcur
+            lrates.Text = "1 " & mbstart.opcur & "@" & shownRate & " " & curcur
         Else
             If transaction_type.Text = "Cheque" Then
                 Lbrate = srate2
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 rate = srate2
             ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
                 Lbrate = srate4
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 rate = srate4
             ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
                 Lbrate = srate3
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 rate = srate3
             Else
                 Lbrate = srate1
-                flat = Math.Round(Lbrate, 4)
+                shownRate = Math.Round(Lbrate, 4)
                 rate = srate1
             End If
-            lrates.Text = "1 " & curcur & "@" & flat & mbstart.opcur
+            lrates.Text = "1 " & curcur & "@" & shownRate & mbstart.opcur
         End If
 
-        Dim discount, commRate, vatRate, dcamount, highestRate, lowestRate As Decimal
-        discount = 0
+        Dim appliedRate, commRate, vatRate, dcamount, highestRate, lowestRate As Decimal
+        appliedRate = 0
         ' The rate-lock band is centred on the stored sale rate. An out-of-range override resets
         ' to 0 and falls back to the list rate.
         If Val(sdisc_rate.Text) = 0 Then
-            discount = Lbrate
+            appliedRate = Lbrate
         Else
-            discount = Val(sdisc_rate.Text)
+            appliedRate = Val(sdisc_rate.Text)
             dlockrnge = dlockrnge * 0.01
             highestRate = Val(rate) + (Val(rate) * dlockrnge)
             lowestRate = Val(rate) - (Val(rate) * dlockrnge)
-            If discount > highestRate Or discount < lowestRate Then
+            If appliedRate > highestRate Or appliedRate < lowestRate Then
                 MsgBox("Check your discount margin " & lowestRate & " to " & highestRate)
                 sdisc_rate.Text = 0
-                discount = Lbrate
+                appliedRate = Lbrate
             End If
         End If
         If Val(sdisc_rate.Text) > 0 Then
             If pformat = True Then
-                discount = 1 / Val(sdisc_rate.Text)
+                appliedRate = 1 / Val(sdisc_rate.Text)
             Else
-                discount = Val(sdisc_rate.Text)
+                appliedRate = Val(sdisc_rate.Text)
             End If
         End If
 
@@ -340,13 +340,13 @@ Partial Public Class trans
         ' base is backed out of it. With 2% commission and 15% VAT the divisor is 1.023, so 1023
         ' becomes 1000 + 20 + 3.
         If mbstart.hcav = True Then
-            stotalreceived.Text = Val(sforeign.Text) * discount
+            stotalreceived.Text = Val(sforeign.Text) * appliedRate
             samount.Text = Val(stotalreceived.Text) / (1 + commRate + (commRate * vatRate))
             scommission.Text = Val(samount.Text) * commRate
             svat.Text = Val(scommission.Text) * vatRate
         Else
             ' Commission and VAT are kept to four places here and only rounded to cents below.
-            samount.Text = Math.Round(Val(sforeign.Text) * discount, 2)
+            samount.Text = Math.Round(Val(sforeign.Text) * appliedRate, 2)
             scommission.Text = Math.Round(Val(samount.Text) * commRate, 4)
             svat.Text = Math.Round(Val(scommission.Text) * vatRate, 4)
             stotalreceived.Text = Math.Round(Val(samount.Text) + Val(svat.Text) + Val(scommission.Text), 2)
