@@ -10,7 +10,7 @@ Partial Public Class trans
     ''' commission or band fee, VAT and the five-cent rounded payout.
     ''' </summary>
     Private Sub pfcode()
-        Dim pbrate, srate2, rate, discount, commRate, highestRate, lowestRate, dcamount, shownRate As Decimal
+        Dim storedRate, srate2, rate, discount, commRate, highestRate, lowestRate, dcamount, shownRate As Decimal
         Dim Lbrate As Decimal
         Dim mysqlconn As New MySqlConnection(mysqldb.ConnStr)
         Dim command As New MySqlCommand
@@ -19,7 +19,7 @@ Partial Public Class trans
         Dim bandReader As MySqlDataReader
         Dim roundingDiff, roundedTotal, Bcomm As Decimal
         command.Connection = mysqlconn
-        Dim Dsreader As MySqlDataReader
+        Dim currencyReader As MySqlDataReader
         Dim mysqlconnection As New MySqlConnection(mysqldb.ConnStr)
         Dim sqlcommand As New MySqlCommand
         Dim Brate1, Brate2, Brate3, Brate4, Dlockrnge As Decimal
@@ -42,28 +42,28 @@ Partial Public Class trans
         ' wins when several do. A NULL column reads as an empty string, and its conversion to
         ' Decimal throws.
         pformat = False
-        Dsreader = currencyCmd.ExecuteReader
-        While Dsreader.Read
+        currencyReader = currencyCmd.ExecuteReader
+        While currencyReader.Read
 
 
-            pformat = Dsreader("format").ToString
-            Brate1 = Dsreader("Brate1").ToString
-            Brate2 = Dsreader("Brate2").ToString
-            Brate3 = Dsreader("Brate3").ToString
-            Brate4 = Dsreader("Brate4").ToString
+            pformat = currencyReader("format").ToString
+            Brate1 = currencyReader("Brate1").ToString
+            Brate2 = currencyReader("Brate2").ToString
+            Brate3 = currencyReader("Brate3").ToString
+            Brate4 = currencyReader("Brate4").ToString
 
-            Srate1 = Dsreader("srate1").ToString
-            srate2 = Dsreader("srate2").ToString
-            Srate3 = Dsreader("srate3").ToString
-            Srate4 = Dsreader("srate4").ToString
-            vatPercent = Dsreader("VAT_PERCENT").ToString
-            Dlockrnge = Dsreader("ratelock").ToString
-            commRate = Dsreader("commission").ToString
-            Bcomm = Dsreader("Bcommission").ToString
+            Srate1 = currencyReader("srate1").ToString
+            srate2 = currencyReader("srate2").ToString
+            Srate3 = currencyReader("srate3").ToString
+            Srate4 = currencyReader("srate4").ToString
+            vatPercent = currencyReader("VAT_PERCENT").ToString
+            Dlockrnge = currencyReader("ratelock").ToString
+            commRate = currencyReader("commission").ToString
+            Bcomm = currencyReader("Bcommission").ToString
 
         End While
         consql.Close()
-        Dsreader.Dispose()
+        currencyReader.Dispose()
         consql.Dispose()
 
         ' With format set, stored rates are per unit of the local currency, so they are inverted
@@ -71,19 +71,19 @@ Partial Public Class trans
         If pformat = True Then
             If transaction_type.Text = "Cheque" Then
                 Lbrate = 1 / Brate2
-                pbrate = Brate2
+                storedRate = Brate2
                 shownRate = Math.Round(Brate2, 4)
             ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
                 Lbrate = 1 / Brate4
-                pbrate = Brate4
+                storedRate = Brate4
                 shownRate = Math.Round(Brate4, 4)
             ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
                 Lbrate = 1 / Brate3
-                pbrate = Brate3
+                storedRate = Brate3
                 shownRate = Math.Round(Brate3, 4)
             Else
                 Lbrate = 1 / Brate1
-                pbrate = Brate1
+                storedRate = Brate1
                 shownRate = Math.Round(Brate1, 4)
             End If
             Lrate.Text = "1 " & mbstart.opcur & "@" & shownRate & " " & curcur
@@ -91,19 +91,19 @@ Partial Public Class trans
             If transaction_type.Text = "Cheque" Then
                 Lbrate = Brate2
                 shownRate = Math.Round(Lbrate, 4)
-                pbrate = Brate2
+                storedRate = Brate2
             ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
                 Lbrate = Brate4
                 shownRate = Math.Round(Lbrate, 4)
-                pbrate = Brate4
+                storedRate = Brate4
             ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
                 Lbrate = Brate3
                 shownRate = Math.Round(Lbrate, 4)
-                pbrate = Brate3
+                storedRate = Brate3
             Else
                 Lbrate = Brate1
                 shownRate = Math.Round(Lbrate, 4)
-                pbrate = Brate1
+                storedRate = Brate1
             End If
 
             Lrate.Text = "1 " & curcur & "@" & shownRate & mbstart.opcur
@@ -117,8 +117,8 @@ Partial Public Class trans
         Else
             rate = Val(pdisc_rate.Text)
             Dlockrnge = Dlockrnge * 0.01
-            highestRate = Val(pbrate) + (Val(pbrate) * Dlockrnge)
-            lowestRate = Val(pbrate) - (Val(pbrate) * Dlockrnge)
+            highestRate = Val(storedRate) + (Val(storedRate) * Dlockrnge)
+            lowestRate = Val(storedRate) - (Val(storedRate) * Dlockrnge)
             If rate > highestRate Or rate < lowestRate Then
                 MsgBox("Check your discount margin " & lowestRate & " to " & highestRate)
                 ' Resetting the text to 0 makes the next block skip, so the list rate stays in
