@@ -9,7 +9,7 @@ Partial Public Class trans
         'make sure we are dealing with foreign here
         If e.KeyChar = Chr(13) Then
             'get selected  currency
-            Dim roundfig, dbuyrate, ubuyrate, nbuyrate, exportrate, dsrate, usrate, nsrate, exsrate, ratelock, sellingrate, comm As Decimal, conn As New MySqlConnection(ConnStr), command As New MySqlCommand, reader As MySqlDataReader
+            Dim roundfig, cashBuyingRate, chequeBuyingRate, branchBuyingRate, bankBuyingRate, cashSellingRate, chequeSellingRate, branchSellingRate, bankSellingRate, ratelock, sellingrate, comm As Decimal, conn As New MySqlConnection(ConnStr), command As New MySqlCommand, reader As MySqlDataReader
             curcur = scurrency.Text
             command.Connection = conn
             fhandcash()
@@ -28,14 +28,14 @@ Partial Public Class trans
                 ' The column text must convert to Boolean ("True", "False" or a number, where "1"
                 ' is True). Any other text throws InvalidCastException.
                 pformat = reader("format").ToString
-                dbuyrate = CDec(reader("Brate1").ToString)
-                ubuyrate = CDec(reader("Brate2").ToString)
-                nbuyrate = CDec(reader("Brate3").ToString)
-                exportrate = CDec(reader("Brate4").ToString)
-                dsrate = CDec(reader("srate1").ToString)
-                usrate = CDec(reader("srate2").ToString)
-                nsrate = CDec(reader("srate3").ToString)
-                exsrate = CDec(reader("srate4").ToString)
+                cashBuyingRate = CDec(reader("Brate1").ToString)
+                chequeBuyingRate = CDec(reader("Brate2").ToString)
+                branchBuyingRate = CDec(reader("Brate3").ToString)
+                bankBuyingRate = CDec(reader("Brate4").ToString)
+                cashSellingRate = CDec(reader("srate1").ToString)
+                chequeSellingRate = CDec(reader("srate2").ToString)
+                branchSellingRate = CDec(reader("srate3").ToString)
+                bankSellingRate = CDec(reader("srate4").ToString)
                 Dim vpercent As Decimal = CDec(reader("VAT_PERCENT").ToString)
                 ratelock = CDec(reader("ratelock").ToString)
                 comm = CDec(reader("commission").ToString)
@@ -56,19 +56,19 @@ Partial Public Class trans
                 ' DEPOSIT uses srate4 and BRANCH TRANSFER uses srate3. Any other text, including
                 ' blank, uses srate1.
                 If transaction_type.Text = "Cheque" Then
-                    sellingrate = 1 / usrate
+                    sellingrate = 1 / chequeSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & " " & opcur
                 ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
-                    sellingrate = 1 / exsrate
+                    sellingrate = 1 / bankSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & " " & opcur
                 ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
-                    sellingrate = 1 / nsrate
+                    sellingrate = 1 / branchSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & " " & opcur
                 Else
-                    sellingrate = 1 / dsrate
+                    sellingrate = 1 / cashSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & " " & opcur
 
@@ -76,19 +76,19 @@ Partial Public Class trans
 
             Else
                 If transaction_type.Text = "Cheque" Then
-                    sellingrate = usrate
+                    sellingrate = chequeSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & opcur
                 ElseIf transaction_type.Text = "DIRECT BANK DEPOSIT" Then
-                    sellingrate = exsrate
+                    sellingrate = bankSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & opcur
                 ElseIf transaction_type.Text = "BRANCH TRANSFER" Then
-                    sellingrate = nsrate
+                    sellingrate = branchSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & opcur
                 Else
-                    sellingrate = dsrate
+                    sellingrate = cashSellingRate
                     roundfig = Math.Round(sellingrate, 4)
                     lrates.Text = "1 " & curcur & "@" & roundfig & opcur
 
@@ -96,27 +96,27 @@ Partial Public Class trans
 
             End If
 
-            Dim DISC As Decimal
+            Dim appliedRate As Decimal
             ' Val returns 0 for blank or non-numeric text, so an empty discount means the list
             ' rate is used.
             If Val(sdisc_rate.Text) = 0 Then
 
-                DISC = sellingrate
+                appliedRate = sellingrate
 
 
             Else
-                DISC = Val(sdisc_rate.Text)
+                appliedRate = Val(sdisc_rate.Text)
                 Dim vmargin, maxrate, minrate As Decimal
                 ' ratelock is a percentage of the list rate. With a rate of 12.5 and ratelock 2,
                 ' the margin is 0.02 and the allowed range is 12.25 to 12.75, bounds included.
                 vmargin = ratelock * 0.01
                 maxrate = Val(sellingrate) + (Val(sellingrate) * vmargin)
                 minrate = Val(sellingrate) - (Val(sellingrate) * vmargin)
-                If DISC > maxrate Or DISC < minrate Then
+                If appliedRate > maxrate Or appliedRate < minrate Then
                     MsgBox("Check your discount margin " & minrate & " to " & maxrate)
                     ' Resetting the field to 0 means the next Enter prices at the list rate again.
                     sdisc_rate.Text = 0
-                    DISC = sellingrate
+                    appliedRate = sellingrate
 
                 End If
 
@@ -124,10 +124,10 @@ Partial Public Class trans
             ' The quotient is a Double (Val returns Double), and storing it in an Integer rounds
             ' it to a whole unit, half to even. So 1000 / 0.3 = 3333.33 becomes 3333, and
             ' Math.Round below gets a value that is already whole. A quotient outside the Integer
-            ' range, or Infinity from a zero DISC, throws OverflowException.
+            ' range, or Infinity from a zero appliedRate, throws OverflowException.
             Dim forex_value As Integer
             'calculate foreign
-            forex_value = Val(stotalreceived.Text) / DISC
+            forex_value = Val(stotalreceived.Text) / appliedRate
             sforeign.Text = Math.Round(forex_value, 0)
             scommission.Select()
 
@@ -164,7 +164,7 @@ Partial Public Class trans
 
         conn = New MySqlConnection(ConnStr)
         Dim soldAmount, soldfee, cos As Decimal, com As New MySqlCommand
-        Dim login_user As String = ""
+        Dim saleUser As String = ""
 
         conn1 = New MySqlConnection(ConnStr)
         com2 = New MySqlCommand
@@ -184,7 +184,7 @@ Partial Public Class trans
             ' no matching row, both values are 0 and this throws DivideByZeroException before
             ' anything is written.
             soldfee = cos / soldAmount
-            login_user = (dr("user").ToString)
+            saleUser = (dr("user").ToString)
 
 
         End While
@@ -199,10 +199,10 @@ Partial Public Class trans
             revright = "Administrator"
         End If
         ' Only an administrator or the user who recorded the sale may reverse it.
-        If revright = "Administrator" Or login_user = stusernames Then
+        If revright = "Administrator" Or saleUser = stusernames Then
 
         Else
-            MsgBox("This is not your transaction ask for assistance from '" & login_user & "'")
+            MsgBox("This is not your transaction ask for assistance from '" & saleUser & "'")
             Exit Sub
         End If
         com.Connection = conn
