@@ -9,10 +9,10 @@ Partial Public Class trans
 
     Private Sub sprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sprint.Click
 
-        Dim conntr As New MySqlConnection(ConnStr)
+        Dim saleConn As New MySqlConnection(ConnStr)
         Dim pickedDate As Date
 
-        Dim compte As New MySqlCommand
+        Dim saleCmd As New MySqlCommand
         ' Throws FormatException unless the date text is exactly dd/MM/yyyy. The yyyy-MM-dd form
         ' is what stsysdate is compared with.
         pickedDate = DateTime.ParseExact(invoicedate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
@@ -38,7 +38,7 @@ Partial Public Class trans
             MsgBox("Add customer details.") : Exit Sub
         End If
 
-        compte.Connection = conntr
+        saleCmd.Connection = saleConn
         '`````````````````````````````````````````````
         '            back dating 
         If (stbacksys = 0) And (stsysdate <> isoDate) Then
@@ -372,9 +372,9 @@ Partial Public Class trans
     End Sub
 
     Private Sub txtcustid_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtcustid.LostFocus
-        Dim cusd As New MySqlConnection(ConnStr)
-        Dim cuvar As New MySqlCommand
-        cuvar.Connection = cusd
+        Dim lookupConn As New MySqlConnection(ConnStr)
+        Dim lookupCmd As New MySqlCommand
+        lookupCmd.Connection = lookupConn
         Call purchsales_Click(Nothing, Nothing)
         Dim counts As Decimal = 0.0
         Dim customerFound As Boolean = False
