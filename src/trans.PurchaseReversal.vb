@@ -436,30 +436,30 @@ Partial Public Class trans
             conncash.Dispose()
         End If
 
-        Dim conn44 As New MySqlConnection(ConnStr)
-        Dim command44 As New MySqlCommand
-        command44.Connection = conn44
+        Dim reversalConn As New MySqlConnection(ConnStr)
+        Dim reversalCmd As New MySqlCommand
+        reversalCmd.Connection = reversalConn
 
         ' The purchase row is kept and marked Reversed, but its ledger entries are deleted.
-        command44 = New MySqlCommand("UPDATE PURCHASE_TRANSACTION_CURRENCY SET STATUS ='Reversed' WHERE INVOICE_NO=@invoice", conn44)
-        command44.Parameters.AddWithValue("@invoice", txtinvoiceno.Text)
-        If (conn44.State = ConnectionState.Closed) Then
-            conn44.Open()
+        reversalCmd = New MySqlCommand("UPDATE PURCHASE_TRANSACTION_CURRENCY SET STATUS ='Reversed' WHERE INVOICE_NO=@invoice", reversalConn)
+        reversalCmd.Parameters.AddWithValue("@invoice", txtinvoiceno.Text)
+        If (reversalConn.State = ConnectionState.Closed) Then
+            reversalConn.Open()
         End If
-        command44.ExecuteNonQuery()
-        conn44.Close()
+        reversalCmd.ExecuteNonQuery()
+        reversalConn.Close()
 
-        command44 = New MySqlCommand("Delete  FROM ACCT_TRANSACTIONS WHERE INVOICE_NO=@invoice", conn44)
-        command44.Parameters.AddWithValue("@invoice", txtinvoiceno.Text)
-        ' conn44 was closed after the status update, so it is reopened here.
-        If (conn44.State = ConnectionState.Closed) Then
-            conn44.Open()
+        reversalCmd = New MySqlCommand("Delete  FROM ACCT_TRANSACTIONS WHERE INVOICE_NO=@invoice", reversalConn)
+        reversalCmd.Parameters.AddWithValue("@invoice", txtinvoiceno.Text)
+        ' reversalConn was closed after the status update, so it is reopened here.
+        If (reversalConn.State = ConnectionState.Closed) Then
+            reversalConn.Open()
         End If
-        command44.ExecuteNonQuery()
+        reversalCmd.ExecuteNonQuery()
 
-        command44.Dispose()
-        conn44.Close()
-        conn44.Dispose()
+        reversalCmd.Dispose()
+        reversalConn.Close()
+        reversalConn.Dispose()
         Me.STATUS.Text = "Reversed"
     End Sub
 
