@@ -20,7 +20,7 @@ Partial Public Class trans
     ''' </summary>
     Private Sub DEPOSIT_Click(sender As System.Object, e As System.EventArgs) Handles DEPOSIT.Click
         bincount()
-        Dim constr As New MySqlConnection(ConnStr)
+        Dim sqlcomConnection As New MySqlConnection(ConnStr)
         Dim conn As MySqlConnection
         Dim sqlcom As New MySqlCommand
         ' invoicedate.Text must read as dd/MM/yyyy, or ParseExact throws before any check runs.
@@ -31,7 +31,7 @@ Partial Public Class trans
         conn = New MySqlConnection(ConnStr)
         Dim sqlcommand As New MySqlCommand
 
-        sqlcom.Connection = constr
+        sqlcom.Connection = sqlcomConnection
         ' While stbacksys is 0, the picked date must equal stsysdate (both yyyy-MM-dd), so entries
         ' cannot be backdated or postdated.
         If stbacksys = 0 And sqlfdate <> stsysdate Then
@@ -67,12 +67,12 @@ Partial Public Class trans
         ' covered by active purchased stock.
         If bcurrency.Text = opcur Then GoTo gg
         If btype.Text = "Withdraw" Or btype.Text = "Transfer in" Or btype.Text = "Inter all accounts" Or btype.Text = "Inter assets" Then GoTo gg
-        Dim constr1 As New MySqlConnection(ConnStr)
+        Dim stockConnection As New MySqlConnection(ConnStr)
         Dim sqlcom1 As New MySqlCommand
-        sqlcom1.Connection = constr1
-        sqlcom1 = New MySqlCommand("SELECT sum(bal) FROM PURCHASE_TRANSACTION_currency  WHERE   STATUS ='ACTIVE' and TCURRENCY =@cur", constr1)
+        sqlcom1.Connection = stockConnection
+        sqlcom1 = New MySqlCommand("SELECT sum(bal) FROM PURCHASE_TRANSACTION_currency  WHERE   STATUS ='ACTIVE' and TCURRENCY =@cur", stockConnection)
         sqlcom1.Parameters.AddWithValue("@cur", bcurrency.Text)
-        If constr1.State = ConnectionState.Closed Then constr1.Open()
+        If stockConnection.State = ConnectionState.Closed Then stockConnection.Open()
         ' A currency with no active purchase rows sums to NULL; totalinv then stays 0, so any
         ' positive amount is refused.
         If Convert.IsDBNull(sqlcom1.ExecuteScalar) Then
@@ -81,8 +81,8 @@ Partial Public Class trans
             totalinv = sqlcom1.ExecuteScalar()
         End If
         sqlcom1.Dispose()
-        constr1.Close()
-        constr1.Dispose()
+        stockConnection.Close()
+        stockConnection.Dispose()
         '=======================
         If Val(bamount.Text) > totalinv Then
             MsgBox("Stock not enough for this transaction")
@@ -123,7 +123,7 @@ gg:
         Dim bcon As New MySqlConnection(ConnStr)
         Dim bcmd As New MySqlCommand
         bcmd.Connection = bcon
-        Dim constr As New MySqlConnection(ConnStr)
+        Dim reversedConnection As New MySqlConnection(ConnStr)
         Dim sqlcom As New MySqlCommand
         Dim conn As New MySqlConnection(ConnStr)
         Dim debitCmd As New MySqlCommand
@@ -158,13 +158,13 @@ gg:
         sqlDReader1.Dispose()
         conn.Dispose()
         '===============================  if not there search in reversed forms
-        sqlcom.Connection = constr
+        sqlcom.Connection = reversedConnection
         ' Reversed rows are read only when no active row matched; status3 shows which table
         ' supplied the data.
         If STFOUND = False Then
-            sqlcom = New MySqlCommand("SELECT * FROM ACCT_TRANSACTIONS_Reversed WHERE INVOICE_NO =@inv AND BANKING='DEBIT'", constr)
+            sqlcom = New MySqlCommand("SELECT * FROM ACCT_TRANSACTIONS_Reversed WHERE INVOICE_NO =@inv AND BANKING='DEBIT'", reversedConnection)
             sqlcom.Parameters.AddWithValue("@inv", txtinvoiceno.Text)
-            If constr.State = ConnectionState.Closed Then constr.Open()
+            If reversedConnection.State = ConnectionState.Closed Then reversedConnection.Open()
             Dim sqlDReader As MySqlDataReader
             sqlDReader = sqlcom.ExecuteReader
             Do While sqlDReader.Read
@@ -181,9 +181,9 @@ gg:
                 status3.Text = "Reversed"
                 Exit Do
             Loop
-            constr.Close()
+            reversedConnection.Close()
             sqlDReader.Dispose()
-            constr.Dispose()
+            reversedConnection.Dispose()
         End If
         If STFOUND = True Then
 
