@@ -232,7 +232,7 @@ Partial Public Class trans
         Dim mcmd As New MySqlCommand
         mcmd.Connection = mconnection
 
-        Dim Mydatareader As MySqlDataReader
+        Dim rateReader As MySqlDataReader
         Dim rateInverted, isHomeCurrency As Boolean
         Dim buyRate, shownRate As Decimal
         bbank()
@@ -241,20 +241,20 @@ Partial Public Class trans
         If mconnection.State = ConnectionState.Closed Then
             mconnection.Open()
         End If
-        Mydatareader = mcmd.ExecuteReader()
+        rateReader = mcmd.ExecuteReader()
 
         ' Only the first matching row is read. If no row matches, for example "All" or an empty
         ' currency, the rate stays 0 and the currency counts as foreign.
-        While Mydatareader.Read
+        While rateReader.Read
             ' The rate text is converted under the current culture.
-            buyRate = (Mydatareader("BRATE1").ToString())
-            rateInverted = CBool(Mydatareader("format"))
-            isHomeCurrency = CBool(Mydatareader("home"))
+            buyRate = (rateReader("BRATE1").ToString())
+            rateInverted = CBool(rateReader("format"))
+            isHomeCurrency = CBool(rateReader("home"))
 
             Exit While
         End While
         mconnection.Close()
-        Mydatareader.Dispose()
+        rateReader.Dispose()
         mconnection.Dispose()
         ' When format is set, the stored rate is inverted. Example: 0.08 becomes 12.5. A stored 0
         ' with format set throws DivideByZeroException.
@@ -578,9 +578,9 @@ Partial Public Class trans
         dname = btype.Text & " by " & Login.UsernameTextBox.Text & vbCrLf & vbCrLf & "Sign : ............."
         ' Example: "EUR : 250", the amount in the selected currency's units.
         amountCaption = bcurrency.Text & " : " & bamount.Text
-        Dim aparameters As New List(Of ReportParameter)
-        Dim cparameters As New List(Of ReportParameter)
-        Dim dparameters As New List(Of ReportParameter)
+        Dim receiptparameters As New List(Of ReportParameter)
+        Dim amountparameters As New List(Of ReportParameter)
+        Dim dnameparameters As New List(Of ReportParameter)
         Dim pdateparameters As New List(Of ReportParameter)
         Dim ptimeparameters As New List(Of ReportParameter)
         Dim drnameparameters As New List(Of ReportParameter)
@@ -590,17 +590,17 @@ Partial Public Class trans
 
         ptimeparameters.Add(New ReportParameter("ptime", CTTIME.Value))
         ReportViewer2.LocalReport.SetParameters(ptimeparameters)
-        cparameters.Add(New ReportParameter("pfinpar", amountCaption))
-        ReportViewer2.LocalReport.SetParameters(cparameters)
-        dparameters.Add(New ReportParameter("dname", dname))
-        ReportViewer2.LocalReport.SetParameters(dparameters)
+        amountparameters.Add(New ReportParameter("pfinpar", amountCaption))
+        ReportViewer2.LocalReport.SetParameters(amountparameters)
+        dnameparameters.Add(New ReportParameter("dname", dname))
+        ReportViewer2.LocalReport.SetParameters(dnameparameters)
         drnameparameters.Add(New ReportParameter("drname", bto.Text))
         ReportViewer2.LocalReport.SetParameters(drnameparameters)
         crnameparameters.Add(New ReportParameter("crname", bfrom.Text))
         ReportViewer2.LocalReport.SetParameters(crnameparameters)
         '''''''''''''''''''''''''''''
-        aparameters.Add(New ReportParameter("Receiptno", txtinvoiceno.Text))
-        ReportViewer2.LocalReport.SetParameters(aparameters)
+        receiptparameters.Add(New ReportParameter("Receiptno", txtinvoiceno.Text))
+        ReportViewer2.LocalReport.SetParameters(receiptparameters)
         '''''''''''''''''''''''''''
 
         Dim rstparameters As New List(Of ReportParameter)
