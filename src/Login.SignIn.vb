@@ -135,10 +135,9 @@ Partial Public Class Login
 
         PasswordTextBox.Visible = False
         mycon.Open()
-        Dim userquery As String = "SELECT * FROM USERPWD"
 
 
-        Dim userAdapter = New MySqlDataAdapter(userquery, mycon)
+        Dim userAdapter = New MySqlDataAdapter("SELECT * FROM USERPWD", mycon)
         userAdapter.Fill(User.USERPWD)
         userAdapter.Dispose()
         mycon.Close()
@@ -264,9 +263,8 @@ Partial Public Class Login
     Private Sub DailyReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DailyReportToolStripMenuItem.Click
 
         stockvaluerv.Visible = False
-        Dim mytype As String = userst.Text
 
-        If mytype = "Teller" Then
+        If userst.Text = "Teller" Then
 
             Exit Sub
 
