@@ -14,9 +14,9 @@ Partial Public Class trans
         Dim reader As MySql.Data.MySqlClient.MySqlDataReader
         Dim exists As Boolean
         exists = False
-        Dim sr1, br1, com, bcom, vat, rateLockPct
-        sr1 = 0
-        br1 = 0
+        Dim sellRate, buyRate, com, bcom, vat, rateLockPct
+        sellRate = 0
+        buyRate = 0
         com = 0
         bcom = 0
         vat = 0
@@ -38,8 +38,8 @@ Partial Public Class trans
             End If
             banklist = command1.ExecuteReader
             While banklist.Read
-                sr1 = banklist.Item("SRATE1").ToString
-                br1 = banklist.Item("BRATE1").ToString
+                sellRate = banklist.Item("SRATE1").ToString
+                buyRate = banklist.Item("BRATE1").ToString
                 com = banklist.Item("COMMISSION").ToString
                 bcom = banklist.Item("bCOMMISSION").ToString
                 vat = banklist.Item("VAT_PERCENT").ToString
@@ -65,8 +65,8 @@ Partial Public Class trans
             End If
             banklist = command1.ExecuteReader
             While banklist.Read
-                sr1 = banklist.Item("SRATE2").ToString
-                br1 = banklist.Item("BRATE2").ToString
+                sellRate = banklist.Item("SRATE2").ToString
+                buyRate = banklist.Item("BRATE2").ToString
                 com = banklist.Item("COMMISSION").ToString
                 bcom = banklist.Item("bCOMMISSION").ToString
                 vat = banklist.Item("VAT_PERCENT").ToString
@@ -96,8 +96,8 @@ Partial Public Class trans
             Dim banklist1 As MySql.Data.MySqlClient.MySqlDataReader
             banklist1 = command2.ExecuteReader
             While banklist1.Read
-                sr1 = banklist1.Item("SRATE3").ToString
-                br1 = banklist1.Item("BRATE3").ToString
+                sellRate = banklist1.Item("SRATE3").ToString
+                buyRate = banklist1.Item("BRATE3").ToString
                 com = banklist1.Item("COMMISSION").ToString
                 bcom = banklist1.Item("bCOMMISSION").ToString
                 vat = banklist1.Item("VAT_PERCENT").ToString
@@ -114,8 +114,8 @@ Partial Public Class trans
             Dim banklist2 As MySql.Data.MySqlClient.MySqlDataReader
             banklist2 = command2.ExecuteReader
             While banklist2.Read
-                sr1 = banklist2.Item("SRATE4").ToString
-                br1 = banklist2.Item("BRATE4").ToString
+                sellRate = banklist2.Item("SRATE4").ToString
+                buyRate = banklist2.Item("BRATE4").ToString
                 com = banklist2.Item("COMMISSION").ToString
                 bcom = banklist2.Item("bCOMMISSION").ToString
                 vat = banklist2.Item("VAT_PERCENT").ToString
@@ -134,16 +134,16 @@ Partial Public Class trans
             ' format stays False when no row was read, so an unknown currency shows "Forex stock
             ' to Local currency".
             trformats.Text = "Local currrency to Forex stock"
-            tsrate.Text = sr1
-            tbrate.Text = br1
+            tsrate.Text = sellRate
+            tbrate.Text = buyRate
             tscom.Text = com
             tbcom.Text = bcom
             tvat.Text = vat
             ratelock.Text = rateLockPct
         Else
             trformats.Text = "Forex stock to Local currency"
-            tsrate.Text = sr1
-            tbrate.Text = br1
+            tsrate.Text = sellRate
+            tbrate.Text = buyRate
             tscom.Text = com
             tbcom.Text = bcom
             tvat.Text = vat
@@ -353,14 +353,14 @@ Partial Public Class trans
         conn3.Close()
         reader1.Dispose()
         conn3.Dispose()
-        Dim acnam As String
+        Dim tillAccount As String
         ' Home is False when no currency row matched, so unknown symbols post to "Foreign
         ' currency". The column text converts to Boolean, so "True" or a non-zero number reads as
         ' True.
         If Home = True Then
-            acnam = "Local currency @ till"
+            tillAccount = "Local currency @ till"
         Else
-            acnam = "Foreign currency"
+            tillAccount = "Foreign currency"
         End If
 
         Dim conn1 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
@@ -373,7 +373,7 @@ Partial Public Class trans
         ' The same amount goes to both CREDITED and CREDITEDs.
         com.Parameters.AddWithValue("@CREDITED", tamount.Text)
         com.Parameters.AddWithValue("@CREDITEDs", tamount.Text)
-        com.Parameters.AddWithValue("@ACCOUNT_NAME", acnam)
+        com.Parameters.AddWithValue("@ACCOUNT_NAME", tillAccount)
         ' 'interwait' marks the row as pending. The receiving teller finds it by bby='interwait'
         ' and a PR equal to its own user name.
         com.Parameters.AddWithValue("@BY", "interwait")
@@ -509,11 +509,11 @@ Partial Public Class trans
             com1.Dispose()
             conn2.Close()
             conn2.Dispose()
-            Dim acnam As String
+            Dim tillAccount As String
             If Home = True Then
-                acnam = "Local currency @ till"
+                tillAccount = "Local currency @ till"
             Else
-                acnam = "Foreign currency"
+                tillAccount = "Foreign currency"
             End If
             Dim com As New MySql.Data.MySqlClient.MySqlCommand
             ' The placeholders keep the names @CREDITED and @CREDITEDs but fill DEBITED and
@@ -524,7 +524,7 @@ Partial Public Class trans
             com.Parameters.AddWithValue("@DESCR", tcurrency.Text)
             com.Parameters.AddWithValue("@CREDITED", tamount.Text)
             com.Parameters.AddWithValue("@CREDITEDs", tamount.Text)
-            com.Parameters.AddWithValue("@ACCOUNT_NAME", acnam)
+            com.Parameters.AddWithValue("@ACCOUNT_NAME", tillAccount)
             com.Parameters.AddWithValue("@BY", ttransferto.Text)
             com.Parameters.AddWithValue("@BANKING", "DEBIT")
             com.Parameters.AddWithValue("@PR", luser.Text)
