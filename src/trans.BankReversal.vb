@@ -359,26 +359,26 @@ Partial Public Class trans
                 scommission.Text = 0
                 svat.Text = 0
                 stotalreceived.Text = samount.Text
-                Dim netptd As Decimal
-                Dim figreal As Decimal
+                Dim roundedTotal As Decimal
+                Dim roundingDiff As Decimal
                 ' Val reads the leading number with a period separator and returns 0 for text that
                 ' is not a number. Math.Round on a Double sends halves to the even value, so
                 ' 12.375 becomes 12.40 and 12.325 becomes 12.30.
-                netptd = Math.Round(20 * Val(stotalreceived.Text), 0) / 20
-                ' figreal is the rounded total minus the real total. Example: 12.37 rounds to
+                roundedTotal = Math.Round(20 * Val(stotalreceived.Text), 0) / 20
+                ' roundingDiff is the rounded total minus the real total. Example: 12.37 rounds to
                 ' 12.35, giving -0.02.
-                figreal = Math.Round(20 * (netptd - Val(stotalreceived.Text)), 3) / 20
-                sfigure.Text = figreal
+                roundingDiff = Math.Round(20 * (roundedTotal - Val(stotalreceived.Text)), 3) / 20
+                sfigure.Text = roundingDiff
 
                 If mbstart.srndstyl = "More to customer" Then
                     ' Under "More to customer", a sale that rounded up by at least 0.0061 steps
                     ' down 0.05; the purchase branch below steps a payout that rounded down up.
-                    If figreal >= 0.0061 Or figreal <= -0.1 Then
-                        netptd = netptd - 0.05
-                        sfigure.Text = figreal - 0.05
+                    If roundingDiff >= 0.0061 Or roundingDiff <= -0.1 Then
+                        roundedTotal = roundedTotal - 0.05
+                        sfigure.Text = roundingDiff - 0.05
                     End If
                 End If
-                srnded.Text = Format(netptd, "0.00")
+                srnded.Text = Format(roundedTotal, "0.00")
             Else
                 salescode()
 
@@ -392,18 +392,18 @@ Partial Public Class trans
                 pcommission.Text = 0
                 pvat.Text = 0
                 ptotalpaid.Text = pamount.Text
-                Dim netptd, figreal As Decimal
+                Dim roundedTotal, roundingDiff As Decimal
 
-                netptd = Math.Round(20 * Val(ptotalpaid.Text), 0) / 20
-                figreal = Math.Round(20 * (netptd - Val(ptotalpaid.Text)), 3) / 20
-                pfigure.Text = figreal
+                roundedTotal = Math.Round(20 * Val(ptotalpaid.Text), 0) / 20
+                roundingDiff = Math.Round(20 * (roundedTotal - Val(ptotalpaid.Text)), 3) / 20
+                pfigure.Text = roundingDiff
                 If mbstart.srndstyl = "More to customer" Then
-                    If figreal <= -0.0061 Or figreal >= 0.1 Then
-                        netptd = netptd + 0.05
-                        pfigure.Text = figreal + 0.05
+                    If roundingDiff <= -0.0061 Or roundingDiff >= 0.1 Then
+                        roundedTotal = roundedTotal + 0.05
+                        pfigure.Text = roundingDiff + 0.05
                     End If
                 End If
-                prnded.Text = Format(netptd, "0.00")
+                prnded.Text = Format(roundedTotal, "0.00")
             Else
                 pfcode()
             End If
