@@ -4,7 +4,7 @@ Partial Public Class trans
     Private Sub save_Click(sender As Object, e As EventArgs) Handles save.Click
         Dim con As New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr),
         conx, conc As MySql.Data.MySqlClient.MySqlConnection,
-        storedBuy3, storedSell1, storedSell3, storedBuy1, storedBuy4, storedSell2, storedBuy2, storedSell4 As Object, enteredSell, enteredLock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, hformat As String, formatt, curformat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, currencyFound As Boolean
+        storedBuy3, storedSell1, storedSell3, storedBuy1, storedBuy4, storedSell2, storedBuy2, storedSell4 As Object, enteredSell, enteredLock As Decimal, cmd1 As New MySql.Data.MySqlClient.MySqlCommand, cmdx As MySql.Data.MySqlClient.MySqlCommand, formatText As String, chosenFormat, storedFormat As Boolean, datareader As MySql.Data.MySqlClient.MySqlDataReader, currencyFound As Boolean
         cmd1.Connection = con
         Dim varNumber, enteredBuy As Decimal
         ' The text is converted to Decimal implicitly, so text that is empty or not numeric is
@@ -13,10 +13,10 @@ Partial Public Class trans
         enteredSell = tsrate.Text
         enteredBuy = tbrate.Text
         enteredLock = Me.ratelock.Text
-        hformat = trformats.Text
+        formatText = trformats.Text
         currencyFound = False
         ' This message blocks until it is dismissed, and nothing has been saved yet at this point.
-        MsgBox(hformat, MsgBoxStyle.Information, "Bforex Accounting edition")
+        MsgBox(formatText, MsgBoxStyle.Information, "Bforex Accounting edition")
 
         conx = New MySql.Data.MySqlClient.MySqlConnection(mysqldb.ConnStr)
         cmdx = New MySql.Data.MySqlClient.MySqlCommand
@@ -50,8 +50,8 @@ Partial Public Class trans
             storedBuy2 = datareader.Item("BRATE2").ToString
             storedSell4 = datareader.Item("SRATE4").ToString
             storedBuy4 = datareader.Item("BRATE4").ToString
-            ' If no row was found, curformat stays False.
-            curformat = datareader.Item("FORMAT")
+            ' If no row was found, storedFormat stays False.
+            storedFormat = datareader.Item("FORMAT")
             currencyFound = True
             Exit While
         End While
@@ -62,14 +62,14 @@ Partial Public Class trans
 
         ' Only this exact text maps to False. Any other choice, including empty text, counts as
         ' True.
-        If hformat = "Forex stock to Local currency" Then
-            formatt = False
+        If formatText = "Forex stock to Local currency" Then
+            chosenFormat = False
         Else
-            formatt = True
+            chosenFormat = True
         End If
 
         'reverse displayed rates before comparision
-        If curformat = formatt Then
+        If storedFormat = chosenFormat Then
 
         Else
             ' Stored rates are held in the other format, so each is inverted to match the format
@@ -121,7 +121,7 @@ Partial Public Class trans
             ' var2 and var4 held the new one gets "var3".
             varNumber = varNumber + 1
             Do While vars.Contains("var" & varNumber) : varNumber = varNumber + 1 : Loop
-            Dim cross_var As String = "var" & varNumber, isHome As Boolean = False
+            Dim newVar As String = "var" & varNumber, isHome As Boolean = False
 
             ' Only the exact text "Local currency" marks a newly inserted row as home. As on the
             ' update path, HOME is cleared on the other rows and the accounts tagged 'Home' or in
@@ -136,7 +136,7 @@ Partial Public Class trans
             Dim cmdz As New MySql.Data.MySqlClient.MySqlCommand
             cmdz.Connection = conz
             cmdz.CommandText = sql
-            cmdz.Parameters.AddWithValue("@var", cross_var)
+            cmdz.Parameters.AddWithValue("@var", newVar)
             cmdz.Parameters.AddWithValue("@cur", tecur.Text)
             cmdz.Parameters.AddWithValue("@description", tecur.Text)
             cmdz.Parameters.AddWithValue("@commission", tscom.Text)
@@ -144,7 +144,7 @@ Partial Public Class trans
             cmdz.Parameters.AddWithValue("@vat", tvat.Text)
             cmdz.Parameters.AddWithValue("@srate", enteredSell)
             cmdz.Parameters.AddWithValue("@brate", enteredBuy)
-            cmdz.Parameters.AddWithValue("@format", formatt)
+            cmdz.Parameters.AddWithValue("@format", chosenFormat)
             cmdz.Parameters.AddWithValue("@home", isHome)
             cmdz.Parameters.AddWithValue("@ratelock", enteredLock)
             If conz.State = ConnectionState.Closed Then
@@ -270,7 +270,7 @@ Partial Public Class trans
                         ' The update paths send ratelock as the raw text, while the insert at 141
                         ' sends the Decimal value read at 32.
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
-                        cmdr.Parameters.AddWithValue("@format", formatt)
+                        cmdr.Parameters.AddWithValue("@format", chosenFormat)
                         cmdr.Parameters.AddWithValue("@cur", tecur.Text)
                         If connr.State = ConnectionState.Closed Then
                             connr.Open()
@@ -298,7 +298,7 @@ Partial Public Class trans
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
-                        cmdr.Parameters.AddWithValue("@format", formatt)
+                        cmdr.Parameters.AddWithValue("@format", chosenFormat)
                         cmdr.Parameters.AddWithValue("@cur", tecur.Text)
                         If connr.State = ConnectionState.Closed Then
                             connr.Open()
@@ -325,7 +325,7 @@ Partial Public Class trans
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
-                        cmdr.Parameters.AddWithValue("@format", formatt)
+                        cmdr.Parameters.AddWithValue("@format", chosenFormat)
                         cmdr.Parameters.AddWithValue("@cur", tecur.Text)
                         If connr.State = ConnectionState.Closed Then
                             connr.Open()
@@ -352,7 +352,7 @@ Partial Public Class trans
                         cmdr.Parameters.AddWithValue("@bcommission", tbcom.Text)
                         cmdr.Parameters.AddWithValue("@vat", tvat.Text)
                         cmdr.Parameters.AddWithValue("@ratelock", Me.ratelock.Text)
-                        cmdr.Parameters.AddWithValue("@format", formatt)
+                        cmdr.Parameters.AddWithValue("@format", chosenFormat)
                         cmdr.Parameters.AddWithValue("@cur", tecur.Text)
                         If connr.State = ConnectionState.Closed Then
                             connr.Open()
