@@ -16,11 +16,11 @@ Public Class USERPG
         Dim userCount As Decimal
         Dim cr As Boolean
         Dim customerlimit As String = String.Empty
-        Dim systemDate As Date
+        Dim EntryDate1 As Date
         'get current date
-        systemDate = DateTime.ParseExact(BSTART.csysdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
+        EntryDate1 = DateTime.ParseExact(BSTART.csysdate.Text, "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         'string for date
-        Dim sqlSystemDate As String = systemDate.ToString("yyyy-MM-dd")
+        Dim EntryDate As String = EntryDate1.ToString("yyyy-MM-dd")
 
         If IsNothing(PictureBox.Image) = False Then
             PictureBox.Image.Save(photoStream, PictureBox.Image.RawFormat)
@@ -98,7 +98,7 @@ Public Class USERPG
         command1.Parameters.AddWithValue("@newacct", 1)
         command1.Parameters.AddWithValue("@newcurrency", 1)
         command1.Parameters.AddWithValue("@backsys", 0)
-        command1.Parameters.AddWithValue("@sysdate", sqlSystemDate)
+        command1.Parameters.AddWithValue("@sysdate", EntryDate)
         command1.Parameters.AddWithValue("@printer", "Microsoft Office Document Image Writer")
         command1.Parameters.AddWithValue("@rpaper", rpaper.Text)
         command1.Parameters.AddWithValue("@rndstyle", "Normal")
