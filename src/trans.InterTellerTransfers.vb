@@ -30,25 +30,25 @@ Partial Public Class trans
             Dim conn1 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
             Dim command1 As New MySql.Data.MySqlClient.MySqlCommand
             command1.Connection = conn1
-            Dim banklist As MySql.Data.MySqlClient.MySqlDataReader
+            Dim currencyReader As MySql.Data.MySqlClient.MySqlDataReader
             command1 = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL=@symbol", conn1)
             command1.Parameters.AddWithValue("@symbol", tecur.Text)
             If conn1.State = ConnectionState.Closed Then
                 conn1.Open()
             End If
-            banklist = command1.ExecuteReader
-            While banklist.Read
-                sellRate = banklist.Item("SRATE1").ToString
-                buyRate = banklist.Item("BRATE1").ToString
-                com = banklist.Item("COMMISSION").ToString
-                bcom = banklist.Item("bCOMMISSION").ToString
-                vat = banklist.Item("VAT_PERCENT").ToString
-                rateLockPct = banklist.Item("ratelock").ToString
-                format = banklist.Item("FORMAT")
+            currencyReader = command1.ExecuteReader
+            While currencyReader.Read
+                sellRate = currencyReader.Item("SRATE1").ToString
+                buyRate = currencyReader.Item("BRATE1").ToString
+                com = currencyReader.Item("COMMISSION").ToString
+                bcom = currencyReader.Item("bCOMMISSION").ToString
+                vat = currencyReader.Item("VAT_PERCENT").ToString
+                rateLockPct = currencyReader.Item("ratelock").ToString
+                format = currencyReader.Item("FORMAT")
                 exists = True
             End While
             conn1.Close()
-            banklist.Dispose()
+            currencyReader.Dispose()
             conn1.Dispose()
         End If
 
@@ -57,26 +57,26 @@ Partial Public Class trans
             Dim conn1 As New MySql.Data.MySqlClient.MySqlConnection(ConnStr)
             Dim command1 As New MySql.Data.MySqlClient.MySqlCommand
             command1.Connection = conn1
-            Dim banklist As MySql.Data.MySqlClient.MySqlDataReader
+            Dim currencyReader As MySql.Data.MySqlClient.MySqlDataReader
             command1 = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL=@symbol", conn1)
             command1.Parameters.AddWithValue("@symbol", tecur.Text)
             If conn1.State = ConnectionState.Closed Then
                 conn1.Open()
             End If
-            banklist = command1.ExecuteReader
-            While banklist.Read
-                sellRate = banklist.Item("SRATE2").ToString
-                buyRate = banklist.Item("BRATE2").ToString
-                com = banklist.Item("COMMISSION").ToString
-                bcom = banklist.Item("bCOMMISSION").ToString
-                vat = banklist.Item("VAT_PERCENT").ToString
-                rateLockPct = banklist.Item("ratelock").ToString
-                format = banklist.Item("FORMAT")
+            currencyReader = command1.ExecuteReader
+            While currencyReader.Read
+                sellRate = currencyReader.Item("SRATE2").ToString
+                buyRate = currencyReader.Item("BRATE2").ToString
+                com = currencyReader.Item("COMMISSION").ToString
+                bcom = currencyReader.Item("bCOMMISSION").ToString
+                vat = currencyReader.Item("VAT_PERCENT").ToString
+                rateLockPct = currencyReader.Item("ratelock").ToString
+                format = currencyReader.Item("FORMAT")
                 exists = True
 
             End While
             conn1.Close()
-            banklist.Dispose()
+            currencyReader.Dispose()
             conn1.Dispose()
         End If
 
@@ -93,37 +93,37 @@ Partial Public Class trans
 
             command2 = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL=@symbol", conn2)
             command2.Parameters.AddWithValue("@symbol", tecur.Text)
-            Dim banklist1 As MySql.Data.MySqlClient.MySqlDataReader
-            banklist1 = command2.ExecuteReader
-            While banklist1.Read
-                sellRate = banklist1.Item("SRATE3").ToString
-                buyRate = banklist1.Item("BRATE3").ToString
-                com = banklist1.Item("COMMISSION").ToString
-                bcom = banklist1.Item("bCOMMISSION").ToString
-                vat = banklist1.Item("VAT_PERCENT").ToString
-                rateLockPct = banklist1.Item("ratelock").ToString
-                format = banklist1.Item("FORMAT")
+            Dim currencyReader As MySql.Data.MySqlClient.MySqlDataReader
+            currencyReader = command2.ExecuteReader
+            While currencyReader.Read
+                sellRate = currencyReader.Item("SRATE3").ToString
+                buyRate = currencyReader.Item("BRATE3").ToString
+                com = currencyReader.Item("COMMISSION").ToString
+                bcom = currencyReader.Item("bCOMMISSION").ToString
+                vat = currencyReader.Item("VAT_PERCENT").ToString
+                rateLockPct = currencyReader.Item("ratelock").ToString
+                format = currencyReader.Item("FORMAT")
                 exists = True
             End While
-            banklist1.Close()
+            currencyReader.Close()
         End If
 
         If tetype.Text = "Direct Bank Transfer" Then
             command2 = New MySql.Data.MySqlClient.MySqlCommand("SELECT * FROM MCURRENCY WHERE CURRENCY_SYMBOL=@symbol", conn2)
             command2.Parameters.AddWithValue("@symbol", tecur.Text)
-            Dim banklist2 As MySql.Data.MySqlClient.MySqlDataReader
-            banklist2 = command2.ExecuteReader
-            While banklist2.Read
-                sellRate = banklist2.Item("SRATE4").ToString
-                buyRate = banklist2.Item("BRATE4").ToString
-                com = banklist2.Item("COMMISSION").ToString
-                bcom = banklist2.Item("bCOMMISSION").ToString
-                vat = banklist2.Item("VAT_PERCENT").ToString
-                rateLockPct = banklist2.Item("ratelock").ToString
-                format = banklist2.Item("FORMAT")
+            Dim currencyReader As MySql.Data.MySqlClient.MySqlDataReader
+            currencyReader = command2.ExecuteReader
+            While currencyReader.Read
+                sellRate = currencyReader.Item("SRATE4").ToString
+                buyRate = currencyReader.Item("BRATE4").ToString
+                com = currencyReader.Item("COMMISSION").ToString
+                bcom = currencyReader.Item("bCOMMISSION").ToString
+                vat = currencyReader.Item("VAT_PERCENT").ToString
+                rateLockPct = currencyReader.Item("ratelock").ToString
+                format = currencyReader.Item("FORMAT")
                 exists = True
             End While
-            banklist2.Close()
+            currencyReader.Close()
         End If
         conn2.Close()
         conn2.Dispose()

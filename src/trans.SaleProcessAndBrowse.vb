@@ -378,42 +378,42 @@ Partial Public Class trans
         Call purchsales_Click(Nothing, Nothing)
         Dim counts As Decimal = 0.0
         Dim customerFound As Boolean = False
-        Dim cono As New MySqlConnection(ConnStr)
-        Dim comno As New MySqlCommand
-        Dim acreadno As MySqlDataReader
-        comno = New MySqlCommand("SELECT * FROM CUSTOMER_DETAIL WHERE file_no =@fileno ", cono)
-        comno.Parameters.AddWithValue("@fileno", txtcustid.Text)
-        If cono.State = ConnectionState.Closed Then cono.Open()
-        acreadno = comno.ExecuteReader()
+        Dim customerConn As New MySqlConnection(ConnStr)
+        Dim customerCmd As New MySqlCommand
+        Dim customerReader As MySqlDataReader
+        customerCmd = New MySqlCommand("SELECT * FROM CUSTOMER_DETAIL WHERE file_no =@fileno ", customerConn)
+        customerCmd.Parameters.AddWithValue("@fileno", txtcustid.Text)
+        If customerConn.State = ConnectionState.Closed Then customerConn.Open()
+        customerReader = customerCmd.ExecuteReader()
         ' If the file number matches several rows, the last one read fills the screen.
-        While acreadno.Read
-            STCUSTNAME = acreadno("FIRSTNAMES").ToString & " " & acreadno("SURNAME").ToString
+        While customerReader.Read
+            STCUSTNAME = customerReader("FIRSTNAMES").ToString & " " & customerReader("SURNAME").ToString
             txtcustame.Text = STCUSTNAME
-            CUSTOMER_TYPE.Text = acreadno("CUSTOMER_TYPE").ToString
-            contacts.Text = acreadno("telephone_work").ToString & "/" & acreadno("Cell").ToString
+            CUSTOMER_TYPE.Text = customerReader("CUSTOMER_TYPE").ToString
+            contacts.Text = customerReader("telephone_work").ToString & "/" & customerReader("Cell").ToString
             '-----------------customer table--------------------------------------------
-            cid.Text = acreadno("fILE_NO").ToString
-            csname.Text = acreadno("SURNAME").ToString
-            cfname.Text = acreadno("FIRSTNAMES").ToString
-            ccustomertype.Text = acreadno("CUSTOMER_TYPE").ToString
-            caddress.Text = acreadno("POSTAL_ADDRESS").ToString
-            ccell.Text = acreadno("CELL").ToString
-            ctel.Text = acreadno("TELEPHONE_WORK").ToString
-            cnatinality.Text = acreadno("NATIONALITY").ToString
-            txtexpdate.Text = acreadno("REGISTRATION_DATE").ToString
+            cid.Text = customerReader("fILE_NO").ToString
+            csname.Text = customerReader("SURNAME").ToString
+            cfname.Text = customerReader("FIRSTNAMES").ToString
+            ccustomertype.Text = customerReader("CUSTOMER_TYPE").ToString
+            caddress.Text = customerReader("POSTAL_ADDRESS").ToString
+            ccell.Text = customerReader("CELL").ToString
+            ctel.Text = customerReader("TELEPHONE_WORK").ToString
+            cnatinality.Text = customerReader("NATIONALITY").ToString
+            txtexpdate.Text = customerReader("REGISTRATION_DATE").ToString
             cexpiry.Value = CDate(txtexpdate.Text)
-            cemail.Text = acreadno("cemail").ToString
-            alstatus.Text = acreadno("alstatus").ToString
-            Me.Label47.Text = acreadno("alstatus").ToString
+            cemail.Text = customerReader("cemail").ToString
+            alstatus.Text = customerReader("alstatus").ToString
+            Me.Label47.Text = customerReader("alstatus").ToString
 
             SAVED.Checked = True
             customerFound = True
         End While
 
-        comno.Dispose()
-        cono.Close()
-        acreadno.Dispose()
-        cono.Dispose()
+        customerCmd.Dispose()
+        customerConn.Close()
+        customerReader.Dispose()
+        customerConn.Dispose()
 
         ' The alert label stays blank for the Normal status, so only other statuses are shown.
         If Label47.Text = "Normal" Then Label47.Text = ""
