@@ -188,8 +188,8 @@ Partial Public Class Login
                         dsNewRow = Pcurrtrans.purch.NewRow()
                         dsNewRow("TDATE") = (chqdpReader.Item("transaction_date")).ToString
                         dsNewRow("Trans") = "Add Non cash issued"
-                        dsNewRow("INVOICENO") = CType((chqdpReader.Item("INVOICE_NO")).ToString, String)
-                        dsNewRow("custname") = CType((chqdpReader.Item("pr")).ToString, String)
+                        dsNewRow("INVOICENO") = (chqdpReader.Item("INVOICE_NO")).ToString
+                        dsNewRow("custname") = (chqdpReader.Item("pr")).ToString
                         ' The home column is set to 0 so that only purchase and sales rows carry
                         ' home-currency totals.
                         dsNewRow("" + DVAR + "") = 0
@@ -216,8 +216,8 @@ Partial Public Class Login
                         dsNewRow = Pcurrtrans.purch.NewRow()
                         dsNewRow("TDATE") = (chqwReader.Item("transaction_date")).ToString
                         dsNewRow("Trans") = "Less Non cash received"
-                        dsNewRow("INVOICENO") = CType((chqwReader.Item("INVOICE_NO")).ToString, String)
-                        dsNewRow("custname") = CType((chqwReader.Item("pr")).ToString, String)
+                        dsNewRow("INVOICENO") = (chqwReader.Item("INVOICE_NO")).ToString
+                        dsNewRow("custname") = (chqwReader.Item("pr")).ToString
                         dsNewRow("" + DVAR + "") = 0
                         ' Non-cash received rows take the debited column, while issued rows take
                         ' credited.
@@ -312,7 +312,7 @@ Partial Public Class Login
                     ' The label is "Add " followed by the stored type, so it reads either "Add
                     ' Withdraw" or "Add Transfer in".
                     dsNewRow("Trans") = "Add " + ((foreignWithdrawReader.Item("type")).ToString)
-                    dsNewRow("INVOICENO") = CType((foreignWithdrawReader.Item("INVOICE_NO")).ToString, String)
+                    dsNewRow("INVOICENO") = (foreignWithdrawReader.Item("INVOICE_NO")).ToString
                     dsNewRow("" + DVAR + "") = 0
                     dsNewRow("" + varName + "") = Val((foreignWithdrawReader.Item("Debiteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
@@ -341,7 +341,7 @@ Partial Public Class Login
                     dsNewRow = Pcurrtrans.purch.NewRow()
                     dsNewRow("TDATE") = (localWithdrawReader.Item("transaction_date")).ToString
                     dsNewRow("Trans") = "Add " + ((localWithdrawReader.Item("type")).ToString)
-                    dsNewRow("INVOICENO") = CType((localWithdrawReader.Item("INVOICE_NO")).ToString, String)
+                    dsNewRow("INVOICENO") = (localWithdrawReader.Item("INVOICE_NO")).ToString
                     dsNewRow("" + DVAR + "") = 0
                     dsNewRow("" + varName + "") = Val((localWithdrawReader.Item("Debiteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
@@ -369,7 +369,7 @@ Partial Public Class Login
                     dsNewRow = Pcurrtrans.purch.NewRow()
                     dsNewRow("TDATE") = (foreignDepositReader.Item("transaction_date")).ToString
                     dsNewRow("Trans") = "Less " + ((foreignDepositReader.Item("type")).ToString)
-                    dsNewRow("INVOICENO") = CType((foreignDepositReader.Item("INVOICE_NO")).ToString, String)
+                    dsNewRow("INVOICENO") = (foreignDepositReader.Item("INVOICE_NO")).ToString
                     dsNewRow("" + DVAR + "") = 0
                     dsNewRow("" + varName + "") = Val((foreignDepositReader.Item("crediteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
@@ -395,7 +395,7 @@ Partial Public Class Login
                     dsNewRow = Pcurrtrans.purch.NewRow()
                     dsNewRow("TDATE") = (localDepositReader.Item("transaction_date")).ToString
                     dsNewRow("Trans") = "Less " + ((localDepositReader.Item("type")).ToString)
-                    dsNewRow("INVOICENO") = CType((localDepositReader.Item("INVOICE_NO")).ToString, String)
+                    dsNewRow("INVOICENO") = (localDepositReader.Item("INVOICE_NO")).ToString
                     dsNewRow("" + DVAR + "") = 0
                     dsNewRow("" + varName + "") = Val((localDepositReader.Item("crediteds")).ToString)
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
@@ -424,10 +424,10 @@ Partial Public Class Login
                     dsNewRow("TDATE") = (purchaseReader.Item("TDATE")).ToString
                     dsNewRow("Trans") = "Add Purchases"
                     dsNewRow("INVOICENO") = (purchaseReader.Item("INVOICE_NO")).ToString
-                    dsNewRow("custname") = CType((purchaseReader.Item("custname")).ToString, String)
+                    dsNewRow("custname") = (purchaseReader.Item("custname")).ToString
                     ' TOTAL goes into the home-currency column and amount into this slot's
                     ' currency column.
-                    dsNewRow("" + DVAR + "") = CType((purchaseReader.Item("TOTAL")).ToString, String)
+                    dsNewRow("" + DVAR + "") = (purchaseReader.Item("TOTAL")).ToString
                     dsNewRow("" + varName + "") = (purchaseReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
@@ -456,8 +456,8 @@ Partial Public Class Login
                     dsNewRow("TDATE") = (reversedPurchaseReader.Item("TDATE")).ToString
                     dsNewRow("Trans") = "Reversed Purchases"
                     dsNewRow("INVOICENO") = (reversedPurchaseReader.Item("INVOICE_NO")).ToString
-                    dsNewRow("custname") = CType((reversedPurchaseReader.Item("custname")).ToString, String)
-                    dsNewRow("" + DVAR + "") = CType((reversedPurchaseReader.Item("TOTAL")).ToString, String)
+                    dsNewRow("custname") = (reversedPurchaseReader.Item("custname")).ToString
+                    dsNewRow("" + DVAR + "") = (reversedPurchaseReader.Item("TOTAL")).ToString
                     dsNewRow("" + varName + "") = (reversedPurchaseReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
@@ -486,8 +486,8 @@ Partial Public Class Login
                     dsNewRow("TDATE") = (salesReader.Item("TDATE")).ToString
                     dsNewRow("Trans") = "Less sales"
                     dsNewRow("INVOICENO") = (salesReader.Item("INVOICE_NO")).ToString
-                    dsNewRow("custname") = CType((salesReader.Item("custname")).ToString, String)
-                    dsNewRow("" + DVAR + "") = CType((salesReader.Item("TOTAL")).ToString, String)
+                    dsNewRow("custname") = (salesReader.Item("custname")).ToString
+                    dsNewRow("" + DVAR + "") = (salesReader.Item("TOTAL")).ToString
                     dsNewRow("" + varName + "") = (salesReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop
@@ -513,8 +513,8 @@ Partial Public Class Login
                     dsNewRow("TDATE") = (reversedSalesReader.Item("TDATE")).ToString
                     dsNewRow("Trans") = "Reversed sales"
                     dsNewRow("INVOICENO") = (reversedSalesReader.Item("INVOICE_NO")).ToString
-                    dsNewRow("custname") = CType((reversedSalesReader.Item("custname")).ToString, String)
-                    dsNewRow("" + DVAR + "") = CType((reversedSalesReader.Item("TOTAL")).ToString, String)
+                    dsNewRow("custname") = (reversedSalesReader.Item("custname")).ToString
+                    dsNewRow("" + DVAR + "") = (reversedSalesReader.Item("TOTAL")).ToString
                     dsNewRow("" + varName + "") = (reversedSalesReader.Item("amount")).ToString
                     Pcurrtrans.purch.Rows.Add(dsNewRow)
                 Loop

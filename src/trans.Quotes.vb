@@ -242,30 +242,30 @@ Partial Public Class trans
         If mysqlconnection.State = ConnectionState.Closed Then
             mysqlconnection.Open()
         End If
-        Dim Dsreader As MySqlDataReader
-        Dsreader = sqlcommand.ExecuteReader
+        Dim currencyReader As MySqlDataReader
+        currencyReader = sqlcommand.ExecuteReader
         Dim brate1, brate2, brate3, brate4, dlockrnge, Dmark, vat As Decimal
         Dim srate1 As Decimal
 
         pformat = False
-        While Dsreader.Read
+        While currencyReader.Read
 
-            pformat = Dsreader("format").ToString
-            brate1 = Dsreader("Brate1").ToString
-            brate2 = Dsreader("Brate2").ToString
-            brate3 = Dsreader("Brate3").ToString
-            brate4 = Dsreader("Brate4").ToString
+            pformat = currencyReader("format").ToString
+            brate1 = currencyReader("Brate1").ToString
+            brate2 = currencyReader("Brate2").ToString
+            brate3 = currencyReader("Brate3").ToString
+            brate4 = currencyReader("Brate4").ToString
 
-            srate1 = Dsreader("srate1").ToString
-            srate2 = Dsreader("srate2").ToString
-            srate3 = Dsreader("srate3").ToString
-            srate4 = Dsreader("srate4").ToString
-            vat = Dsreader("VAT_PERCENT").ToString
-            dlockrnge = Dsreader("ratelock").ToString
-            commision = Dsreader("commission").ToString
+            srate1 = currencyReader("srate1").ToString
+            srate2 = currencyReader("srate2").ToString
+            srate3 = currencyReader("srate3").ToString
+            srate4 = currencyReader("srate4").ToString
+            vat = currencyReader("VAT_PERCENT").ToString
+            dlockrnge = currencyReader("ratelock").ToString
+            commision = currencyReader("commission").ToString
         End While
         mysqlconnection.Close()
-        Dsreader.Dispose()
+        currencyReader.Dispose()
         mysqlconnection.Dispose()
 
         ' Sale rates use the srate columns with the same format inversion as purchases.
