@@ -110,7 +110,7 @@ Partial Public Class trans
                 sofunds = InputBox("Indicate source of funds", "Valderen Accounting  Edition", "")
                 sofundtxt.Text = "Source of funds : " & sofunds
                 ' An empty answer cancels the sale.
-                If sofunds > "" Then Else sofundtxt.Text = "Source of funds : " & sofunds : Exit Sub
+                If sofunds > "" Then Else Exit Sub
             End If
 
             If pfund = True Then
